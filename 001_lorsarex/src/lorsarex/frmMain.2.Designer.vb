@@ -1,0 +1,36 @@
+Imports BrightIdeasSoftware
+Namespace lorsarex
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuEditCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectFontName As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectByStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectStyleRegular As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectStyleBold As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectStyleItalic As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectStyleBoldItalic As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectByFileType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectFileFormatTrueType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectFileFormatOpenType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectFileFormatType1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabKeyboard As System.Windows.Forms.TabPage
+    Friend WithEvents tabInfo As System.Windows.Forms.TabPage
+    Friend WithEvents ctlFontFiles As ctlFontFiles
+    Friend WithEvents ctlTabFontInfo As ctlTabFontInfo
+    Friend WithEvents ctlTabSingleChar As ctlTabSingle
+    Friend WithEvents ctlTabMultiChar As ctlTabMulti
+    Friend WithEvents ctlTabText As ctlTabSampleText
+    Friend WithEvents tabCompare As System.Windows.Forms.TabPage
+    Friend WithEvents ctlTabCompareFonts As ctlTabCompareFonts
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuToolsFontsFolder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsFontGroupsFolder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuToolsControlPanel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsCharacterMap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+End Class
+End Namespace

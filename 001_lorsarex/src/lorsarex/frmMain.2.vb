@@ -1,0 +1,6 @@
+Namespace lorsarex
+Partial Public Class frmMain
+    Inherits Form
+
+End Class
+End Namespace

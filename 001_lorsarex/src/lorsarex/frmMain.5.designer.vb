@@ -1,0 +1,1607 @@
+Namespace lorsarex
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
+        Me.pnlLeft = New System.Windows.Forms.Panel()
+        Me.tabFonts = New System.Windows.Forms.TabControl()
+        Me.tabInstalled = New System.Windows.Forms.TabPage()
+        Me.tabFontFiles = New System.Windows.Forms.TabPage()
+        Me.tabFontGroups = New System.Windows.Forms.TabPage()
+        Me.tabSearch = New System.Windows.Forms.TabPage()
+        Me.imlTabFileUI = New System.Windows.Forms.ImageList(Me.components)
+        Me.splitterLeft = New System.Windows.Forms.Splitter()
+        Me.pnlCenter = New System.Windows.Forms.Panel()
+        Me.tabMain = New System.Windows.Forms.TabControl()
+        Me.tabSingleChar = New System.Windows.Forms.TabPage()
+        Me.tabMultiChar = New System.Windows.Forms.TabPage()
+        Me.tabText = New System.Windows.Forms.TabPage()
+        Me.tabKeyboard = New System.Windows.Forms.TabPage()
+        Me.tabInfo = New System.Windows.Forms.TabPage()
+        Me.tabCompare = New System.Windows.Forms.TabPage()
+        Me.tabCompareSelected = New System.Windows.Forms.TabPage()
+        Me.mnuStrip = New System.Windows.Forms.MenuStrip()
+        Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuFileInstallFonts = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuFileUninstallFonts = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuFileSaveFontListTS = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuFilePrinterSetup = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuFilePrint = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuFilePrintAllFontsInFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuFileProperties = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuFileExit = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuEdit = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuEditCopy = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuEditCopyFontList = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuEditDelete = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuEditCopyToFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuEditMoveToFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuEditCopyToFontGroup = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuEditMoveToFontGroup = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuView = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewInstalledFonts = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewInstalledSelectColumns = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewInstalledFontProperties = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewFontFiles = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewFontFilesSelectColumns = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewFontFilesFontProperties = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewFontGroups = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewFontGroupsSelectColumns = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewFontGroupsFontProperties = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewSearch = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewSearchSelectColumns = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuViewSearchFontProperties = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator17 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuViewFullScreen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelect = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectAll = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFontName = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFontVendor = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectByStyle = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectStyleRegular = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectStyleBold = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectStyleItalic = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectStyleBoldItalic = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectByFileType = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFileFormatTrueType = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFileFormatOpenType = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFileFormatType1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFamily = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFamilyDecorative = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFamilyMonospaced = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFamilySansSerif = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFamilySerif = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFamilyScript = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectFamilySymbol = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSelectNone = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuChar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharUpper = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharLower = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharNumbers = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharAccents = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharSymbols = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharExclamation = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharQuestion = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharQuote = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharAmp = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharDollar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharPound = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharEuro = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharTM = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharCopyright = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharRegistered = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharBullet = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharQuotes = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCharFractions = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuTools = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuToolsRefreshFontList = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuToolsOptions = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuToolsFontIndexStatus = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuToolsRegistryEditor = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator19 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuToolsFontsFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuToolsFontGroupsFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuToolsLogFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuToolsControlPanel = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuToolsCharacterMap = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpContents = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpFAQ = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpHomePage = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpTwitter = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpNeedFonts = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuHelpCheckForUpdate = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuHelpLicenseInfo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpObtainLicenseKey = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpOrderFormPayPal = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpSpecialUpgradeOffer = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpEnterLicenseKey = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpLicenseLine = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuHelpAbout = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpTest = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StatusStrip = New System.Windows.Forms.StatusStrip()
+        Me.tsLabel1 = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.tsLabel2 = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.tsProgress = New System.Windows.Forms.ToolStripProgressBar()
+        Me.tsReg = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.tsbPrintNew = New System.Windows.Forms.ToolStripSplitButton()
+        Me.tsbPrintDD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsbPrintAllFontsInFolderDD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsbPrinterSetupDD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsbInstallFonts = New System.Windows.Forms.ToolStripButton()
+        Me.tsbUninstallFonts = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsbRefresh = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsCopy = New System.Windows.Forms.ToolStripSplitButton()
+        Me.tsCopyDD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsMoveDD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsCopyToGroup = New System.Windows.Forms.ToolStripSplitButton()
+        Me.tsCopyToGroupDD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsMoveToGroupDD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsFullscreen = New System.Windows.Forms.ToolStripButton()
+        Me.tsbProperties = New System.Windows.Forms.ToolStripButton()
+        Me.tsbCopy = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsbControlPanel = New System.Windows.Forms.ToolStripButton()
+        Me.tsbCharMap = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripProgressBar1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsbHelp = New System.Windows.Forms.ToolStripButton()
+        Me.TrayIcon = New System.Windows.Forms.NotifyIcon(Me.components)
+        Me.TrayMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.mnuTrayOpen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator18 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mnuTrayExit = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ctlTabSingleChar = New lorsarex.ctlTabSingle()
+        Me.ctlTabMultiChar = New lorsarex.ctlTabMulti()
+        Me.ctlTabText = New lorsarex.ctlTabSampleText()
+        Me.ctlTabKeyboard = New lorsarex.ctlTabKeyboard()
+        Me.ctlTabFontInfo = New lorsarex.ctlTabFontInfo()
+        Me.ctlTabCompareFonts = New lorsarex.ctlTabCompareFonts()
+        Me.ctlTabCompareSelected = New lorsarex.ctlTabCompareFonts()
+        Me.ctlMessagePanel = New lorsarex.ctlLicPanel()
+        Me.ctlInstalledFonts = New lorsarex.ctlInstalledFonts()
+        Me.ctlFontFiles = New lorsarex.ctlFontFiles()
+        Me.ctlFontGroups = New lorsarex.ctlFontFiles()
+        Me.ctlFontSearch = New lorsarex.ctlFontSearch()
+        Me.pnlLeft.SuspendLayout()
+        Me.tabFonts.SuspendLayout()
+        Me.tabInstalled.SuspendLayout()
+        Me.tabFontFiles.SuspendLayout()
+        Me.tabFontGroups.SuspendLayout()
+        Me.tabSearch.SuspendLayout()
+        Me.pnlCenter.SuspendLayout()
+        Me.tabMain.SuspendLayout()
+        Me.tabSingleChar.SuspendLayout()
+        Me.tabMultiChar.SuspendLayout()
+        Me.tabText.SuspendLayout()
+        Me.tabKeyboard.SuspendLayout()
+        Me.tabInfo.SuspendLayout()
+        Me.tabCompare.SuspendLayout()
+        Me.tabCompareSelected.SuspendLayout()
+        Me.mnuStrip.SuspendLayout()
+        Me.StatusStrip.SuspendLayout()
+        Me.ToolStrip1.SuspendLayout()
+        Me.TrayMenu.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'pnlLeft
+        '
+        Me.pnlLeft.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.pnlLeft.Controls.Add(Me.tabFonts)
+        Me.pnlLeft.Dock = System.Windows.Forms.DockStyle.Left
+        Me.pnlLeft.Location = New System.Drawing.Point(0, 55)
+        Me.pnlLeft.Name = "pnlLeft"
+        Me.pnlLeft.Padding = New System.Windows.Forms.Padding(3)
+        Me.pnlLeft.Size = New System.Drawing.Size(240, 507)
+        Me.pnlLeft.TabIndex = 14
+        '
+        'tabFonts
+        '
+        Me.tabFonts.Controls.Add(Me.tabInstalled)
+        Me.tabFonts.Controls.Add(Me.tabFontFiles)
+        Me.tabFonts.Controls.Add(Me.tabFontGroups)
+        Me.tabFonts.Controls.Add(Me.tabSearch)
+        Me.tabFonts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tabFonts.ImageList = Me.imlTabFileUI
+        Me.tabFonts.Location = New System.Drawing.Point(3, 3)
+        Me.tabFonts.Name = "tabFonts"
+        Me.tabFonts.Padding = New System.Drawing.Point(6, 5)
+        Me.tabFonts.SelectedIndex = 0
+        Me.tabFonts.Size = New System.Drawing.Size(230, 497)
+        Me.tabFonts.TabIndex = 0
+        '
+        'tabInstalled
+        '
+        Me.tabInstalled.Controls.Add(Me.ctlInstalledFonts)
+        Me.tabInstalled.ImageIndex = 0
+        Me.tabInstalled.Location = New System.Drawing.Point(4, 27)
+        Me.tabInstalled.Name = "tabInstalled"
+        Me.tabInstalled.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabInstalled.Size = New System.Drawing.Size(222, 466)
+        Me.tabInstalled.TabIndex = 0
+        Me.tabInstalled.Text = "Installed Fonts"
+        Me.tabInstalled.UseVisualStyleBackColor = True
+        '
+        'tabFontFiles
+        '
+        Me.tabFontFiles.Controls.Add(Me.ctlFontFiles)
+        Me.tabFontFiles.ImageIndex = 1
+        Me.tabFontFiles.Location = New System.Drawing.Point(4, 27)
+        Me.tabFontFiles.Name = "tabFontFiles"
+        Me.tabFontFiles.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabFontFiles.Size = New System.Drawing.Size(222, 466)
+        Me.tabFontFiles.TabIndex = 1
+        Me.tabFontFiles.Text = "Font Files"
+        Me.tabFontFiles.UseVisualStyleBackColor = True
+        '
+        'tabFontGroups
+        '
+        Me.tabFontGroups.Controls.Add(Me.ctlFontGroups)
+        Me.tabFontGroups.ImageIndex = 2
+        Me.tabFontGroups.Location = New System.Drawing.Point(4, 27)
+        Me.tabFontGroups.Name = "tabFontGroups"
+        Me.tabFontGroups.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabFontGroups.Size = New System.Drawing.Size(222, 466)
+        Me.tabFontGroups.TabIndex = 2
+        Me.tabFontGroups.Text = "Font Groups"
+        Me.tabFontGroups.UseVisualStyleBackColor = True
+        '
+        'tabSearch
+        '
+        Me.tabSearch.Controls.Add(Me.ctlFontSearch)
+        Me.tabSearch.ImageIndex = 3
+        Me.tabSearch.Location = New System.Drawing.Point(4, 27)
+        Me.tabSearch.Name = "tabSearch"
+        Me.tabSearch.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabSearch.Size = New System.Drawing.Size(222, 466)
+        Me.tabSearch.TabIndex = 3
+        Me.tabSearch.Text = "Search"
+        Me.tabSearch.UseVisualStyleBackColor = True
+        '
+        'imlTabFileUI
+        '
+        Me.imlTabFileUI.ImageStream = CType(resources.GetObject("imlTabFileUI.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.imlTabFileUI.TransparentColor = System.Drawing.Color.Transparent
+        Me.imlTabFileUI.Images.SetKeyName(0, "fontsfolder16_7.png")
+        Me.imlTabFileUI.Images.SetKeyName(1, "folder16_7.png")
+        Me.imlTabFileUI.Images.SetKeyName(2, "foldergroup16_7.png")
+        Me.imlTabFileUI.Images.SetKeyName(3, "search16.png")
+        '
+        'splitterLeft
+        '
+        Me.splitterLeft.Location = New System.Drawing.Point(240, 55)
+        Me.splitterLeft.Name = "splitterLeft"
+        Me.splitterLeft.Size = New System.Drawing.Size(5, 507)
+        Me.splitterLeft.TabIndex = 15
+        Me.splitterLeft.TabStop = False
+        '
+        'pnlCenter
+        '
+        Me.pnlCenter.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.pnlCenter.Controls.Add(Me.tabMain)
+        Me.pnlCenter.Controls.Add(Me.ctlMessagePanel)
+        Me.pnlCenter.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlCenter.Location = New System.Drawing.Point(245, 55)
+        Me.pnlCenter.Name = "pnlCenter"
+        Me.pnlCenter.Padding = New System.Windows.Forms.Padding(3)
+        Me.pnlCenter.Size = New System.Drawing.Size(738, 507)
+        Me.pnlCenter.TabIndex = 16
+        '
+        'tabMain
+        '
+        Me.tabMain.Controls.Add(Me.tabSingleChar)
+        Me.tabMain.Controls.Add(Me.tabMultiChar)
+        Me.tabMain.Controls.Add(Me.tabText)
+        Me.tabMain.Controls.Add(Me.tabKeyboard)
+        Me.tabMain.Controls.Add(Me.tabInfo)
+        Me.tabMain.Controls.Add(Me.tabCompare)
+        Me.tabMain.Controls.Add(Me.tabCompareSelected)
+        Me.tabMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tabMain.Location = New System.Drawing.Point(3, 3)
+        Me.tabMain.Margin = New System.Windows.Forms.Padding(0)
+        Me.tabMain.Name = "tabMain"
+        Me.tabMain.Padding = New System.Drawing.Point(6, 5)
+        Me.tabMain.SelectedIndex = 0
+        Me.tabMain.Size = New System.Drawing.Size(728, 433)
+        Me.tabMain.TabIndex = 13
+        '
+        'tabSingleChar
+        '
+        Me.tabSingleChar.Controls.Add(Me.ctlTabSingleChar)
+        Me.tabSingleChar.Location = New System.Drawing.Point(4, 26)
+        Me.tabSingleChar.Name = "tabSingleChar"
+        Me.tabSingleChar.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabSingleChar.Size = New System.Drawing.Size(720, 403)
+        Me.tabSingleChar.TabIndex = 0
+        Me.tabSingleChar.Text = "Single Character"
+        Me.tabSingleChar.UseVisualStyleBackColor = True
+        '
+        'tabMultiChar
+        '
+        Me.tabMultiChar.Controls.Add(Me.ctlTabMultiChar)
+        Me.tabMultiChar.Location = New System.Drawing.Point(4, 26)
+        Me.tabMultiChar.Name = "tabMultiChar"
+        Me.tabMultiChar.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabMultiChar.Size = New System.Drawing.Size(720, 403)
+        Me.tabMultiChar.TabIndex = 1
+        Me.tabMultiChar.Text = "Character Set"
+        Me.tabMultiChar.UseVisualStyleBackColor = True
+        '
+        'tabText
+        '
+        Me.tabText.Controls.Add(Me.ctlTabText)
+        Me.tabText.Location = New System.Drawing.Point(4, 26)
+        Me.tabText.Name = "tabText"
+        Me.tabText.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabText.Size = New System.Drawing.Size(720, 403)
+        Me.tabText.TabIndex = 2
+        Me.tabText.Text = "Sample Text"
+        Me.tabText.UseVisualStyleBackColor = True
+        '
+        'tabKeyboard
+        '
+        Me.tabKeyboard.Controls.Add(Me.ctlTabKeyboard)
+        Me.tabKeyboard.Location = New System.Drawing.Point(4, 26)
+        Me.tabKeyboard.Name = "tabKeyboard"
+        Me.tabKeyboard.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabKeyboard.Size = New System.Drawing.Size(720, 403)
+        Me.tabKeyboard.TabIndex = 3
+        Me.tabKeyboard.Text = "Keyboard"
+        Me.tabKeyboard.UseVisualStyleBackColor = True
+        '
+        'tabInfo
+        '
+        Me.tabInfo.Controls.Add(Me.ctlTabFontInfo)
+        Me.tabInfo.Location = New System.Drawing.Point(4, 26)
+        Me.tabInfo.Name = "tabInfo"
+        Me.tabInfo.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabInfo.Size = New System.Drawing.Size(720, 403)
+        Me.tabInfo.TabIndex = 4
+        Me.tabInfo.Text = "Font Information"
+        Me.tabInfo.UseVisualStyleBackColor = True
+        '
+        'tabCompare
+        '
+        Me.tabCompare.Controls.Add(Me.ctlTabCompareFonts)
+        Me.tabCompare.Location = New System.Drawing.Point(4, 26)
+        Me.tabCompare.Name = "tabCompare"
+        Me.tabCompare.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabCompare.Size = New System.Drawing.Size(720, 403)
+        Me.tabCompare.TabIndex = 5
+        Me.tabCompare.Text = "Font List"
+        Me.tabCompare.UseVisualStyleBackColor = True
+        '
+        'tabCompareSelected
+        '
+        Me.tabCompareSelected.Controls.Add(Me.ctlTabCompareSelected)
+        Me.tabCompareSelected.Location = New System.Drawing.Point(4, 26)
+        Me.tabCompareSelected.Name = "tabCompareSelected"
+        Me.tabCompareSelected.Padding = New System.Windows.Forms.Padding(2)
+        Me.tabCompareSelected.Size = New System.Drawing.Size(720, 403)
+        Me.tabCompareSelected.TabIndex = 6
+        Me.tabCompareSelected.Text = "Compare Selected Fonts"
+        Me.tabCompareSelected.UseVisualStyleBackColor = True
+        '
+        'mnuStrip
+        '
+        Me.mnuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuEdit, Me.mnuView, Me.mnuSelect, Me.mnuChar, Me.mnuTools, Me.mnuHelp})
+        Me.mnuStrip.Location = New System.Drawing.Point(0, 0)
+        Me.mnuStrip.Name = "mnuStrip"
+        Me.mnuStrip.Size = New System.Drawing.Size(983, 24)
+        Me.mnuStrip.TabIndex = 17
+        Me.mnuStrip.Text = "MenuStrip1"
+        '
+        'mnuFile
+        '
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFileInstallFonts, Me.mnuFileUninstallFonts, Me.ToolStripSeparator1, Me.mnuFileSaveFontListTS, Me.ToolStripSeparator2, Me.mnuFilePrinterSetup, Me.mnuFilePrint, Me.mnuFilePrintAllFontsInFolder, Me.ToolStripSeparator3, Me.mnuFileProperties, Me.ToolStripSeparator4, Me.mnuFileExit})
+        Me.mnuFile.Name = "mnuFile"
+        Me.mnuFile.Size = New System.Drawing.Size(37, 20)
+        Me.mnuFile.Text = "&File"
+        '
+        'mnuFileInstallFonts
+        '
+        Me.mnuFileInstallFonts.Image = CType(resources.GetObject("mnuFileInstallFonts.Image"), System.Drawing.Image)
+        Me.mnuFileInstallFonts.Name = "mnuFileInstallFonts"
+        Me.mnuFileInstallFonts.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFileInstallFonts.Text = "&Install Fonts..."
+        '
+        'mnuFileUninstallFonts
+        '
+        Me.mnuFileUninstallFonts.Name = "mnuFileUninstallFonts"
+        Me.mnuFileUninstallFonts.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFileUninstallFonts.Text = "&Uninstall Fonts..."
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(158, 6)
+        '
+        'mnuFileSaveFontListTS
+        '
+        Me.mnuFileSaveFontListTS.Name = "mnuFileSaveFontListTS"
+        Me.mnuFileSaveFontListTS.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFileSaveFontListTS.Text = "&Save Font List..."
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(158, 6)
+        '
+        'mnuFilePrinterSetup
+        '
+        Me.mnuFilePrinterSetup.Name = "mnuFilePrinterSetup"
+        Me.mnuFilePrinterSetup.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFilePrinterSetup.Text = "Printer Setup..."
+        '
+        'mnuFilePrint
+        '
+        Me.mnuFilePrint.Image = CType(resources.GetObject("mnuFilePrint.Image"), System.Drawing.Image)
+        Me.mnuFilePrint.Name = "mnuFilePrint"
+        Me.mnuFilePrint.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+        Me.mnuFilePrint.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFilePrint.Text = "&Print..."
+        '
+        'mnuFilePrintAllFontsInFolder
+        '
+        Me.mnuFilePrintAllFontsInFolder.Name = "mnuFilePrintAllFontsInFolder"
+        Me.mnuFilePrintAllFontsInFolder.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFilePrintAllFontsInFolder.Text = "Print All Fonts..."
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(158, 6)
+        '
+        'mnuFileProperties
+        '
+        Me.mnuFileProperties.Name = "mnuFileProperties"
+        Me.mnuFileProperties.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFileProperties.Text = "Proper&ties"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(158, 6)
+        '
+        'mnuFileExit
+        '
+        Me.mnuFileExit.Name = "mnuFileExit"
+        Me.mnuFileExit.Size = New System.Drawing.Size(161, 22)
+        Me.mnuFileExit.Text = "E&xit"
+        '
+        'mnuEdit
+        '
+        Me.mnuEdit.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuEditCopy, Me.mnuEditCopyFontList, Me.ToolStripSeparator13, Me.mnuEditDelete, Me.ToolStripSeparator14, Me.mnuEditCopyToFolder, Me.mnuEditMoveToFolder, Me.ToolStripSeparator15, Me.mnuEditCopyToFontGroup, Me.mnuEditMoveToFontGroup})
+        Me.mnuEdit.Name = "mnuEdit"
+        Me.mnuEdit.Size = New System.Drawing.Size(39, 20)
+        Me.mnuEdit.Text = "&Edit"
+        '
+        'mnuEditCopy
+        '
+        Me.mnuEditCopy.Name = "mnuEditCopy"
+        Me.mnuEditCopy.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.mnuEditCopy.Size = New System.Drawing.Size(264, 22)
+        Me.mnuEditCopy.Text = "&Copy Character"
+        '
+        'mnuEditCopyFontList
+        '
+        Me.mnuEditCopyFontList.Name = "mnuEditCopyFontList"
+        Me.mnuEditCopyFontList.Size = New System.Drawing.Size(264, 22)
+        Me.mnuEditCopyFontList.Text = "Copy Font &List..."
+        '
+        'ToolStripSeparator13
+        '
+        Me.ToolStripSeparator13.Name = "ToolStripSeparator13"
+        Me.ToolStripSeparator13.Size = New System.Drawing.Size(261, 6)
+        '
+        'mnuEditDelete
+        '
+        Me.mnuEditDelete.Name = "mnuEditDelete"
+        Me.mnuEditDelete.ShortcutKeyDisplayString = "Del"
+        Me.mnuEditDelete.Size = New System.Drawing.Size(264, 22)
+        Me.mnuEditDelete.Text = "&Delete..."
+        '
+        'ToolStripSeparator14
+        '
+        Me.ToolStripSeparator14.Name = "ToolStripSeparator14"
+        Me.ToolStripSeparator14.Size = New System.Drawing.Size(261, 6)
+        '
+        'mnuEditCopyToFolder
+        '
+        Me.mnuEditCopyToFolder.Name = "mnuEditCopyToFolder"
+        Me.mnuEditCopyToFolder.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
+        Me.mnuEditCopyToFolder.Size = New System.Drawing.Size(264, 22)
+        Me.mnuEditCopyToFolder.Text = "Cop&y to Folder..."
+        '
+        'mnuEditMoveToFolder
+        '
+        Me.mnuEditMoveToFolder.Name = "mnuEditMoveToFolder"
+        Me.mnuEditMoveToFolder.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
+        Me.mnuEditMoveToFolder.Size = New System.Drawing.Size(264, 22)
+        Me.mnuEditMoveToFolder.Text = "&Move to Folder..."
+        '
+        'ToolStripSeparator15
+        '
+        Me.ToolStripSeparator15.Name = "ToolStripSeparator15"
+        Me.ToolStripSeparator15.Size = New System.Drawing.Size(261, 6)
+        '
+        'mnuEditCopyToFontGroup
+        '
+        Me.mnuEditCopyToFontGroup.Name = "mnuEditCopyToFontGroup"
+        Me.mnuEditCopyToFontGroup.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.G), System.Windows.Forms.Keys)
+        Me.mnuEditCopyToFontGroup.Size = New System.Drawing.Size(264, 22)
+        Me.mnuEditCopyToFontGroup.Text = "Copy to Font G&roup..."
+        '
+        'mnuEditMoveToFontGroup
+        '
+        Me.mnuEditMoveToFontGroup.Name = "mnuEditMoveToFontGroup"
+        Me.mnuEditMoveToFontGroup.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.G), System.Windows.Forms.Keys)
+        Me.mnuEditMoveToFontGroup.Size = New System.Drawing.Size(264, 22)
+        Me.mnuEditMoveToFontGroup.Text = "Move to Font &Group..."
+        '
+        'mnuView
+        '
+        Me.mnuView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuViewInstalledFonts, Me.mnuViewFontFiles, Me.mnuViewFontGroups, Me.mnuViewSearch, Me.ToolStripSeparator17, Me.mnuViewFullScreen})
+        Me.mnuView.Name = "mnuView"
+        Me.mnuView.Size = New System.Drawing.Size(44, 20)
+        Me.mnuView.Text = "&View"
+        '
+        'mnuViewInstalledFonts
+        '
+        Me.mnuViewInstalledFonts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuViewInstalledSelectColumns, Me.mnuViewInstalledFontProperties})
+        Me.mnuViewInstalledFonts.Name = "mnuViewInstalledFonts"
+        Me.mnuViewInstalledFonts.Size = New System.Drawing.Size(156, 22)
+        Me.mnuViewInstalledFonts.Text = "&Installed Fonts"
+        '
+        'mnuViewInstalledSelectColumns
+        '
+        Me.mnuViewInstalledSelectColumns.Name = "mnuViewInstalledSelectColumns"
+        Me.mnuViewInstalledSelectColumns.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewInstalledSelectColumns.Text = "&Select Columns..."
+        '
+        'mnuViewInstalledFontProperties
+        '
+        Me.mnuViewInstalledFontProperties.Name = "mnuViewInstalledFontProperties"
+        Me.mnuViewInstalledFontProperties.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewInstalledFontProperties.Text = "Properties Panel"
+        '
+        'mnuViewFontFiles
+        '
+        Me.mnuViewFontFiles.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuViewFontFilesSelectColumns, Me.mnuViewFontFilesFontProperties})
+        Me.mnuViewFontFiles.Name = "mnuViewFontFiles"
+        Me.mnuViewFontFiles.Size = New System.Drawing.Size(156, 22)
+        Me.mnuViewFontFiles.Text = "&Font Files"
+        '
+        'mnuViewFontFilesSelectColumns
+        '
+        Me.mnuViewFontFilesSelectColumns.Name = "mnuViewFontFilesSelectColumns"
+        Me.mnuViewFontFilesSelectColumns.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewFontFilesSelectColumns.Text = "&Select Columns..."
+        '
+        'mnuViewFontFilesFontProperties
+        '
+        Me.mnuViewFontFilesFontProperties.Name = "mnuViewFontFilesFontProperties"
+        Me.mnuViewFontFilesFontProperties.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewFontFilesFontProperties.Text = "Properties Panel"
+        '
+        'mnuViewFontGroups
+        '
+        Me.mnuViewFontGroups.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuViewFontGroupsSelectColumns, Me.mnuViewFontGroupsFontProperties})
+        Me.mnuViewFontGroups.Name = "mnuViewFontGroups"
+        Me.mnuViewFontGroups.Size = New System.Drawing.Size(156, 22)
+        Me.mnuViewFontGroups.Text = "Font &Groups"
+        '
+        'mnuViewFontGroupsSelectColumns
+        '
+        Me.mnuViewFontGroupsSelectColumns.Name = "mnuViewFontGroupsSelectColumns"
+        Me.mnuViewFontGroupsSelectColumns.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewFontGroupsSelectColumns.Text = "&Select Columns..."
+        '
+        'mnuViewFontGroupsFontProperties
+        '
+        Me.mnuViewFontGroupsFontProperties.Name = "mnuViewFontGroupsFontProperties"
+        Me.mnuViewFontGroupsFontProperties.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewFontGroupsFontProperties.Text = "Properties Panel"
+        '
+        'mnuViewSearch
+        '
+        Me.mnuViewSearch.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuViewSearchSelectColumns, Me.mnuViewSearchFontProperties})
+        Me.mnuViewSearch.Name = "mnuViewSearch"
+        Me.mnuViewSearch.Size = New System.Drawing.Size(156, 22)
+        Me.mnuViewSearch.Text = "&Search"
+        '
+        'mnuViewSearchSelectColumns
+        '
+        Me.mnuViewSearchSelectColumns.Name = "mnuViewSearchSelectColumns"
+        Me.mnuViewSearchSelectColumns.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewSearchSelectColumns.Text = "&Select Columns..."
+        '
+        'mnuViewSearchFontProperties
+        '
+        Me.mnuViewSearchFontProperties.Name = "mnuViewSearchFontProperties"
+        Me.mnuViewSearchFontProperties.Size = New System.Drawing.Size(165, 22)
+        Me.mnuViewSearchFontProperties.Text = "Properties Panel"
+        '
+        'ToolStripSeparator17
+        '
+        Me.ToolStripSeparator17.Name = "ToolStripSeparator17"
+        Me.ToolStripSeparator17.Size = New System.Drawing.Size(153, 6)
+        '
+        'mnuViewFullScreen
+        '
+        Me.mnuViewFullScreen.Image = My.Resources.Resources.fullscreen
+        Me.mnuViewFullScreen.Name = "mnuViewFullScreen"
+        Me.mnuViewFullScreen.ShortcutKeys = System.Windows.Forms.Keys.F11
+        Me.mnuViewFullScreen.Size = New System.Drawing.Size(156, 22)
+        Me.mnuViewFullScreen.Text = "Full Screen"
+        '
+        'mnuSelect
+        '
+        Me.mnuSelect.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSelectAll, Me.mnuSelectFontName, Me.mnuSelectFontVendor, Me.mnuSelectByStyle, Me.mnuSelectByFileType, Me.mnuSelectFamily, Me.mnuSelectNone})
+        Me.mnuSelect.Name = "mnuSelect"
+        Me.mnuSelect.Size = New System.Drawing.Size(50, 20)
+        Me.mnuSelect.Text = "&Select"
+        '
+        'mnuSelectAll
+        '
+        Me.mnuSelectAll.Name = "mnuSelectAll"
+        Me.mnuSelectAll.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.mnuSelectAll.Size = New System.Drawing.Size(183, 22)
+        Me.mnuSelectAll.Text = "Select &All"
+        '
+        'mnuSelectFontName
+        '
+        Me.mnuSelectFontName.Name = "mnuSelectFontName"
+        Me.mnuSelectFontName.Size = New System.Drawing.Size(183, 22)
+        Me.mnuSelectFontName.Text = "FontName"
+        '
+        'mnuSelectFontVendor
+        '
+        Me.mnuSelectFontVendor.Name = "mnuSelectFontVendor"
+        Me.mnuSelectFontVendor.Size = New System.Drawing.Size(183, 22)
+        Me.mnuSelectFontVendor.Text = "FontVendor"
+        '
+        'mnuSelectByStyle
+        '
+        Me.mnuSelectByStyle.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSelectStyleRegular, Me.mnuSelectStyleBold, Me.mnuSelectStyleItalic, Me.mnuSelectStyleBoldItalic})
+        Me.mnuSelectByStyle.Name = "mnuSelectByStyle"
+        Me.mnuSelectByStyle.Size = New System.Drawing.Size(183, 22)
+        Me.mnuSelectByStyle.Text = "Select by St&yle"
+        '
+        'mnuSelectStyleRegular
+        '
+        Me.mnuSelectStyleRegular.Name = "mnuSelectStyleRegular"
+        Me.mnuSelectStyleRegular.Size = New System.Drawing.Size(126, 22)
+        Me.mnuSelectStyleRegular.Text = "&Regular"
+        '
+        'mnuSelectStyleBold
+        '
+        Me.mnuSelectStyleBold.Name = "mnuSelectStyleBold"
+        Me.mnuSelectStyleBold.Size = New System.Drawing.Size(126, 22)
+        Me.mnuSelectStyleBold.Text = "&Bold"
+        '
+        'mnuSelectStyleItalic
+        '
+        Me.mnuSelectStyleItalic.Name = "mnuSelectStyleItalic"
+        Me.mnuSelectStyleItalic.Size = New System.Drawing.Size(126, 22)
+        Me.mnuSelectStyleItalic.Text = "&Italic"
+        '
+        'mnuSelectStyleBoldItalic
+        '
+        Me.mnuSelectStyleBoldItalic.Name = "mnuSelectStyleBoldItalic"
+        Me.mnuSelectStyleBoldItalic.Size = New System.Drawing.Size(126, 22)
+        Me.mnuSelectStyleBoldItalic.Text = "B&old Italic"
+        '
+        'mnuSelectByFileType
+        '
+        Me.mnuSelectByFileType.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSelectFileFormatTrueType, Me.mnuSelectFileFormatOpenType, Me.mnuSelectFileFormatType1})
+        Me.mnuSelectByFileType.Name = "mnuSelectByFileType"
+        Me.mnuSelectByFileType.Size = New System.Drawing.Size(183, 22)
+        Me.mnuSelectByFileType.Text = "Select by F&ile Format"
+        '
+        'mnuSelectFileFormatTrueType
+        '
+        Me.mnuSelectFileFormatTrueType.Name = "mnuSelectFileFormatTrueType"
+        Me.mnuSelectFileFormatTrueType.Size = New System.Drawing.Size(128, 22)
+        Me.mnuSelectFileFormatTrueType.Text = "&TrueType"
+        '
+        'mnuSelectFileFormatOpenType
+        '
+        Me.mnuSelectFileFormatOpenType.Name = "mnuSelectFileFormatOpenType"
+        Me.mnuSelectFileFormatOpenType.Size = New System.Drawing.Size(128, 22)
+        Me.mnuSelectFileFormatOpenType.Text = "&OpenType"
+        '
+        'mnuSelectFileFormatType1
+        '
+        Me.mnuSelectFileFormatType1.Name = "mnuSelectFileFormatType1"
+        Me.mnuSelectFileFormatType1.Size = New System.Drawing.Size(128, 22)
+        Me.mnuSelectFileFormatType1.Text = "Type &1"
+        '
+        'mnuSelectFamily
+        '
+        Me.mnuSelectFamily.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSelectFamilyDecorative, Me.mnuSelectFamilyMonospaced, Me.mnuSelectFamilySansSerif, Me.mnuSelectFamilySerif, Me.mnuSelectFamilyScript, Me.mnuSelectFamilySymbol})
+        Me.mnuSelectFamily.Name = "mnuSelectFamily"
+        Me.mnuSelectFamily.Size = New System.Drawing.Size(183, 22)
+        Me.mnuSelectFamily.Text = "Select by Family"
+        '
+        'mnuSelectFamilyDecorative
+        '
+        Me.mnuSelectFamilyDecorative.Name = "mnuSelectFamilyDecorative"
+        Me.mnuSelectFamilyDecorative.Size = New System.Drawing.Size(143, 22)
+        Me.mnuSelectFamilyDecorative.Text = "Decorative"
+        '
+        'mnuSelectFamilyMonospaced
+        '
+        Me.mnuSelectFamilyMonospaced.Name = "mnuSelectFamilyMonospaced"
+        Me.mnuSelectFamilyMonospaced.Size = New System.Drawing.Size(143, 22)
+        Me.mnuSelectFamilyMonospaced.Text = "Monospaced"
+        '
+        'mnuSelectFamilySansSerif
+        '
+        Me.mnuSelectFamilySansSerif.Name = "mnuSelectFamilySansSerif"
+        Me.mnuSelectFamilySansSerif.Size = New System.Drawing.Size(143, 22)
+        Me.mnuSelectFamilySansSerif.Text = "Sans Serif"
+        '
+        'mnuSelectFamilySerif
+        '
+        Me.mnuSelectFamilySerif.Name = "mnuSelectFamilySerif"
+        Me.mnuSelectFamilySerif.Size = New System.Drawing.Size(143, 22)
+        Me.mnuSelectFamilySerif.Text = "Serif"
+        '
+        'mnuSelectFamilyScript
+        '
+        Me.mnuSelectFamilyScript.Name = "mnuSelectFamilyScript"
+        Me.mnuSelectFamilyScript.Size = New System.Drawing.Size(143, 22)
+        Me.mnuSelectFamilyScript.Text = "Script"
+        '
+        'mnuSelectFamilySymbol
+        '
+        Me.mnuSelectFamilySymbol.Name = "mnuSelectFamilySymbol"
+        Me.mnuSelectFamilySymbol.Size = New System.Drawing.Size(143, 22)
+        Me.mnuSelectFamilySymbol.Text = "Symbol"
+        '
+        'mnuSelectNone
+        '
+        Me.mnuSelectNone.Name = "mnuSelectNone"
+        Me.mnuSelectNone.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.D), System.Windows.Forms.Keys)
+        Me.mnuSelectNone.Size = New System.Drawing.Size(183, 22)
+        Me.mnuSelectNone.Text = "Deselect All"
+        '
+        'mnuChar
+        '
+        Me.mnuChar.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCharUpper, Me.mnuCharLower, Me.mnuCharNumbers, Me.mnuCharAccents, Me.mnuCharSymbols})
+        Me.mnuChar.Name = "mnuChar"
+        Me.mnuChar.Size = New System.Drawing.Size(75, 20)
+        Me.mnuChar.Text = "&Characters"
+        '
+        'mnuCharUpper
+        '
+        Me.mnuCharUpper.Name = "mnuCharUpper"
+        Me.mnuCharUpper.Size = New System.Drawing.Size(134, 22)
+        Me.mnuCharUpper.Text = "Upper Case"
+        '
+        'mnuCharLower
+        '
+        Me.mnuCharLower.Name = "mnuCharLower"
+        Me.mnuCharLower.Size = New System.Drawing.Size(134, 22)
+        Me.mnuCharLower.Text = "Lower Case"
+        '
+        'mnuCharNumbers
+        '
+        Me.mnuCharNumbers.Name = "mnuCharNumbers"
+        Me.mnuCharNumbers.Size = New System.Drawing.Size(134, 22)
+        Me.mnuCharNumbers.Text = "Numbers"
+        '
+        'mnuCharAccents
+        '
+        Me.mnuCharAccents.Name = "mnuCharAccents"
+        Me.mnuCharAccents.Size = New System.Drawing.Size(134, 22)
+        Me.mnuCharAccents.Text = "Accents"
+        '
+        'mnuCharSymbols
+        '
+        Me.mnuCharSymbols.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCharExclamation, Me.mnuCharQuestion, Me.mnuCharQuote, Me.mnuCharAmp, Me.mnuCharDollar, Me.mnuCharPound, Me.mnuCharEuro, Me.mnuCharTM, Me.mnuCharCopyright, Me.mnuCharRegistered, Me.mnuCharBullet, Me.mnuCharQuotes, Me.mnuCharFractions})
+        Me.mnuCharSymbols.Name = "mnuCharSymbols"
+        Me.mnuCharSymbols.Size = New System.Drawing.Size(134, 22)
+        Me.mnuCharSymbols.Text = "Symbols"
+        '
+        'mnuCharExclamation
+        '
+        Me.mnuCharExclamation.Name = "mnuCharExclamation"
+        Me.mnuCharExclamation.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharExclamation.Text = "!"
+        '
+        'mnuCharQuestion
+        '
+        Me.mnuCharQuestion.Name = "mnuCharQuestion"
+        Me.mnuCharQuestion.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharQuestion.Text = "?"
+        '
+        'mnuCharQuote
+        '
+        Me.mnuCharQuote.Name = "mnuCharQuote"
+        Me.mnuCharQuote.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharQuote.Text = """"
+        '
+        'mnuCharAmp
+        '
+        Me.mnuCharAmp.Name = "mnuCharAmp"
+        Me.mnuCharAmp.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharAmp.Text = "&&"
+        '
+        'mnuCharDollar
+        '
+        Me.mnuCharDollar.Name = "mnuCharDollar"
+        Me.mnuCharDollar.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharDollar.Text = "$"
+        '
+        'mnuCharPound
+        '
+        Me.mnuCharPound.Name = "mnuCharPound"
+        Me.mnuCharPound.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharPound.Text = "£"
+        '
+        'mnuCharEuro
+        '
+        Me.mnuCharEuro.Name = "mnuCharEuro"
+        Me.mnuCharEuro.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharEuro.Text = "€"
+        '
+        'mnuCharTM
+        '
+        Me.mnuCharTM.Name = "mnuCharTM"
+        Me.mnuCharTM.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharTM.Text = "TM"
+        '
+        'mnuCharCopyright
+        '
+        Me.mnuCharCopyright.Name = "mnuCharCopyright"
+        Me.mnuCharCopyright.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharCopyright.Text = "©"
+        '
+        'mnuCharRegistered
+        '
+        Me.mnuCharRegistered.Name = "mnuCharRegistered"
+        Me.mnuCharRegistered.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharRegistered.Text = "®"
+        '
+        'mnuCharBullet
+        '
+        Me.mnuCharBullet.Name = "mnuCharBullet"
+        Me.mnuCharBullet.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharBullet.Text = "Bullet"
+        '
+        'mnuCharQuotes
+        '
+        Me.mnuCharQuotes.Name = "mnuCharQuotes"
+        Me.mnuCharQuotes.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharQuotes.Text = "Quotes"
+        '
+        'mnuCharFractions
+        '
+        Me.mnuCharFractions.Name = "mnuCharFractions"
+        Me.mnuCharFractions.Size = New System.Drawing.Size(122, 22)
+        Me.mnuCharFractions.Text = "Fractions"
+        '
+        'mnuTools
+        '
+        Me.mnuTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsRefreshFontList, Me.mnuToolsOptions, Me.mnuToolsFontIndexStatus, Me.ToolStripSeparator7, Me.mnuToolsRegistryEditor, Me.ToolStripSeparator19, Me.mnuToolsFontsFolder, Me.mnuToolsFontGroupsFolder, Me.mnuToolsLogFolder, Me.ToolStripSeparator8, Me.mnuToolsControlPanel, Me.mnuToolsCharacterMap})
+        Me.mnuTools.Name = "mnuTools"
+        Me.mnuTools.Size = New System.Drawing.Size(47, 20)
+        Me.mnuTools.Text = "&Tools"
+        '
+        'mnuToolsRefreshFontList
+        '
+        Me.mnuToolsRefreshFontList.Image = CType(resources.GetObject("mnuToolsRefreshFontList.Image"), System.Drawing.Image)
+        Me.mnuToolsRefreshFontList.Name = "mnuToolsRefreshFontList"
+        Me.mnuToolsRefreshFontList.ShortcutKeys = System.Windows.Forms.Keys.F5
+        Me.mnuToolsRefreshFontList.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsRefreshFontList.Text = "&Refresh Font List"
+        '
+        'mnuToolsOptions
+        '
+        Me.mnuToolsOptions.Name = "mnuToolsOptions"
+        Me.mnuToolsOptions.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsOptions.Text = "&Options..."
+        '
+        'mnuToolsFontIndexStatus
+        '
+        Me.mnuToolsFontIndexStatus.Image = My.Resources.Resources.fontindex16_7
+        Me.mnuToolsFontIndexStatus.Name = "mnuToolsFontIndexStatus"
+        Me.mnuToolsFontIndexStatus.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsFontIndexStatus.Text = "Font Search &Index Status..."
+        '
+        'ToolStripSeparator7
+        '
+        Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
+        Me.ToolStripSeparator7.Size = New System.Drawing.Size(239, 6)
+        '
+        'mnuToolsRegistryEditor
+        '
+        Me.mnuToolsRegistryEditor.Name = "mnuToolsRegistryEditor"
+        Me.mnuToolsRegistryEditor.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsRegistryEditor.Text = "Font Registry &Editor..."
+        '
+        'ToolStripSeparator19
+        '
+        Me.ToolStripSeparator19.Name = "ToolStripSeparator19"
+        Me.ToolStripSeparator19.Size = New System.Drawing.Size(239, 6)
+        '
+        'mnuToolsFontsFolder
+        '
+        Me.mnuToolsFontsFolder.Name = "mnuToolsFontsFolder"
+        Me.mnuToolsFontsFolder.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsFontsFolder.Text = "Explore &Fonts Folder"
+        '
+        'mnuToolsFontGroupsFolder
+        '
+        Me.mnuToolsFontGroupsFolder.Name = "mnuToolsFontGroupsFolder"
+        Me.mnuToolsFontGroupsFolder.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsFontGroupsFolder.Text = "Explore Font &Groups Folder"
+        '
+        'mnuToolsLogFolder
+        '
+        Me.mnuToolsLogFolder.Name = "mnuToolsLogFolder"
+        Me.mnuToolsLogFolder.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsLogFolder.Text = "Printer's Apprentice Logs Folder"
+        '
+        'ToolStripSeparator8
+        '
+        Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
+        Me.ToolStripSeparator8.Size = New System.Drawing.Size(239, 6)
+        '
+        'mnuToolsControlPanel
+        '
+        Me.mnuToolsControlPanel.Name = "mnuToolsControlPanel"
+        Me.mnuToolsControlPanel.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsControlPanel.Text = "Windows Control &Panel"
+        '
+        'mnuToolsCharacterMap
+        '
+        Me.mnuToolsCharacterMap.Name = "mnuToolsCharacterMap"
+        Me.mnuToolsCharacterMap.Size = New System.Drawing.Size(242, 22)
+        Me.mnuToolsCharacterMap.Text = "Windows Character &Map"
+        '
+        'mnuHelp
+        '
+        Me.mnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuHelpContents, Me.mnuHelpFAQ, Me.mnuHelpHomePage, Me.mnuHelpTwitter, Me.mnuHelpNeedFonts, Me.ToolStripSeparator10, Me.mnuHelpCheckForUpdate, Me.ToolStripSeparator16, Me.mnuHelpLicenseInfo, Me.mnuHelpObtainLicenseKey, Me.mnuHelpOrderFormPayPal, Me.mnuHelpSpecialUpgradeOffer, Me.mnuHelpEnterLicenseKey, Me.mnuHelpLicenseLine, Me.mnuHelpAbout, Me.mnuHelpTest})
+        Me.mnuHelp.Name = "mnuHelp"
+        Me.mnuHelp.Size = New System.Drawing.Size(44, 20)
+        Me.mnuHelp.Text = "&Help"
+        '
+        'mnuHelpContents
+        '
+        Me.mnuHelpContents.Name = "mnuHelpContents"
+        Me.mnuHelpContents.ShortcutKeys = System.Windows.Forms.Keys.F1
+        Me.mnuHelpContents.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpContents.Text = "Contents"
+        '
+        'mnuHelpFAQ
+        '
+        Me.mnuHelpFAQ.Name = "mnuHelpFAQ"
+        Me.mnuHelpFAQ.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpFAQ.Text = "Frequently Asked Questions"
+        '
+        'mnuHelpHomePage
+        '
+        Me.mnuHelpHomePage.Name = "mnuHelpHomePage"
+        Me.mnuHelpHomePage.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpHomePage.Text = "PelteNia Home Page"
+        '
+        'mnuHelpTwitter
+        '
+        Me.mnuHelpTwitter.Name = "mnuHelpTwitter"
+        Me.mnuHelpTwitter.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpTwitter.Text = "PelteNia Twitter"
+        '
+        'mnuHelpNeedFonts
+        '
+        Me.mnuHelpNeedFonts.Name = "mnuHelpNeedFonts"
+        Me.mnuHelpNeedFonts.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpNeedFonts.Text = "Need Fonts?"
+        '
+        'ToolStripSeparator10
+        '
+        Me.ToolStripSeparator10.Name = "ToolStripSeparator10"
+        Me.ToolStripSeparator10.Size = New System.Drawing.Size(292, 6)
+        '
+        'mnuHelpCheckForUpdate
+        '
+        Me.mnuHelpCheckForUpdate.Name = "mnuHelpCheckForUpdate"
+        Me.mnuHelpCheckForUpdate.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpCheckForUpdate.Text = "Check For New Version..."
+        '
+        'ToolStripSeparator16
+        '
+        Me.ToolStripSeparator16.Name = "ToolStripSeparator16"
+        Me.ToolStripSeparator16.Size = New System.Drawing.Size(292, 6)
+        '
+        'mnuHelpLicenseInfo
+        '
+        Me.mnuHelpLicenseInfo.Name = "mnuHelpLicenseInfo"
+        Me.mnuHelpLicenseInfo.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpLicenseInfo.Text = "License && &Pricing Information"
+        '
+        'mnuHelpObtainLicenseKey
+        '
+        Me.mnuHelpObtainLicenseKey.Name = "mnuHelpObtainLicenseKey"
+        Me.mnuHelpObtainLicenseKey.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpObtainLicenseKey.Text = "&Online Order Form"
+        '
+        'mnuHelpOrderFormPayPal
+        '
+        Me.mnuHelpOrderFormPayPal.Name = "mnuHelpOrderFormPayPal"
+        Me.mnuHelpOrderFormPayPal.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpOrderFormPayPal.Text = "Online Order Form - PayPal"
+        '
+        'mnuHelpSpecialUpgradeOffer
+        '
+        Me.mnuHelpSpecialUpgradeOffer.Image = My.Resources.Resources.bluealert16_7
+        Me.mnuHelpSpecialUpgradeOffer.Name = "mnuHelpSpecialUpgradeOffer"
+        Me.mnuHelpSpecialUpgradeOffer.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpSpecialUpgradeOffer.Text = "Special Upgrade Offer"
+        '
+        'mnuHelpEnterLicenseKey
+        '
+        Me.mnuHelpEnterLicenseKey.Image = My.Resources.Resources.keys16_7
+        Me.mnuHelpEnterLicenseKey.Name = "mnuHelpEnterLicenseKey"
+        Me.mnuHelpEnterLicenseKey.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpEnterLicenseKey.Text = "&Enter License Key..."
+        '
+        'mnuHelpLicenseLine
+        '
+        Me.mnuHelpLicenseLine.Name = "mnuHelpLicenseLine"
+        Me.mnuHelpLicenseLine.Size = New System.Drawing.Size(292, 6)
+        '
+        'mnuHelpAbout
+        '
+        Me.mnuHelpAbout.Name = "mnuHelpAbout"
+        Me.mnuHelpAbout.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpAbout.Text = "About Printer's Apprentice..."
+        '
+        'mnuHelpTest
+        '
+        Me.mnuHelpTest.Name = "mnuHelpTest"
+        Me.mnuHelpTest.Size = New System.Drawing.Size(295, 22)
+        Me.mnuHelpTest.Text = "Test"
+        '
+        'StatusStrip
+        '
+        Me.StatusStrip.AutoSize = False
+        Me.StatusStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsLabel1, Me.tsLabel2, Me.tsProgress, Me.tsReg})
+        Me.StatusStrip.Location = New System.Drawing.Point(0, 562)
+        Me.StatusStrip.Name = "StatusStrip"
+        Me.StatusStrip.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
+        Me.StatusStrip.Size = New System.Drawing.Size(983, 24)
+        Me.StatusStrip.TabIndex = 18
+        '
+        'tsLabel1
+        '
+        Me.tsLabel1.Margin = New System.Windows.Forms.Padding(0, 3, 10, 2)
+        Me.tsLabel1.Name = "tsLabel1"
+        Me.tsLabel1.Size = New System.Drawing.Size(50, 19)
+        Me.tsLabel1.Text = "tsLabel1"
+        '
+        'tsLabel2
+        '
+        Me.tsLabel2.Name = "tsLabel2"
+        Me.tsLabel2.Size = New System.Drawing.Size(50, 19)
+        Me.tsLabel2.Text = "tsLabel2"
+        '
+        'tsProgress
+        '
+        Me.tsProgress.AutoSize = False
+        Me.tsProgress.Margin = New System.Windows.Forms.Padding(10, 3, 1, 3)
+        Me.tsProgress.Name = "tsProgress"
+        Me.tsProgress.Size = New System.Drawing.Size(150, 18)
+        '
+        'tsReg
+        '
+        Me.tsReg.BorderStyle = System.Windows.Forms.Border3DStyle.Bump
+        Me.tsReg.Image = My.Resources.Resources.yellowalert16_10
+        Me.tsReg.IsLink = True
+        Me.tsReg.LinkBehavior = System.Windows.Forms.LinkBehavior.HoverUnderline
+        Me.tsReg.LinkColor = System.Drawing.Color.Red
+        Me.tsReg.Name = "tsReg"
+        Me.tsReg.Padding = New System.Windows.Forms.Padding(25, 0, 0, 0)
+        Me.tsReg.Size = New System.Drawing.Size(244, 19)
+        Me.tsReg.Text = "Click here to buy Printer's Apprentice"
+        Me.tsReg.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.tsReg.VisitedLinkColor = System.Drawing.Color.Red
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbPrintNew, Me.ToolStripSeparator11, Me.tsbInstallFonts, Me.tsbUninstallFonts, Me.ToolStripSeparator6, Me.tsbRefresh, Me.ToolStripSeparator12, Me.tsCopy, Me.tsCopyToGroup, Me.ToolStripSeparator5, Me.tsFullscreen, Me.tsbProperties, Me.tsbCopy, Me.ToolStripSeparator9, Me.tsbControlPanel, Me.tsbCharMap, Me.ToolStripProgressBar1, Me.tsbHelp})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 24)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Padding = New System.Windows.Forms.Padding(10, 0, 1, 0)
+        Me.ToolStrip1.Size = New System.Drawing.Size(983, 31)
+        Me.ToolStrip1.TabIndex = 19
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'tsbPrintNew
+        '
+        Me.tsbPrintNew.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbPrintDD, Me.tsbPrintAllFontsInFolderDD, Me.tsbPrinterSetupDD})
+        Me.tsbPrintNew.Image = My.Resources.Resources.printer16
+        Me.tsbPrintNew.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbPrintNew.Name = "tsbPrintNew"
+        Me.tsbPrintNew.Size = New System.Drawing.Size(96, 28)
+        Me.tsbPrintNew.Text = "Print Fonts"
+        '
+        'tsbPrintDD
+        '
+        Me.tsbPrintDD.Image = My.Resources.Resources.printer16
+        Me.tsbPrintDD.Name = "tsbPrintDD"
+        Me.tsbPrintDD.Size = New System.Drawing.Size(180, 22)
+        Me.tsbPrintDD.Text = "Print..."
+        '
+        'tsbPrintAllFontsInFolderDD
+        '
+        Me.tsbPrintAllFontsInFolderDD.Image = My.Resources.Resources.printerfolder16
+        Me.tsbPrintAllFontsInFolderDD.Name = "tsbPrintAllFontsInFolderDD"
+        Me.tsbPrintAllFontsInFolderDD.Size = New System.Drawing.Size(180, 22)
+        Me.tsbPrintAllFontsInFolderDD.Text = "Print All Fonts..."
+        '
+        'tsbPrinterSetupDD
+        '
+        Me.tsbPrinterSetupDD.Name = "tsbPrinterSetupDD"
+        Me.tsbPrinterSetupDD.Size = New System.Drawing.Size(180, 22)
+        Me.tsbPrinterSetupDD.Text = "Printer Setup..."
+        '
+        'ToolStripSeparator11
+        '
+        Me.ToolStripSeparator11.Name = "ToolStripSeparator11"
+        Me.ToolStripSeparator11.Size = New System.Drawing.Size(6, 31)
+        '
+        'tsbInstallFonts
+        '
+        Me.tsbInstallFonts.Image = My.Resources.Resources.fontsfolder16
+        Me.tsbInstallFonts.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbInstallFonts.Name = "tsbInstallFonts"
+        Me.tsbInstallFonts.Padding = New System.Windows.Forms.Padding(6, 4, 6, 4)
+        Me.tsbInstallFonts.Size = New System.Drawing.Size(102, 28)
+        Me.tsbInstallFonts.Text = "Install Fonts"
+        Me.tsbInstallFonts.ToolTipText = "Install Fonts"
+        '
+        'tsbUninstallFonts
+        '
+        Me.tsbUninstallFonts.Image = My.Resources.Resources.trash16
+        Me.tsbUninstallFonts.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbUninstallFonts.Name = "tsbUninstallFonts"
+        Me.tsbUninstallFonts.Size = New System.Drawing.Size(105, 28)
+        Me.tsbUninstallFonts.Text = "Uninstall Fonts"
+        '
+        'ToolStripSeparator6
+        '
+        Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
+        Me.ToolStripSeparator6.Size = New System.Drawing.Size(6, 31)
+        '
+        'tsbRefresh
+        '
+        Me.tsbRefresh.Image = My.Resources.Resources.refresh16
+        Me.tsbRefresh.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbRefresh.Name = "tsbRefresh"
+        Me.tsbRefresh.Size = New System.Drawing.Size(66, 28)
+        Me.tsbRefresh.Tag = "Refresh the font list"
+        Me.tsbRefresh.Text = "Refresh"
+        Me.tsbRefresh.ToolTipText = "Refresh font list"
+        '
+        'ToolStripSeparator12
+        '
+        Me.ToolStripSeparator12.Name = "ToolStripSeparator12"
+        Me.ToolStripSeparator12.Size = New System.Drawing.Size(6, 31)
+        '
+        'tsCopy
+        '
+        Me.tsCopy.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsCopyDD, Me.tsMoveDD})
+        Me.tsCopy.Image = My.Resources.Resources.filecopy16_7
+        Me.tsCopy.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsCopy.Name = "tsCopy"
+        Me.tsCopy.Size = New System.Drawing.Size(99, 28)
+        Me.tsCopy.Text = "Copy Fonts"
+        '
+        'tsCopyDD
+        '
+        Me.tsCopyDD.Image = My.Resources.Resources.filecopy16_7
+        Me.tsCopyDD.Name = "tsCopyDD"
+        Me.tsCopyDD.Size = New System.Drawing.Size(145, 22)
+        Me.tsCopyDD.Text = "Copy Fonts..."
+        '
+        'tsMoveDD
+        '
+        Me.tsMoveDD.Image = My.Resources.Resources.filemove16_7
+        Me.tsMoveDD.Name = "tsMoveDD"
+        Me.tsMoveDD.Size = New System.Drawing.Size(145, 22)
+        Me.tsMoveDD.Text = "Move Fonts..."
+        '
+        'tsCopyToGroup
+        '
+        Me.tsCopyToGroup.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsCopyToGroupDD, Me.tsMoveToGroupDD})
+        Me.tsCopyToGroup.Image = My.Resources.Resources.fontgroupcopy16
+        Me.tsCopyToGroup.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsCopyToGroup.Name = "tsCopyToGroup"
+        Me.tsCopyToGroup.Size = New System.Drawing.Size(146, 28)
+        Me.tsCopyToGroup.Text = "Copy To Font Group"
+        '
+        'tsCopyToGroupDD
+        '
+        Me.tsCopyToGroupDD.Image = My.Resources.Resources.fontgroupcopy16
+        Me.tsCopyToGroupDD.Name = "tsCopyToGroupDD"
+        Me.tsCopyToGroupDD.Size = New System.Drawing.Size(190, 22)
+        Me.tsCopyToGroupDD.Text = "Copy To Font Group..."
+        '
+        'tsMoveToGroupDD
+        '
+        Me.tsMoveToGroupDD.Image = My.Resources.Resources.fontgroupmove16
+        Me.tsMoveToGroupDD.Name = "tsMoveToGroupDD"
+        Me.tsMoveToGroupDD.Size = New System.Drawing.Size(190, 22)
+        Me.tsMoveToGroupDD.Text = "Move to Font Group..."
+        '
+        'ToolStripSeparator5
+        '
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
+        Me.ToolStripSeparator5.Size = New System.Drawing.Size(6, 31)
+        '
+        'tsFullscreen
+        '
+        Me.tsFullscreen.Image = My.Resources.Resources.fullscreen
+        Me.tsFullscreen.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsFullscreen.Name = "tsFullscreen"
+        Me.tsFullscreen.Size = New System.Drawing.Size(84, 28)
+        Me.tsFullscreen.Text = "Full Screen"
+        Me.tsFullscreen.ToolTipText = "Toggle full screen mode"
+        '
+        'tsbProperties
+        '
+        Me.tsbProperties.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbProperties.Image = My.Resources.Resources.properties16
+        Me.tsbProperties.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbProperties.Name = "tsbProperties"
+        Me.tsbProperties.Size = New System.Drawing.Size(23, 28)
+        Me.tsbProperties.Text = "ToolStripButton3"
+        Me.tsbProperties.ToolTipText = "Font Properties"
+        '
+        'tsbCopy
+        '
+        Me.tsbCopy.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbCopy.Image = My.Resources.Resources.copy16_7
+        Me.tsbCopy.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbCopy.Name = "tsbCopy"
+        Me.tsbCopy.Size = New System.Drawing.Size(23, 28)
+        Me.tsbCopy.Text = "ToolStripButton4"
+        Me.tsbCopy.ToolTipText = "Copy"
+        '
+        'ToolStripSeparator9
+        '
+        Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
+        Me.ToolStripSeparator9.Size = New System.Drawing.Size(6, 31)
+        '
+        'tsbControlPanel
+        '
+        Me.tsbControlPanel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbControlPanel.Image = My.Resources.Resources.controlpanel16_7
+        Me.tsbControlPanel.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbControlPanel.Name = "tsbControlPanel"
+        Me.tsbControlPanel.Size = New System.Drawing.Size(23, 28)
+        Me.tsbControlPanel.Text = "Control Panel"
+        Me.tsbControlPanel.ToolTipText = "Run Windows Control Panel"
+        '
+        'tsbCharMap
+        '
+        Me.tsbCharMap.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbCharMap.Image = My.Resources.Resources.charmap16
+        Me.tsbCharMap.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbCharMap.Name = "tsbCharMap"
+        Me.tsbCharMap.Size = New System.Drawing.Size(23, 28)
+        Me.tsbCharMap.Text = "ToolStripButton2"
+        Me.tsbCharMap.ToolTipText = "Run Windows Character Map"
+        '
+        'ToolStripProgressBar1
+        '
+        Me.ToolStripProgressBar1.Name = "ToolStripProgressBar1"
+        Me.ToolStripProgressBar1.Size = New System.Drawing.Size(6, 31)
+        '
+        'tsbHelp
+        '
+        Me.tsbHelp.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbHelp.Image = My.Resources.Resources.alertquestion16_7
+        Me.tsbHelp.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbHelp.Name = "tsbHelp"
+        Me.tsbHelp.Size = New System.Drawing.Size(23, 28)
+        '
+        'TrayIcon
+        '
+        Me.TrayIcon.BalloonTipIcon = System.Windows.Forms.ToolTipIcon.Info
+        Me.TrayIcon.BalloonTipText = "test"
+        Me.TrayIcon.BalloonTipTitle = "test"
+        Me.TrayIcon.ContextMenuStrip = Me.TrayMenu
+        Me.TrayIcon.Icon = CType(resources.GetObject("TrayIcon.Icon"), System.Drawing.Icon)
+        '
+        'TrayMenu
+        '
+        Me.TrayMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuTrayOpen, Me.ToolStripSeparator18, Me.mnuTrayExit})
+        Me.TrayMenu.Name = "TrayMenu"
+        Me.TrayMenu.Size = New System.Drawing.Size(104, 54)
+        '
+        'mnuTrayOpen
+        '
+        Me.mnuTrayOpen.Image = My.Resources.Resources.app16
+        Me.mnuTrayOpen.Name = "mnuTrayOpen"
+        Me.mnuTrayOpen.Size = New System.Drawing.Size(103, 22)
+        Me.mnuTrayOpen.Text = "Open"
+        '
+        'ToolStripSeparator18
+        '
+        Me.ToolStripSeparator18.Name = "ToolStripSeparator18"
+        Me.ToolStripSeparator18.Size = New System.Drawing.Size(100, 6)
+        '
+        'mnuTrayExit
+        '
+        Me.mnuTrayExit.Name = "mnuTrayExit"
+        Me.mnuTrayExit.Size = New System.Drawing.Size(103, 22)
+        Me.mnuTrayExit.Text = "E&xit"
+        '
+        'ctlTabSingleChar
+        '
+        Me.ctlTabSingleChar.AutoSize = True
+        Me.ctlTabSingleChar.BackColor = System.Drawing.Color.Transparent
+        Me.ctlTabSingleChar.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlTabSingleChar.Location = New System.Drawing.Point(2, 2)
+        Me.ctlTabSingleChar.Margin = New System.Windows.Forms.Padding(0)
+        Me.ctlTabSingleChar.Name = "ctlTabSingleChar"
+        Me.ctlTabSingleChar.pCharacterMapID = lorsarex.eCharacterMap.unicode
+        Me.ctlTabSingleChar.pCharacterSet = 0
+        Me.ctlTabSingleChar.pCharacterSetIndex = CType(0, Object)
+        Me.ctlTabSingleChar.pCharacterValueSize = 0
+        Me.ctlTabSingleChar.pCharVal = 65
+        Me.ctlTabSingleChar.pFontFamily = Nothing
+        Me.ctlTabSingleChar.pPointSize = 120
+        Me.ctlTabSingleChar.pUnicodeSubrange = 0
+        Me.ctlTabSingleChar.Size = New System.Drawing.Size(716, 399)
+        Me.ctlTabSingleChar.TabIndex = 2
+        '
+        'ctlTabMultiChar
+        '
+        Me.ctlTabMultiChar.BackColor = System.Drawing.Color.Transparent
+        Me.ctlTabMultiChar.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlTabMultiChar.Location = New System.Drawing.Point(2, 2)
+        Me.ctlTabMultiChar.Name = "ctlTabMultiChar"
+        Me.ctlTabMultiChar.pCharacterMapID = lorsarex.eCharacterMap.western_1252
+        Me.ctlTabMultiChar.pCharacterSetIndex = CType(0, Object)
+        Me.ctlTabMultiChar.pCharacterValueSize = 0
+        Me.ctlTabMultiChar.pCharVal = 65
+        Me.ctlTabMultiChar.pFontFamily = Nothing
+        Me.ctlTabMultiChar.pGridSize = 4
+        Me.ctlTabMultiChar.pPointSize = 120
+        Me.ctlTabMultiChar.pSelectedCharPosition = 1
+        Me.ctlTabMultiChar.Size = New System.Drawing.Size(716, 399)
+        Me.ctlTabMultiChar.TabIndex = 0
+        '
+        'ctlTabText
+        '
+        Me.ctlTabText.BackColor = System.Drawing.Color.Transparent
+        Me.ctlTabText.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlTabText.Location = New System.Drawing.Point(2, 2)
+        Me.ctlTabText.Name = "ctlTabText"
+        Me.ctlTabText.pBackColor = System.Drawing.SystemColors.Window
+        Me.ctlTabText.pFontFamily = Nothing
+        Me.ctlTabText.pForeColor = System.Drawing.SystemColors.WindowText
+        Me.ctlTabText.pLetterCase = lorsarex.eLetterCase.Mixed
+        Me.ctlTabText.pPointSize = 120
+        Me.ctlTabText.pSampleText = resources.GetString("ctlTabText.pSampleText")
+        Me.ctlTabText.Size = New System.Drawing.Size(716, 399)
+        Me.ctlTabText.TabIndex = 0
+        '
+        'ctlTabKeyboard
+        '
+        Me.ctlTabKeyboard.BackColor = System.Drawing.Color.Transparent
+        Me.ctlTabKeyboard.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlTabKeyboard.Location = New System.Drawing.Point(2, 2)
+        Me.ctlTabKeyboard.Name = "ctlTabKeyboard"
+        Me.ctlTabKeyboard.pFontFamily = Nothing
+        Me.ctlTabKeyboard.Size = New System.Drawing.Size(716, 399)
+        Me.ctlTabKeyboard.TabIndex = 0
+        '
+        'ctlTabFontInfo
+        '
+        Me.ctlTabFontInfo.BackColor = System.Drawing.Color.Transparent
+        Me.ctlTabFontInfo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlTabFontInfo.Location = New System.Drawing.Point(2, 2)
+        Me.ctlTabFontInfo.Name = "ctlTabFontInfo"
+        Me.ctlTabFontInfo.pFontFamily = Nothing
+        Me.ctlTabFontInfo.pPointSize = 120
+        Me.ctlTabFontInfo.pSampleText = resources.GetString("ctlTabFontInfo.pSampleText")
+        Me.ctlTabFontInfo.Size = New System.Drawing.Size(716, 399)
+        Me.ctlTabFontInfo.TabIndex = 0
+        '
+        'ctlTabCompareFonts
+        '
+        Me.ctlTabCompareFonts.BackColor = System.Drawing.Color.Transparent
+        Me.ctlTabCompareFonts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlTabCompareFonts.Location = New System.Drawing.Point(2, 2)
+        Me.ctlTabCompareFonts.Margin = New System.Windows.Forms.Padding(0)
+        Me.ctlTabCompareFonts.Name = "ctlTabCompareFonts"
+        Me.ctlTabCompareFonts.pCompareMode = lorsarex.ctlTabCompareFonts.CompareMode.CompareAll
+        Me.ctlTabCompareFonts.pEnumFontFolder = Nothing
+        Me.ctlTabCompareFonts.pFontFamily = Nothing
+        Me.ctlTabCompareFonts.pFontFamilyCollection = Nothing
+        Me.ctlTabCompareFonts.pFontListSelection = lorsarex.eFontListSelection.InstalledFonts
+        Me.ctlTabCompareFonts.pFontListView = Nothing
+        Me.ctlTabCompareFonts.pIsDirty = True
+        Me.ctlTabCompareFonts.pNoFontsMessage = "There are no fonts in this folder."
+        Me.ctlTabCompareFonts.pPointSize = 24
+        Me.ctlTabCompareFonts.pSampleText = "@fontname"
+        Me.ctlTabCompareFonts.pTitleBarText = "No fonts in folder"
+        Me.ctlTabCompareFonts.Size = New System.Drawing.Size(716, 399)
+        Me.ctlTabCompareFonts.TabIndex = 0
+        '
+        'ctlTabCompareSelected
+        '
+        Me.ctlTabCompareSelected.BackColor = System.Drawing.Color.Transparent
+        Me.ctlTabCompareSelected.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlTabCompareSelected.Location = New System.Drawing.Point(2, 2)
+        Me.ctlTabCompareSelected.Margin = New System.Windows.Forms.Padding(0)
+        Me.ctlTabCompareSelected.Name = "ctlTabCompareSelected"
+        Me.ctlTabCompareSelected.pCompareMode = lorsarex.ctlTabCompareFonts.CompareMode.CompareSelected
+        Me.ctlTabCompareSelected.pEnumFontFolder = Nothing
+        Me.ctlTabCompareSelected.pFontFamily = Nothing
+        Me.ctlTabCompareSelected.pFontFamilyCollection = Nothing
+        Me.ctlTabCompareSelected.pFontListSelection = lorsarex.eFontListSelection.InstalledFonts
+        Me.ctlTabCompareSelected.pFontListView = Nothing
+        Me.ctlTabCompareSelected.pIsDirty = True
+        Me.ctlTabCompareSelected.pNoFontsMessage = "There are no selected fonts."
+        Me.ctlTabCompareSelected.pPointSize = 24
+        Me.ctlTabCompareSelected.pSampleText = "@fontname"
+        Me.ctlTabCompareSelected.pTitleBarText = "No fonts selected"
+        Me.ctlTabCompareSelected.Size = New System.Drawing.Size(716, 399)
+        Me.ctlTabCompareSelected.TabIndex = 0
+        '
+        'ctlMessagePanel
+        '
+        Me.ctlMessagePanel.AutoSize = True
+        Me.ctlMessagePanel.BackColor = System.Drawing.Color.Transparent
+        Me.ctlMessagePanel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ctlMessagePanel.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.ctlMessagePanel.Font = New System.Drawing.Font("Segoe UI", 9.0!)
+        Me.ctlMessagePanel.Location = New System.Drawing.Point(3, 436)
+        Me.ctlMessagePanel.Name = "ctlMessagePanel"
+        Me.ctlMessagePanel.Padding = New System.Windows.Forms.Padding(5)
+        Me.ctlMessagePanel.Size = New System.Drawing.Size(728, 64)
+        Me.ctlMessagePanel.TabIndex = 0
+        '
+        'ctlInstalledFonts
+        '
+        Me.ctlInstalledFonts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlInstalledFonts.EnumFonts = Nothing
+        Me.ctlInstalledFonts.FontPropertiesVisible = True
+        Me.ctlInstalledFonts.IsMassSelecting = False
+        Me.ctlInstalledFonts.Location = New System.Drawing.Point(2, 2)
+        Me.ctlInstalledFonts.Name = "ctlInstalledFonts"
+        Me.ctlInstalledFonts.Padding = New System.Windows.Forms.Padding(0, 18, 0, 0)
+        Me.ctlInstalledFonts.pLogger = Nothing
+        Me.ctlInstalledFonts.pSelectionMode = lorsarex.eLvSelectionMode.Classic
+        Me.ctlInstalledFonts.ReadMode = lorsarex.FontReadMode.Initial
+        Me.ctlInstalledFonts.Size = New System.Drawing.Size(218, 462)
+        Me.ctlInstalledFonts.SplashScreen = Nothing
+        Me.ctlInstalledFonts.TabIndex = 0
+        '
+        'ctlFontFiles
+        '
+        Me.ctlFontFiles.AutoScroll = True
+        Me.ctlFontFiles.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlFontFiles.EnumFontFolder = Nothing
+        Me.ctlFontFiles.Location = New System.Drawing.Point(2, 2)
+        Me.ctlFontFiles.Name = "ctlFontFiles"
+        Me.ctlFontFiles.oLogger = Nothing
+        Me.ctlFontFiles.Padding = New System.Windows.Forms.Padding(0, 18, 0, 0)
+        Me.ctlFontFiles.pFontListSelection = lorsarex.eFontListSelection.UninstalledFonts
+        Me.ctlFontFiles.pFontPropertiesVisible = True
+        Me.ctlFontFiles.pIncludeSubfoldersChecked = False
+        Me.ctlFontFiles.pIsMassSelecting = False
+        Me.ctlFontFiles.pSelectionMode = lorsarex.eLvSelectionMode.Classic
+        Me.ctlFontFiles.Size = New System.Drawing.Size(218, 462)
+        Me.ctlFontFiles.TabIndex = 0
+        '
+        'ctlFontGroups
+        '
+        Me.ctlFontGroups.AutoScroll = True
+        Me.ctlFontGroups.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlFontGroups.EnumFontFolder = Nothing
+        Me.ctlFontGroups.Location = New System.Drawing.Point(2, 2)
+        Me.ctlFontGroups.Name = "ctlFontGroups"
+        Me.ctlFontGroups.oLogger = Nothing
+        Me.ctlFontGroups.Padding = New System.Windows.Forms.Padding(0, 18, 0, 0)
+        Me.ctlFontGroups.pFontListSelection = lorsarex.eFontListSelection.FontGroups
+        Me.ctlFontGroups.pFontPropertiesVisible = True
+        Me.ctlFontGroups.pIncludeSubfoldersChecked = False
+        Me.ctlFontGroups.pIsMassSelecting = False
+        Me.ctlFontGroups.pSelectionMode = lorsarex.eLvSelectionMode.Classic
+        Me.ctlFontGroups.Size = New System.Drawing.Size(218, 462)
+        Me.ctlFontGroups.TabIndex = 0
+        '
+        'ctlFontSearch
+        '
+        Me.ctlFontSearch.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlFontSearch.EnumFontFolder = Nothing
+        Me.ctlFontSearch.FontPropertiesVisible = True
+        Me.ctlFontSearch.Location = New System.Drawing.Point(2, 2)
+        Me.ctlFontSearch.Name = "ctlFontSearch"
+        Me.ctlFontSearch.Padding = New System.Windows.Forms.Padding(0, 18, 0, 0)
+        Me.ctlFontSearch.pIsMassSelecting = False
+        Me.ctlFontSearch.pIsRunTime = False
+        Me.ctlFontSearch.pLogger = Nothing
+        Me.ctlFontSearch.pSelectionMode = lorsarex.eLvSelectionMode.Classic
+        Me.ctlFontSearch.Size = New System.Drawing.Size(218, 462)
+        Me.ctlFontSearch.TabIndex = 0
+        '
+        'frmMain
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.ClientSize = New System.Drawing.Size(983, 586)
+        Me.Controls.Add(Me.pnlCenter)
+        Me.Controls.Add(Me.splitterLeft)
+        Me.Controls.Add(Me.pnlLeft)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.StatusStrip)
+        Me.Controls.Add(Me.mnuStrip)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.MainMenuStrip = Me.mnuStrip
+        Me.Name = "frmMain"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Printer's Apprentice"
+        Me.pnlLeft.ResumeLayout(False)
+        Me.tabFonts.ResumeLayout(False)
+        Me.tabInstalled.ResumeLayout(False)
+        Me.tabFontFiles.ResumeLayout(False)
+        Me.tabFontGroups.ResumeLayout(False)
+        Me.tabSearch.ResumeLayout(False)
+        Me.pnlCenter.ResumeLayout(False)
+        Me.pnlCenter.PerformLayout()
+        Me.tabMain.ResumeLayout(False)
+        Me.tabSingleChar.ResumeLayout(False)
+        Me.tabSingleChar.PerformLayout()
+        Me.tabMultiChar.ResumeLayout(False)
+        Me.tabText.ResumeLayout(False)
+        Me.tabKeyboard.ResumeLayout(False)
+        Me.tabInfo.ResumeLayout(False)
+        Me.tabCompare.ResumeLayout(False)
+        Me.tabCompareSelected.ResumeLayout(False)
+        Me.mnuStrip.ResumeLayout(False)
+        Me.mnuStrip.PerformLayout()
+        Me.StatusStrip.ResumeLayout(False)
+        Me.StatusStrip.PerformLayout()
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.TrayMenu.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class
+End Namespace
