@@ -59,6 +59,7 @@ Public Enum eFontOutlineType As Integer
     Undefined = 0
     TrueType = 1
     Postscript = 2
+    TrueTypeCollection = 3
 
 End Enum
 

@@ -81,15 +81,16 @@ Public Class cFontIndexRow
       End Set
    End Property
    ''' <summary>
-   ''' FullPath, Path and FileName are lowercased when stored, so they compare without regard to
-   ''' case. Assigning Nothing to any of them throws NullReferenceException.
+   ''' FileName is lowercased when stored; FullPath and Path keep their case, which a case-sensitive
+   ''' file system needs, and the index compares them without regard to case. Assigning Nothing to
+   ''' any of them throws NullReferenceException.
    ''' </summary>
    Public Property FullPath() As String
       Get
          Return Me._fullpath
       End Get
       Set(ByVal value As String)
-         Me._fullpath = value.ToLower
+         Me._fullpath = value
       End Set
    End Property
    Public Property Path() As String
@@ -97,7 +98,7 @@ Public Class cFontIndexRow
          Return _path
       End Get
       Set(value As String)
-         _path = value.ToLower
+         _path = value
       End Set
    End Property
    Public Property FileName() As String

@@ -91,12 +91,10 @@ Public Class cFontIndexWatcher
          AddHandler pFSW.Renamed, AddressOf OnRenamed
 
 
-         ' LastAccess is included, so a change to a file's access time also raises Changed and
-         ' leads to a re-index.
+         ' LastAccess is left out: every read of a font, the indexer's own included, is an access.
          pFSW.NotifyFilter = System.IO.NotifyFilters.FileName Or _
             System.IO.NotifyFilters.DirectoryName Or _
-            System.IO.NotifyFilters.LastWrite Or _
-            System.IO.NotifyFilters.LastAccess
+            System.IO.NotifyFilters.LastWrite
          ' Enabled last, so no event can arrive before the filter, path and handlers are in place.
          pFSW.EnableRaisingEvents = True
          lvAns = True

@@ -565,6 +565,9 @@ ErrorHandler:
 
         dFileStamp = File.GetLastWriteTime(pFile)
 
+        ' The watcher's events may come on several threads at once, beside a running index: one
+        ' lookup and store at a time keeps each file to one row.
+        SyncLock _Index
         oRow = _Index.mFind(pFile, False, bOK)
 
         If bOK = True Then
@@ -636,6 +639,7 @@ ErrorHandler:
             End Select
 
         End If
+        End SyncLock
 
         ' Return the record in case we want to change something for an update
         Return oRow
@@ -889,7 +893,7 @@ ErrorHandler:
 
     End Sub
 
-    Private Sub aDir_DirectoryChange(pDirectoryName As String) Handles _aDir.eDirectoryChange
+    Private Sub aDir_DirectoryChange(pDirectoryName As String) Handles _aDir.DirectoryChange
 
         _Counter += 1
         _ProgressPercent = CInt(_Counter / _Count * 100)
@@ -912,7 +916,7 @@ ErrorHandler:
         AddToTextLog("_Adir.eError() - " & _DetailStatus)
     End Sub
 
-    Private Sub aDir_FileChange(pFileName As String, pFileCount As Integer) Handles _aDir.eFileChange
+    Private Sub aDir_FileChange(pFileName As String, pFileCount As Integer) Handles _aDir.FileChange
     End Sub
 
     Private Function GetMD5(filePath As String)

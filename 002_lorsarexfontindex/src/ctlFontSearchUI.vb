@@ -93,7 +93,7 @@ Public Class ctlFontSearchUI
         InitializeComponent()
         eOperatingSystem = GetOsConstant()
         Select Case eOperatingSystem
-            Case eOsPlatform.WindowsXP, eOsPlatform.WindowsVista, eOsPlatform.Windows7, eOsPlatform.Windows8
+            Case eOsPlatform.XP, eOsPlatform.Vista, eOsPlatform.Windows7, eOsPlatform.Windows8
                 lnkAdd.Image = My.Resources.add16_7
                 lnkRemove.Image = My.Resources.delete16_7
             Case eOsPlatform.Windows10
@@ -328,7 +328,7 @@ Public Class ctlFontSearchUI
         Dim sLastAnchor As String = ""
         Dim oCriteria As ctlFontSearchCriteria = Nothing
         Dim oControl As Object = Nothing
-        Dim eAndOr As cFontIndex.eAndOr = cFontIndex.eAndOr.aifAnd
+        Dim eAndOr As cFontIndex.eAndOr = cFontIndex.eAndOr.And
         Dim oForm As Form = Nothing
 
         ' Load adds "all" then "any", so the cast relies on cFontIndex.eAndOr declaring its AND

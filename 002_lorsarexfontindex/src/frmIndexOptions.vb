@@ -47,7 +47,7 @@ Public Class frmIndexOptions
 
         ' Any platform not listed, including unknown ones, gets the Windows 10 icon set.
         Select Case _OsPlatform
-            Case Is = eOsPlatform.WindowsVista, eOsPlatform.Windows7, eOsPlatform.Windows8, eOsPlatform.Windows81
+            Case Is = eOsPlatform.Vista, eOsPlatform.Windows7, eOsPlatform.Windows8
                 Me.imgFolder.Image = My.Resources.folder32_7
                 Me.imgIndexIcon.Image = My.Resources.icon32_7
                 Me._Images.Images.Add(My.Resources.fontsfolder16_7)

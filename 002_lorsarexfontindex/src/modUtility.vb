@@ -117,6 +117,8 @@ Module modUtility
         Dim lWinDir As String = ""
 
         lsysdir = Environment.GetFolderPath(Environment.SpecialFolder.System)
+        ' Off Windows there is no system folder, and so no Windows folder.
+        If lsysdir.Length = 0 Then Return ""
         ' The result is the lower-cased parent of the system folder, such as "c:\windows".
         lWinDir = Directory.GetParent(lsysdir).FullName.ToLower
 

@@ -6,7 +6,7 @@ Imports System.Drawing.Design
 Imports System.Windows.Forms.Design
 Imports System.Windows.Forms
 
-Namespace WelteRia
+Namespace lorsarex
 ''' <summary>
 ''' Designer converter for ColorWithAlphaCollection: the property grid shows it as an expandable
 ''' node and uses the item count as its text.

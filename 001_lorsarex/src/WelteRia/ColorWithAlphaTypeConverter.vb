@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 Imports System.Windows.Forms.Design
 Imports System.Drawing.Drawing2D
 
-Namespace WelteRia
+Namespace lorsarex
 ''' <summary>
 ''' Shows a colour-with-alpha value as an expandable node in a property grid.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 
-Namespace WelteRia
+Namespace lorsarex
 ''' <summary>
 ''' Builds rounded-rectangle paths. Every overload converts its arguments and calls the RectangleF
 ''' version.
@@ -18,7 +18,7 @@ Public Class DrawingHelper
     ''' <param name="roundedcorners">The corners that should be rounded</param>
     ''' <returns>A graphics path. The definition as follows: the returned
     ''' path starts from the top left corner and continues clockwise</returns>
-    Public Shared Function RoundedRect(ByVal rect As RectangleF,
+    Public Overloads Shared Function RoundedRect(ByVal rect As RectangleF,
     Optional ByVal cornerradius As Integer = 5,
     Optional ByVal roundedcorners As Corner = Corner.All) As GraphicsPath
         Dim path As GraphicsPath = New GraphicsPath

@@ -3,7 +3,7 @@ Imports ueFileIO
 Imports System.IO
 Imports System.Runtime.InteropServices
 
-Namespace WelteRia
+Namespace lorsarex
 ''' <summary>
 ''' Reads Adobe Type Manager locations from the registry once at construction and reports ATM and
 ''' Type 1 font details from them.

@@ -1,4 +1,4 @@
-Namespace WelteRia
+Namespace lorsarex
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ctlOptionsTabBase
     Inherits System.Windows.Forms.UserControl
@@ -20,9 +20,9 @@ Partial Class ctlOptionsTabBase
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.AlphaGradientPanel1 = New WelteRia.AlphaGradientPanel()
-        Me.ColorWithAlpha1 = New WelteRia.ColorWithAlpha()
-        Me.ColorWithAlpha2 = New WelteRia.ColorWithAlpha()
+        Me.AlphaGradientPanel1 = New lorsarex.AlphaGradientPanel()
+        Me.ColorWithAlpha1 = New lorsarex.ColorWithAlpha()
+        Me.ColorWithAlpha2 = New lorsarex.ColorWithAlpha()
         Me.lblText = New System.Windows.Forms.Label()
         Me.AlphaGradientPanel1.SuspendLayout()
         Me.SuspendLayout()
@@ -37,7 +37,7 @@ Partial Class ctlOptionsTabBase
         Me.AlphaGradientPanel1.ContentPadding = New System.Windows.Forms.Padding(0)
         Me.AlphaGradientPanel1.Controls.Add(Me.lblText)
         Me.AlphaGradientPanel1.CornerRadius = 4
-        Me.AlphaGradientPanel1.Corners = WelteRia.Corner.All
+        Me.AlphaGradientPanel1.Corners = lorsarex.Corner.All
         Me.AlphaGradientPanel1.Dock = System.Windows.Forms.DockStyle.Top
         Me.AlphaGradientPanel1.Gradient = True
         Me.AlphaGradientPanel1.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
@@ -48,7 +48,7 @@ Partial Class ctlOptionsTabBase
         Me.AlphaGradientPanel1.Image = Nothing
         Me.AlphaGradientPanel1.ImageAlpha = 75
         Me.AlphaGradientPanel1.ImagePadding = New System.Windows.Forms.Padding(5)
-        Me.AlphaGradientPanel1.ImagePosition = WelteRia.ImagePosition.BottomRight
+        Me.AlphaGradientPanel1.ImagePosition = lorsarex.ImagePosition.BottomRight
         Me.AlphaGradientPanel1.ImageSize = New System.Drawing.Size(48, 48)
         Me.AlphaGradientPanel1.Location = New System.Drawing.Point(3, 3)
         Me.AlphaGradientPanel1.Name = "AlphaGradientPanel1"
@@ -94,9 +94,9 @@ Partial Class ctlOptionsTabBase
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents ColorWithAlpha1 As WelteRia.ColorWithAlpha
-    Friend WithEvents ColorWithAlpha2 As WelteRia.ColorWithAlpha
-    Public WithEvents AlphaGradientPanel1 As WelteRia.AlphaGradientPanel
+    Friend WithEvents ColorWithAlpha1 As lorsarex.ColorWithAlpha
+    Friend WithEvents ColorWithAlpha2 As lorsarex.ColorWithAlpha
+    Public WithEvents AlphaGradientPanel1 As lorsarex.AlphaGradientPanel
     Public WithEvents lblText As System.Windows.Forms.Label
 
 End Class

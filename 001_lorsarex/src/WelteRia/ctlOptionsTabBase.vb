@@ -1,4 +1,4 @@
-Namespace WelteRia
+Namespace lorsarex
 ''' <summary>
 ''' Options tab frame; the caption panel and label are public.
 ''' </summary>

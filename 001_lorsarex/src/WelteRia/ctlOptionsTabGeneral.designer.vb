@@ -1,6 +1,6 @@
-Namespace WelteRia
+Namespace lorsarex
 Partial Class ctlOptionsTabGeneral
-    Inherits WelteRia.ctlOptionsTabBase
+    Inherits lorsarex.ctlOptionsTabBase
 
     Public Sub New()
         MyBase.New()

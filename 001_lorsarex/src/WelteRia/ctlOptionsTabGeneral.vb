@@ -1,6 +1,6 @@
 Option Strict On
 Option Explicit On
-Namespace WelteRia
+Namespace lorsarex
 Public Class ctlOptionsTabGeneral
     Private Sub ctlOptionsTabGeneral_Load(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) _

@@ -1,4 +1,4 @@
-Namespace WelteRia
+Namespace lorsarex
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmAbout
     Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-Namespace WelteRia
+Namespace lorsarex
 Public Class frmAbout
 
 

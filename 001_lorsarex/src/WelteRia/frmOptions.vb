@@ -16,16 +16,6 @@ Public Class frmOptions
 #Region " Enumerationen "
 
     ''' <summary>
-    ''' General shows all pages; the other two modes hide the files and interface pages and open on
-    ''' their own page.
-    ''' </summary>
-    Public Enum eOptionsMode
-        General
-        FontCatalog
-        FontSampleSheet
-    End Enum
-
-    ''' <summary>
     ''' Values follow the order of tabOptions.Controls.Add in InitializeComponent; the help lookup
     ''' compares them with SelectedIndex.
     ''' </summary>

@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Runtime.InteropServices
 Imports System.Text
 
-Namespace WelteRia
+Namespace lorsarex
 Module modSystem
 
     Public Function GetSystemFolder() As String

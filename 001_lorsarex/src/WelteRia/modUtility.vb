@@ -6,9 +6,9 @@ Imports System.Math
 Imports System.Reflection
 Imports System.Text
 Imports Microsoft.Win32
-Imports PSTaskDialog
+Imports lorsarex.TaskDialog
 
-Namespace WelteRia
+Namespace lorsarex
 Module modUtility
 
     ''' <summary>
@@ -155,7 +155,7 @@ Module modUtility
     ''' Always returns a Font; when no route yields the requested face, Arial at the same size and
     ''' style is used so callers never get Nothing.
     ''' </summary>
-    Public Function GetGdiPlusFont(ByRef pFont As WelteRia.cFontFamily, ByVal pPointSize As Integer) As Font
+    Public Function GetGdiPlusFont(ByRef pFont As lorsarex.cFontFamily, ByVal pPointSize As Integer) As Font
         Dim sFaceName As String
         Dim sFontName As String
         Dim oFont As Font = Nothing
@@ -258,7 +258,7 @@ Module modUtility
     ''' Returns the first family whose Name exactly matches sFaceName, case-sensitive, or -1 when
     ''' none does; the whole collection is scanned on each call.
     ''' </summary>
-    Public Function FindPfcIndex(ByVal pFont As WelteRia.cFontFamily) As Integer
+    Public Function FindPfcIndex(ByVal pFont As lorsarex.cFontFamily) As Integer
         Dim i As Integer
         Dim ff As FontFamily = Nothing
         Dim nPfcIndex As Integer
@@ -415,7 +415,7 @@ Module modUtility
     ''' Placeholders are replaced in order; pCharacter is inserted as-is, so a backslash or brace in
     ''' it becomes RTF syntax. \fs48 is 24 points, since RTF sizes are half-points.
     ''' </summary>
-    Public Function MakeRtfFragment(ByVal pFontName As String, pCharacter As String, ByVal pFF As WelteRia.cFontFamily) As String
+    Public Function MakeRtfFragment(ByVal pFontName As String, pCharacter As String, ByVal pFF As lorsarex.cFontFamily) As String
         Dim sRet As String = ""
         Dim sTemplate As String = ""
 
@@ -504,8 +504,8 @@ Module modUtility
         sTitle = "Check for updates"
         Dim bAnswer As Boolean
         sMsg = "Do you want to check for Printer's Apprentice software updates?"
-        PSTaskDialog.cTaskDialog.UseToolWindowOnXP = False
-        bAnswer = PSTaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg,
+        TaskDialog.cTaskDialog.UseToolWindowOnXP = False
+        bAnswer = TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg,
                                               "", "", "",
                                               eTaskDialogButtons.YesNo, eSysIcons.Question, eSysIcons.Information) = DialogResult.No
         ' bAnswer is True when the user chose No.
@@ -523,7 +523,7 @@ Module modUtility
             pParentForm.Cursor = Cursors.Default
             sTitle = "Could not connect!"
             sMsg = "Printer's Apprentice could not connect to the Internet to check for a new version. Please check your networking and firewall settings."
-            PSTaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg,
+            TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg,
                                                 "", "", "",
                                                 eTaskDialogButtons.OK, eSysIcons.Error, eSysIcons.Information)
             Exit Sub
@@ -553,7 +553,7 @@ Module modUtility
             sTitle = "You have the latest version."
             sMsg = "The latest version is {0} and you are using version {1}."
             sMsg = String.Format(sMsg, oNewVer.VersionString, oGlobal.appVersionString)
-            PSTaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg,
+            TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg,
                                                 "", "", "",
                                                 eTaskDialogButtons.OK, eSysIcons.Information, eSysIcons.Information)
         End If

@@ -26,7 +26,7 @@ Public Class SettingDefaults
     c.Add({SettingKey.ShowFullPath.ToString, "False"})
     ' This is an implicit enum conversion as well, so the member's numeric value is stored rather
     ' than its name.
-    c.Add({SettingKey.SelectionMode.ToString, eFontWindowType.font})
+    c.Add({SettingKey.SelectionMode.ToString, eLvSelectionMode.Classic})
     c.Add({SettingKey.installedPropertySheetVisible.ToString, "False"})
     c.Add({SettingKey.installedSplitterPos.ToString, "0"}) '0 for right edge and <0 for left edge
     c.Add({SettingKey.fontfilesPropertySheetVisible.ToString, "False"})
@@ -118,13 +118,13 @@ Public Class SettingDefaults
     c.Add({SettingKey.InventoryRightFooter.ToString, "@date"})
 
     ' The numeric value of the enum member is stored here, not its name, for the same reason.
-    c.Add({SettingKey.FontInstallTargetFolder.ToString, eInstallInto.userfolder})
+    c.Add({SettingKey.FontInstallTargetFolder.ToString, FontInstallTargetOption.nSystemFolder})
     c.Add({SettingKey.FontInstallTargetFolderPath.ToString, ""})
     c.Add({SettingKey.FontInstallCreateLog.ToString, "1"})
     c.Add({SettingKey.FontInstallShowLog.ToString, "0"})
     ' The enum member is stored as its numeric value, matching the numbered choices in the
     ' comment.
-    c.Add({SettingKey.FontUninstallTargetFolder.ToString, eInstallInto.userfolder}) '0 = user font folder, 1 = folder to copy fonts into, 2 = folder to move fonts into
+    c.Add({SettingKey.FontUninstallTargetFolder.ToString, FontUninstallTargetOption.nDeleteFonts}) '0 = user font folder, 1 = folder to copy fonts into, 2 = folder to move fonts into
     c.Add({SettingKey.FontUinstallTargetCopyPath.ToString, ""})
     c.Add({SettingKey.FontUinstallTargetMovePath.ToString, ""})
     c.Add({SettingKey.FontUninstallCreateLog.ToString, "1"})

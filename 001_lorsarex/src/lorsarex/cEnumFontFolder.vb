@@ -277,7 +277,7 @@ Public Class cEnumFontFolder
                     oFont.pFullName = pFamilyRow.FullFamilyName
                     oFont.sFaceName = pFamilyRow.FaceName
                     oFont.nFontType = eFontType.Type1
-                    oFont.nOutlineType = eFontOutlineType.Postscript
+                    oFont.nOutlineType = fontindex.eFontOutlineType.Postscript
                     oFont.nIcon = eFontDocumentIcon.TVB_TYPE1
                     oFont.sMetricFile = pFontFamily
                     oFont.lMetricFileSize = pFamilyRow.FileSize
@@ -431,7 +431,7 @@ Public Class cEnumFontFolder
                 _Dir.Extensions.Add("*.pfm")
                 AddHandler _Dir.DirectoryChange, AddressOf _Dir_DirectoryChange
                 _Dir.Path = _RootFolder
-                _Dir.pCancelRead = False
+                _Dir.CancelRead = False
                 _Dir.IncludeSubdirectories = _ReadSubFolders
                 _Dir.ReadFilesFromPath()
                 _FileList = _Dir.Files
@@ -554,7 +554,7 @@ Public Class cEnumFontFolder
                         oFont.sMetricFile = sFile
                         oFont.pFontFile = sPfbCandidate
                         oFont.nFontType = eFontType.Type1
-                        oFont.nOutlineType = eFontOutlineType.Postscript
+                        oFont.nOutlineType = fontindex.eFontOutlineType.Postscript
                         oFont.mSetIcon()
                         oFont.lMetricFileSize = pFamilyRow.FileSize
                         oFont.sMetricFileSize = pFamilyRow.FileSizeString
@@ -758,7 +758,7 @@ Public Class cEnumFontFolder
         If _CancelRead Then
             ' This passes the cancel request to the directory scanner, which checks it on each
             ' directory change.
-            _Dir.pCancelRead = True
+            _Dir.CancelRead = True
         End If
 
     End Sub

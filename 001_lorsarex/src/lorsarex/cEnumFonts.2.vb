@@ -535,7 +535,7 @@ Public Class cEnumFonts
         Dim sStyle As String = ""
         Dim bIsItalic, bIsBold As Boolean
         Dim nWeight As Integer
-        Dim nOutlineType As eFontOutlineType
+        Dim nOutlineType As fontindex.eFontOutlineType
 
         Dim eFormat As FontFileFormat
 
@@ -805,18 +805,18 @@ Public Class cEnumFonts
                                 pFamily.nIcon = eFontDocumentIcon.TVB_TRUETYPE
                                 Select Case nOutlineType
 
-                                    Case eFontOutlineType.TrueType
+                                    Case fontindex.eFontOutlineType.TrueType
                                         pFamily.nIcon = eFontDocumentIcon.TVB_TRUETYPE
-                                    Case eFontOutlineType.Postscript
+                                    Case fontindex.eFontOutlineType.Postscript
                                         pFamily.nIcon = eFontDocumentIcon.TVB_OPENTYPETT
                                 End Select
 
                             Case FontFileFormat.fmtOpenType
                                 pFamily.nFontType = eFontType.OpenType
                                 Select Case nOutlineType
-                                    Case eFontOutlineType.TrueType
+                                    Case fontindex.eFontOutlineType.TrueType
                                         pFamily.nIcon = eFontDocumentIcon.TVB_OPENTYPETT
-                                    Case eFontOutlineType.Postscript
+                                    Case fontindex.eFontOutlineType.Postscript
                                         pFamily.nIcon = eFontDocumentIcon.TVB_OPENTYPEO
                                 End Select
 
@@ -853,7 +853,7 @@ Public Class cEnumFonts
                         pFamily.nFontType = eFontType.Type1
                         pFamily.lEnumType = eFontType.PrinterDevice 'ONLY USE THIS IF WE SEE A Printer installed font
                         pFamily.nIcon = eFontDocumentIcon.TVB_TYPE1
-                        pFamily.nOutlineType = eFontOutlineType.Postscript
+                        pFamily.nOutlineType = fontindex.eFontOutlineType.Postscript
                         pFamily.pIsSystem = False
                         sFontFile = pFamily.sMetricFile
                         pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bIsTypekit)

@@ -157,7 +157,7 @@ Public Class cFontCache
         End If
         Return ret
     End Function
-    Public Sub AddRow(ByVal pPath As String, ByVal pSize As Long, ByVal pFullFamilyName As String, ByVal pFontFamily As String, ByVal pFileFormat As FontFileFormat, ByVal pOutlineType As FontOutlineType, ByVal pIsBold As Boolean, ByVal pIsItalic As Boolean, ByVal pWeight As Integer, ByVal pVendor As String)
+    Public Sub AddRow(ByVal pPath As String, ByVal pSize As Long, ByVal pFullFamilyName As String, ByVal pFontFamily As String, ByVal pFileFormat As FontFileFormat, ByVal pOutlineType As fontindex.eFontOutlineType, ByVal pIsBold As Boolean, ByVal pIsItalic As Boolean, ByVal pWeight As Integer, ByVal pVendor As String)
         If IsNothing(_dv) Then
             Exit Sub
         End If
@@ -222,7 +222,7 @@ Public Class cFontCacheEntry
     Private _FontFamily As String = ""
     Private _FullFamilyName As String = ""
     Private _FileFormat As FontFileFormat = FontFileFormat.fmtNone
-    Private _FileOutlineType As FontOutlineType = FontOutlineType.TrueType
+    Private _FileOutlineType As fontindex.eFontOutlineType = fontindex.eFontOutlineType.TrueType
     Private _IsBold As Boolean = False
     Private _IsItalic As Boolean = False
     Private _FontWeight As Integer = 0
@@ -268,11 +268,11 @@ Public Class cFontCacheEntry
             _FileFormat = Value
         End Set
     End Property
-    Public Property FileOutlineType() As FontOutlineType
+    Public Property FileOutlineType() As fontindex.eFontOutlineType
         Get
             Return _FileOutlineType
         End Get
-        Set(ByVal Value As FontOutlineType)
+        Set(ByVal Value As fontindex.eFontOutlineType)
             _FileOutlineType = Value
         End Set
     End Property

@@ -28,7 +28,7 @@ Namespace lorsarex
         Private _FullName As String = ""
         Private _FaceName As String = ""
         Private _FontType As eFontType = eFontType.Unknown
-        Private _OutlineType As eFontOutlineType
+        Private _OutlineType As fontindex.eFontOutlineType
         Private _IniEntry As String = ""
         Private _IniValue As String = ""
         Private _StyleName As String = ""
@@ -38,7 +38,7 @@ Namespace lorsarex
         Private _FontFile As String = ""
         Private _FontFileSize As Long = 0
         Private _FontFileSizeS As String = ""
-        Private _CharacterSet As CharacterSet = CharacterSet.ANSI_CHARSET
+        Private _CharacterSet As eCharacterSet = eCharacterSet.ANSI_CHARSET
         Private _MetricFile As String = ""
         Private _MetricFileSize As Long = 0
         Private _MetricFileSizeS As String = ""
@@ -165,7 +165,7 @@ Namespace lorsarex
                 Dim sResult As String = ""
                 Dim famgIndex As FontPitchAndFamily = tEnumLogFont.elfLogFont.lfPitchAndFamily
                 ' A symbol character set wins over whatever family bits are set.
-                If _CharacterSet = CharacterSet.SYMBOL_CHARSET Then Return "Symbol"
+                If _CharacterSet = eCharacterSet.SYMBOL_CHARSET Then Return "Symbol"
                 ' Cases are tested in order and the first true one wins. A family code whose bits
                 ' also contain a later flag's bits is reported by the earlier case, so reordering
                 ' changes results. If none match, the result is empty.
@@ -256,16 +256,16 @@ Namespace lorsarex
             Get
                 ' And binds tighter than Or, so this is True for any Type1 font, or for an
                 ' OpenType font with PostScript outlines.
-                Dim bDraw As Boolean = nFontType = eFontType.Type1 Or (nFontType = eFontType.OpenType) And (nOutlineType = eFontOutlineType.Postscript)
+                Dim bDraw As Boolean = nFontType = eFontType.Type1 Or (nFontType = eFontType.OpenType) And (nOutlineType = fontindex.eFontOutlineType.Postscript)
                 Return bDraw
             End Get
         End Property
 
-        Public Property nCharacterSet() As CharacterSet
+        Public Property nCharacterSet() As eCharacterSet
             Get
                 Return _CharacterSet
             End Get
-            Set(ByVal Value As CharacterSet)
+            Set(ByVal Value As eCharacterSet)
                 _CharacterSet = Value
             End Set
         End Property
@@ -331,11 +331,11 @@ Namespace lorsarex
                 _InstallStatus = Value
             End Set
         End Property
-        Public Property nOutlineType() As eFontOutlineType
+        Public Property nOutlineType() As fontindex.eFontOutlineType
             Get
                 Return Me._OutlineType
             End Get
-            Set(ByVal Value As eFontOutlineType)
+            Set(ByVal Value As fontindex.eFontOutlineType)
                 Me._OutlineType = Value
             End Set
         End Property
@@ -641,9 +641,9 @@ Namespace lorsarex
                         _Icon = eFontDocumentIcon.TVB_TRUETYPE
                     Case eFontType.OpenType
                         Select Case _OutlineType
-                            Case eFontOutlineType.Postscript
+                            Case fontindex.eFontOutlineType.Postscript
                                 _Icon = eFontDocumentIcon.TVB_OPENTYPEO
-                            Case eFontOutlineType.TrueType
+                            Case fontindex.eFontOutlineType.TrueType
                                 _Icon = eFontDocumentIcon.TVB_OPENTYPEO
                         End Select
                 End Select

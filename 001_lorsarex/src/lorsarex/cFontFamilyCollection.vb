@@ -245,7 +245,7 @@ Namespace lorsarex
                 oFamily.bRecentlyInstalled = oRecentlyInstalled.IsRecent(oFamily.pFontFile)
                 ' Only fonts with TrueType outlines that are not installed, or were installed
                 ' recently, are added to the private collection.
-                If oFamily.nOutlineType = eFontOutlineType.TrueType Then
+                If oFamily.nOutlineType = fontindex.eFontOutlineType.TrueType Then
                     If Not oFamily.bInstalled Or oFamily.bRecentlyInstalled Then
 
 

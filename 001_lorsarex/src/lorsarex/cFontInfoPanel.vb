@@ -151,9 +151,9 @@ Public Class cFontInfoPanel
         End Get
     End Property
 
-    Private _OutlineType As eFontOutlineType = eFontOutlineType.TrueType
+    Private _OutlineType As fontindex.eFontOutlineType = fontindex.eFontOutlineType.TrueType
     <Category("Names"), Description("Outline Type"), DisplayName("Outline Type"), Browsable(True), DefaultValue(""), DesignOnly(False), Bindable(False), [ReadOnly](True)>
-    Public ReadOnly Property OutlineType As eFontOutlineType
+    Public ReadOnly Property OutlineType As fontindex.eFontOutlineType
         Get
             Return _OutlineType
         End Get

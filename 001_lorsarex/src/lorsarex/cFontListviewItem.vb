@@ -32,7 +32,7 @@ Public Class cFontListviewItem
     Private _FontType As eFontType = eFontType.Unknown
     Private _FontWeight As Integer = 0
     Private _FontItalic As Boolean = False
-    Private _FontOutlineType As eFontOutlineType = eFontOutlineType.Undefined
+    Private _FontOutlineType As fontindex.eFontOutlineType = fontindex.eFontOutlineType.Undefined
     Private _IsTypeKit As Boolean = False
     Private _IsMicrosoftStore As Boolean = False
     Private _IsUserSpecific As Boolean = False
@@ -228,7 +228,7 @@ Public Class cFontListviewItem
         End Get
     End Property
 
-    Public ReadOnly Property pFontOutLineType As eFontOutlineType
+    Public ReadOnly Property pFontOutLineType As fontindex.eFontOutlineType
         Get
             Return _FontOutlineType
         End Get

@@ -39,14 +39,14 @@ Public Class cFontRegistryCache
     ''' Returns a file name or the string "unknown". For Type1 fonts poAtm must be set, because only
     ''' the ATM entry is used.
     ''' </summary>
-    Public Function GetFileByFont(ByVal pFontFullName As String, ByVal pFontType As FontType, ByVal poAtm As cATM) As String
+    Public Function GetFileByFont(ByVal pFontFullName As String, ByVal pFontType As eFontType, ByVal poAtm As cATM) As String
         Dim ret As String = "unknown", temp As String
         Dim tPosition As Integer = -1
         ' Every slot defaults to the bare name, so a name that already contains the type word is
         ' searched as given.
         Dim tSearchList() As String = New String() {pFontFullName, pFontFullName, pFontFullName, pFontFullName}
         Dim tRemoveList() As String = New String() {"", "", "", ""}
-        If pFontType = FontType.Type1 Then
+        If pFontType = eFontType.Type1 Then
             ret = poAtm.GetRawINIentry(pFontFullName)
             If ret.Length = 0 Then
                 ret = "unknown"
@@ -54,7 +54,7 @@ Public Class cFontRegistryCache
             ret = ret.ToLower()
             Return ret
         End If
-        If pFontType = FontType.TrueType Then
+        If pFontType = eFontType.TrueType Then
             ' Special cases for specific fonts
             Select Case pFontFullName.ToLower
                 Case "iskoolapota-bold"
@@ -86,14 +86,14 @@ Public Class cFontRegistryCache
             End If
         End If
         Select Case pFontType
-            Case FontType.TrueType
+            Case eFontType.TrueType
                 If InStr(pFontFullName, "TrueType") <= 0 Then
                     tSearchList(0) = pFontFullName & " (TrueType)"
                     tSearchList(1) = pFontFullName & " (True Type)"
                     tSearchList(2) = pFontFullName & "(TrueType)"
                     tSearchList(3) = pFontFullName   'if nothing else
                 End If
-            Case FontType.OpenType
+            Case eFontType.OpenType
                 If InStr(pFontFullName, "OpenType") <= 0 Then
                     tSearchList(0) = pFontFullName & " (OpenType)"
                     tSearchList(1) = pFontFullName & " (TrueType)"

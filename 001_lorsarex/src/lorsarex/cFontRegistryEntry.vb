@@ -60,13 +60,13 @@ Namespace lorsarex
         ''' <summary>
         ''' the type outline of the font
         ''' </summary>
-        Dim _OutlineType As eFontOutlineType = eFontOutlineType.TrueType
+        Dim _OutlineType As fontindex.eFontOutlineType = fontindex.eFontOutlineType.TrueType
 
         ''' <summary>
         ''' the actual FontFileFormat per our ENUM
         ''' </summary>
         ''' <remarks>
-        ''' most often, FontFileFormat will agree with eFontOutlineType, but
+        ''' most often, FontFileFormat will agree with fontindex.eFontOutlineType, but
         ''' this is not always the case...
         ''' </remarks>
         Dim _FontFileFormat As FontFileFormat = FontFileFormat.fmtTrueType
@@ -242,11 +242,11 @@ Namespace lorsarex
         ''' <summary>
         ''' the type of outline scheme used by this font
         ''' </summary>
-        Public Property OutlineType As eFontOutlineType
+        Public Property OutlineType As fontindex.eFontOutlineType
             Get
                 Return _OutlineType
             End Get
-            Set(ByVal value As eFontOutlineType)
+            Set(ByVal value As fontindex.eFontOutlineType)
                 _OutlineType = value
             End Set
         End Property
@@ -255,7 +255,7 @@ Namespace lorsarex
         ''' the actual FontFileFormat per our ENUM
         ''' </summary>
         ''' <remarks>
-        ''' most often, FontFileFormat will agree with eFontOutlineType, but
+        ''' most often, FontFileFormat will agree with fontindex.eFontOutlineType, but
         ''' this is not always the case...
         ''' </remarks>
         Public Property FontFileFormat As FontFileFormat
@@ -319,9 +319,9 @@ Namespace lorsarex
                     ' TrueType and collection files get the TrueType icon unless the outline is
                     ' Postscript, which gives TVB_OPENTYPETT.
                     Select Case _OutlineType
-                        Case eFontOutlineType.TrueType
+                        Case fontindex.eFontOutlineType.TrueType
                             _Icon = eFontDocumentIcon.TVB_TRUETYPE
-                        Case eFontOutlineType.Postscript
+                        Case fontindex.eFontOutlineType.Postscript
                             _Icon = eFontDocumentIcon.TVB_OPENTYPETT
                     End Select
                 Case FontFileFormat.fmtOpenType
@@ -329,9 +329,9 @@ Namespace lorsarex
                     ' An OpenType outline other than TrueType or Postscript sets the type but
                     ' keeps the previous icon.
                     Select Case _OutlineType
-                        Case eFontOutlineType.TrueType
+                        Case fontindex.eFontOutlineType.TrueType
                             _Icon = eFontDocumentIcon.TVB_OPENTYPETT
-                        Case eFontOutlineType.Postscript
+                        Case fontindex.eFontOutlineType.Postscript
                             _Icon = eFontDocumentIcon.TVB_OPENTYPEO
                     End Select
             End Select

@@ -492,7 +492,7 @@ Public Class cSampleSheetPDL
                 oKeyboard.pFontPrototype = fFont
                 oKeyboard.pFontFamily = oDrawFontFamily
                 ' Key labels are printed only for symbol-charset fonts.
-                oKeyboard.pPrintKeyLabel = Me.oFontFamily.nCharacterSet = CharacterSet.SYMBOL_CHARSET
+                oKeyboard.pPrintKeyLabel = Me.oFontFamily.nCharacterSet = eCharacterSet.SYMBOL_CHARSET
                 oKeyboard.pMarginLeft = _Margins.Left
                 oKeyboard.pMarginTop = _Margins.Top
                 oKeyboard.DrawKeyboard(g)
@@ -530,7 +530,7 @@ Public Class cSampleSheetPDL
 
         ' Only this face name with the symbol character set has its charset forced to 1. Every
         ' other font keeps its own lfCharSet.
-        If lf.elfFullName = "Witched" And lf.elfLogFont.lfCharSet = CharacterSet.SYMBOL_CHARSET Then
+        If lf.elfFullName = "Witched" And lf.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
             lf.elfLogFont.lfCharSet = 1
         End If
         If pSheetElement.Type = cSampleSheetElement.EnumType.TextBlock Then

@@ -4,7 +4,7 @@ Public Class cTrueTypeInfo
 	Private m_NameRecs() As NAMERECORD
 	Private m_PanoseFamily As PanoseFamilyType = New PanoseFamilyType(PanoseFamilyType.enPanoseFamily.PAN_ANY)
 	Private m_Embedding As EmbeddingType = New EmbeddingType(EmbeddingType.enEmbedding.Editable)
-	Private m_OutlineType As FontOutlineType = FontOutlineType.TrueType
+	Private m_OutlineType As fontindex.eFontOutlineType = fontindex.eFontOutlineType.TrueType
 	Private m_Metrics0 As WindowsMetricsV0
 	Private m_Metrics1 As WindowsMetricsV1
 	Private m_Metrics3 As WindowsMetricsV3
@@ -824,9 +824,9 @@ EH:
 		End If
 
 		If bCFF Then
-			m_OutlineType = FontOutlineType.Postscript
+			m_OutlineType = fontindex.eFontOutlineType.Postscript
 		Else
-			m_OutlineType = FontOutlineType.TrueType
+			m_OutlineType = fontindex.eFontOutlineType.TrueType
 		End If
 		VerifyFormat = True
 		Me.m_ValidFontFile = True
@@ -862,7 +862,7 @@ EH:
 			Embedding = m_Embedding
 		End Get
 	End Property
-	Public ReadOnly Property OutlineType() As FontOutlineType
+	Public ReadOnly Property OutlineType() As fontindex.eFontOutlineType
 		Get
 			OutlineType = m_OutlineType
 		End Get

@@ -40,6 +40,11 @@ Partial Public Class ctlFontFiles
     Public Delegate Sub emnuProperties_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
     Public Delegate Sub emnuRename_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
     Public Delegate Sub eMnuSelectAll_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Delegate Sub emnuSelectStyleRegular_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Delegate Sub emnuSelectStyleBold_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Delegate Sub emnuSelectStyleItalic_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Delegate Sub emnuSelectStyleBoldItalic_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Delegate Sub emnuUninstall_ClickEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
 #Region " Right Click Context Menu "
 

@@ -800,7 +800,7 @@ Public Class ctlFontListview
                     Case eFontType.OpenType
                         ' OpenType files are split by outline kind. Anything that is not a
                         ' TrueType outline counts as PostScript.
-                        If lviFont.pFontOutLineType = eFontOutlineType.TrueType Then
+                        If lviFont.pFontOutLineType = fontindex.eFontOutlineType.TrueType Then
                             _SelectionCounts.nTrueTypeOutline += 1
                         Else
                             _SelectionCounts.nPostScriptOutline += 1

@@ -1,5 +1,5 @@
 #Region "Imports directives"
-Imports TaskDialog
+Imports lorsarex.TaskDialog
 Imports System.ComponentModel
 Imports lorsarex.fontindex
 Imports System.IO

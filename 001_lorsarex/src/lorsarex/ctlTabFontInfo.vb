@@ -197,9 +197,9 @@ Public Class ctlTabFontInfo
                 ' An outline type other than these two leaves the "@fileformat" placeholder in the
                 ' text.
                 Select Case _FontFamily.nOutlineType
-                    Case lorsarex.eFontOutlineType.Postscript
+                    Case fontindex.eFontOutlineType.Postscript
                         osTemplateText = osTemplateText.Replace("@fileformat", "OpenType with Postscript outlines")
-                    Case lorsarex.eFontOutlineType.TrueType
+                    Case fontindex.eFontOutlineType.TrueType
                         osTemplateText = osTemplateText.Replace("@fileformat", "OpenType")
                 End Select
             Case lorsarex.eFontType.TrueType

@@ -129,8 +129,9 @@ End Enum
 
 ''' <summary>
 ''' Values equal the Win32 charset codes, so an lfCharSet byte can be cast to this enum directly.
+''' UNICODE (199) is no Win32 code: it stands for the whole Unicode range, the map of code page 9999.
 ''' </summary>
-Public Enum CharacterSet As Integer
+Public Enum eCharacterSet As Integer
     ANSI_CHARSET = 0 'ANSI character set (not ANSI Macintosh character set)
     DEFAULT_CHARSET = 1 'Default character set The default character set is determined by the system settings.
     SYMBOL_CHARSET = 2 'The Symbol character set
@@ -149,6 +150,8 @@ Public Enum CharacterSet As Integer
     RUSSIAN_CHARSET = 204
     MAC_CHARSET = 77
     BALTIC_CHARSET = 186
+    VIETNAMESE_CHARSET = 163
+    UNICODE = 199
 End Enum
 
 ''' <summary>
@@ -214,5 +217,231 @@ End Enum
     TRTL = TopRight Or TopLeft
     BRBL = BottomRight Or BottomLeft
     AllxBottomRight = All - BottomRight
+End Enum
+
+''' <summary>
+''' The first five values equal FontFileFormat, so a file format read from the font index can be
+''' stored as a font type directly. The aliases name the same kinds as the file types that the
+''' install lists check.
+''' </summary>
+Public Enum eFontType As Integer
+    Unknown = 0
+    TrueType = 1
+    OpenType = 2
+    TrueTypeCollection = 3
+    Type1 = 4
+    Raster = 5
+    Vector = 6
+    PrinterDevice = 7
+    TypeKitFont = 8
+    WindowsService = 9
+    WindowsStoreApp = 10
+    WindowsAppLocal = 11
+    TrueTypeFont = TrueType
+    OpenTypeFont = OpenType
+    TrueTypeFontCollection = TrueTypeCollection
+    OpenTypeTrueTypeCollection = TrueTypeCollection
+    ActiveTypeDescription = Type1
+End Enum
+
+''' <summary>
+''' Values 0 to 3 are the positions of the font list tabs, so a tab index casts to this enum.
+''' </summary>
+Public Enum eFontListSelection As Integer
+    None = -1
+    InstalledFonts = 0
+    UninstalledFonts = 1
+    FontGroups = 2
+    FontSearch = 3
+    All = 4
+End Enum
+
+''' <summary>
+''' Values 0 to 5 are the indexes of the small and large font image lists. TVB_BLANK shows no image.
+''' </summary>
+Public Enum eFontDocumentIcon As Integer
+    TVB_NOICON = -2
+    TVB_BLANK = -1
+    TVB_QUESTION = 0
+    TVB_TRUETYPE = 1
+    TVB_TYPE1 = 2
+    TVB_OPENTYPEO = 3
+    TVB_OPENTYPETT = 4
+    TVB_WINDOWS = 5
+End Enum
+
+''' <summary>
+''' Each value is the code page of the map, and 9999 stands for Unicode.
+''' </summary>
+Public Enum eCharacterMap As Integer
+    eastern_1250 = 1250
+    cyrillic_1251 = 1251
+    western_1252 = 1252
+    greek_1253 = 1253
+    turkish_1254 = 1254
+    hebrew_1255 = 1255
+    arabic_1256 = 1256
+    baltic_1257 = 1257
+    viet_1258 = 1258
+    unicode = 9999
+End Enum
+
+Public Enum eOptionsPage As Integer
+    General
+    FontViewing
+    MenuColor
+    Fontfiles
+    FontCatalogs
+    SampleSheets
+    SampleParagraphs
+    SampleText
+End Enum
+
+''' <summary>
+''' Stored as tabTextLetterCase: 0 normal, 1 all caps, 2 lower case.
+''' </summary>
+Public Enum eLetterCase As Integer
+    Mixed = 0
+    Upper = 1
+    Lower = 2
+End Enum
+
+Public Enum eRegistrySection As Integer
+    Undefined = 0
+    LocalMachine = 1
+    CurrentUser = 2
+End Enum
+
+''' <summary>
+''' Stored as SelectionMode: the options dialog writes "0" for Classic and "1" for Checkbox.
+''' </summary>
+Public Enum eLvSelectionMode As Integer
+    Classic = 0
+    Checkbox = 1
+End Enum
+
+''' <summary>
+''' Value 3 is unused.
+''' </summary>
+Public Enum eKeyboardColorScheme As Integer
+    WorkstationBlack = 0
+    OfficeBeige = 1
+    BlackWhite = 2
+    Blue = 4
+End Enum
+
+Public Enum eKeyState As Integer
+    Normal
+    Pressed
+End Enum
+
+Public Enum eCopyMoveMode As Integer
+    CopyToFolder
+    MoveToFolder
+    CopyToGroup
+    MoveToGroup
+End Enum
+
+Public Enum ePrintedOutputType As Integer
+    SampleSheet
+    Catalog
+    FixedCatalog
+End Enum
+
+''' <summary>
+''' Stored as PrintWhat: the print dialog writes the number, and a missing or non-numeric value
+''' reads as Catalog.
+''' </summary>
+Public Enum ePrintWhat As Integer
+    Catalog = 0
+    SampleSheet = 1
+End Enum
+
+''' <summary>
+''' Values 1 to 4 are the values of the icon style list in the options dialog. Undefined (0) lets
+''' the platform choose.
+''' </summary>
+Public Enum eIconStyle As Integer
+    Undefined = 0
+    XP = 1
+    Vista = 2
+    Windows78 = 3
+    Windows10 = 4
+End Enum
+
+''' <summary>
+''' Values 1 to 3 are the values of the menu and toolbar style lists in the options dialog.
+''' Undefined (0) lets the platform choose.
+''' </summary>
+Public Enum eToolstripStyle As Integer
+    Undefined = 0
+    System = 1
+    Professional = 2
+    Flat = 3
+    Office2003 = 4
+End Enum
+
+Public Enum eFontFileSource As Integer
+    FromFolder
+    FromGroups
+    FromSearch
+End Enum
+
+Public Enum StatusBarState As Integer
+    Normal
+    ReadingInstalledFonts
+    ReadingFontFiles
+    BuildingFontCompare
+End Enum
+
+Public Enum fmResultCode As Integer
+    Success = 0
+    NoAction
+    UnknownError
+    CopyError
+    DeleteError
+    FontAlreadyInstalled
+    FontNotInstalled
+    ApiAddFontResourceError
+    ApiRemoveFontResourceError
+    ApiRegistryError
+End Enum
+
+''' <summary>
+''' Each value is the sub item (column) index that the font list sorter compares.
+''' </summary>
+Public Enum eListViewSubItems As Integer
+    FontName = 0
+    FontFamily
+    FontFile
+    FontFileSize
+    MetricFile
+    MetricFileSize
+    Vendor
+    InstallStatus
+End Enum
+
+Public Enum eCatalogRenderEngine As Integer
+    Standard
+    Simplified
+End Enum
+
+Public Enum eCatalogBreakType As Integer
+    NoBreak
+    BreakOnFontFamily
+    BreakOnPath
+End Enum
+
+Public Enum eFolderAction As Integer
+    NewFolder
+    Rename
+End Enum
+
+''' <summary>
+''' The Win32 map types of MapVirtualKeyEx.
+''' </summary>
+Public Enum eMapVirtualKeyMapTypes As Integer
+    MAPVK_VK_TO_VSC = 0
+    MAPVK_VSC_TO_VK = 1
 End Enum
 End Namespace

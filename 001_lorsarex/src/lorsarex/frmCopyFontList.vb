@@ -200,12 +200,12 @@ Public Class frmCopyFontList
                 sField = sFields
                 sField = sField.Replace("@fontname", fntFam.sFullName)
                 Select Case fntFam.nFontType
-                    Case FontType.TTOpen
+                    Case eFontType.OpenType
                         sFontType = "OpenType"
                     ' Collections are reported as TrueType.
-                    Case FontType.TrueType, FontType.TTCollection
+                    Case eFontType.TrueType, eFontType.TrueTypeCollection
                         sFontType = "TrueType"
-                    Case FontType.Type1
+                    Case eFontType.Type1
                         sFontType = "Type 1"
                     Case Else
                         sFontType = "unknown"

@@ -1,6 +1,6 @@
 Imports System.Drawing.Text
 Imports System.IO
-Imports TaskDialog
+Imports lorsarex.TaskDialog
 Namespace lorsarex
 Public Class frmInstallFonts
     ''' <summary>

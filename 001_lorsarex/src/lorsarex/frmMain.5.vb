@@ -6,7 +6,7 @@ Imports BrightIdeasSoftware
 
 Imports System.Windows.Forms
 
-Imports TaskDialog
+Imports lorsarex.TaskDialog
 
 Namespace lorsarex
 Partial Public Class frmMain

@@ -6,7 +6,6 @@ Partial Public Class frmMain
 
 #Region "Form-level variable declarations"
 
-	Public Property pLogger As cLogger
 #End Region
 
 #Region "mFont methods"

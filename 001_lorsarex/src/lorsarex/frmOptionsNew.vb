@@ -422,7 +422,7 @@ Public Class frmOptionsNew
         ctlTabColors.tsSample.RenderMode = nValue
         ctlTabColors.cboToolbarStyle.SelectedValue = nValue
 
-        nValue = GetUiConstant()
+        nValue = GetIconStyle()
         ctlTabColors.cboToolbarIcons.SelectedValue = nValue
         ctlTabColors.SetIcons(nValue)
 

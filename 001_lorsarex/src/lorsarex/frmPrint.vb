@@ -667,7 +667,7 @@ Public Class frmPrint
             'fix : 2/3/07
             'Install TrueType fonts for preview, printing, and PDF integration.
 
-            If oFontFamily.nOutlineType = eFontOutlineType.TrueType Then
+            If oFontFamily.nOutlineType = fontindex.eFontOutlineType.TrueType Then
                 If Not (oFontFamily.bInstalled) Or (oFontFamily.bRecentlyInstalled) Then
                     nPFC = AddFontToPFC(oPFC, oFontFamily.pFontFile)
                     bNewPFC = True
@@ -1175,7 +1175,7 @@ Public Class frmPrint
 
             bType1 = oFontFamily.nFontType = eFontType.Type1 Or _
                     (oFontFamily.nFontType = eFontType.OpenType And _
-                     oFontFamily.nOutlineType = eFontOutlineType.Postscript)
+                     oFontFamily.nOutlineType = fontindex.eFontOutlineType.Postscript)
 
             'Retrieve file paths to font files.
 
@@ -1224,7 +1224,7 @@ Public Class frmPrint
 
             bType1 = oFontFamily.nFontType = eFontType.Type1 Or _
                     (oFontFamily.nFontType = eFontType.OpenType And _
-                     oFontFamily.nOutlineType = eFontOutlineType.Postscript)
+                     oFontFamily.nOutlineType = fontindex.eFontOutlineType.Postscript)
 
             'Retrieve file paths to font files.
 

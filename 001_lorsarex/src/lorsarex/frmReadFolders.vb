@@ -84,18 +84,18 @@ Public Class frmReadFolders
     End Property
 
     Private Sub frmReadFolders_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim IconType As UserInterfaceIcons = GetUiConstant()
+        Dim IconType As eIconStyle = GetIconStyle()
 
         lblMain.Text = "Reading fonts from folder"
 
         picIcon.BorderStyle = BorderStyle.None
 
         Select Case IconType
-            Case UserInterfaceIcons.UiXPTasks
+            Case eIconStyle.XP
                 picIcon.Image = My.Resources.xpfolder48
-            Case UserInterfaceIcons.UiVista
+            Case eIconStyle.Vista
                 picIcon.Image = My.Resources.folder48
-            Case UserInterfaceIcons.UiWindows7
+            Case eIconStyle.Windows78
                 picIcon.Image = My.Resources.folder48_7
         End Select
 

@@ -164,7 +164,7 @@ Module modGeneric
                     Case eFontType.OpenType
                         ' An OpenType font counts only when its outlines are TrueType; any other
                         ' outline type goes to nPostscriptSelected.
-                        If ff.nOutlineType = eFontOutlineType.TrueType Then
+                        If ff.nOutlineType = fontindex.eFontOutlineType.TrueType Then
                             bIncludeInCount = True
                         Else
                             nPostscriptSelected += 1

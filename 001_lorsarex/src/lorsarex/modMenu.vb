@@ -564,7 +564,7 @@ Module modMenu
 
     Public Function GetMenuStyle() As eToolstripStyle
 
-        Dim lPlatform As eOsPlatform = eOsPlatform.Undefined
+        Dim lPlatform As fontindex.eOsPlatform = fontindex.eOsPlatform.Undefined
         Dim lSetting As eToolstripStyle = eToolstripStyle.Flat
 
         ' Without oGlobal there are no settings to read or write, so Flat is returned and nothing
@@ -581,13 +581,13 @@ Module modMenu
             lPlatform = modSystem.GetOsConstant()
             Select Case lPlatform
 
-                Case eOsPlatform.XP
+                Case fontindex.eOsPlatform.XP
                     lSetting = eToolstripStyle.Professional
-                Case eOsPlatform.Vista
+                Case fontindex.eOsPlatform.Vista
                     lSetting = eToolstripStyle.Professional
-                Case eOsPlatform.Windows7, eOsPlatform.Windows8
+                Case fontindex.eOsPlatform.Windows7, fontindex.eOsPlatform.Windows8
                     lSetting = eToolstripStyle.Flat
-                Case eOsPlatform.Windows10
+                Case fontindex.eOsPlatform.Windows10
                     lSetting = eToolstripStyle.Flat
                 Case Else
                     lSetting = eToolstripStyle.Flat
@@ -607,7 +607,7 @@ Module modMenu
 
     Public Function GetToolstripStyle() As eToolstripStyle
 
-        Dim lPlatform As eOsPlatform = eOsPlatform.Undefined
+        Dim lPlatform As fontindex.eOsPlatform = fontindex.eOsPlatform.Undefined
         Dim lSetting As eToolstripStyle = eToolstripStyle.Flat
 
         If IsNothing(oGlobal) = True Then
@@ -620,13 +620,13 @@ Module modMenu
             lPlatform = modSystem.GetOsConstant()
             Select Case lPlatform
 
-                Case eOsPlatform.XP
+                Case fontindex.eOsPlatform.XP
                     lSetting = eToolstripStyle.Professional
-                Case eOsPlatform.Vista
+                Case fontindex.eOsPlatform.Vista
                     lSetting = eToolstripStyle.Professional
-                Case eOsPlatform.Windows7, eOsPlatform.Windows8
+                Case fontindex.eOsPlatform.Windows7, fontindex.eOsPlatform.Windows8
                     lSetting = eToolstripStyle.Flat
-                Case eOsPlatform.Windows10
+                Case fontindex.eOsPlatform.Windows10
                     lSetting = eToolstripStyle.Flat
                 Case Else
                     lSetting = eToolstripStyle.Flat
@@ -645,7 +645,7 @@ Module modMenu
 
     Public Function GetIconStyle() As eIconStyle
 
-        Dim lPlatform As eOsPlatform = eOsPlatform.Undefined
+        Dim lPlatform As fontindex.eOsPlatform = fontindex.eOsPlatform.Undefined
         Dim lSetting As eIconStyle = eIconStyle.Windows10
 
         ' Without oGlobal, Windows10 icons are returned and nothing is stored.
@@ -659,13 +659,13 @@ Module modMenu
             lPlatform = modSystem.GetOsConstant()
             Select Case lPlatform
 
-                Case eOsPlatform.XP
+                Case fontindex.eOsPlatform.XP
                     lSetting = eIconStyle.XP
-                Case eOsPlatform.Vista
+                Case fontindex.eOsPlatform.Vista
                     lSetting = eIconStyle.Vista
-                Case eOsPlatform.Windows7, eOsPlatform.Windows8
+                Case fontindex.eOsPlatform.Windows7, fontindex.eOsPlatform.Windows8
                     lSetting = eIconStyle.Windows78
-                Case eOsPlatform.Windows10
+                Case fontindex.eOsPlatform.Windows10
                     lSetting = eIconStyle.Windows10
                 Case Else
                     lSetting = eIconStyle.Windows10

@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Collections.Generic
 Imports System.Text
 Imports BrightIdeasSoftware
-Imports TaskDialog
+Imports lorsarex.TaskDialog
 
 Namespace lorsarex
 Module modMenuActions

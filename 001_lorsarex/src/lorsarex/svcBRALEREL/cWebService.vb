@@ -34,7 +34,8 @@ Public Class services
 
     Public Sub New()
         MyBase.New()
-        Me.Url = "http://www.softvendor.example/services.asmx"
+        ' The app setting ServicesUrl (App.config), where given, replaces the vendor's address.
+        Me.Url = If(System.Configuration.ConfigurationManager.AppSettings("ServicesUrl"), "http://www.softvendor.example/services.asmx")
         ' Only a localhost address on port 1024 or above counts as local and gets the Windows
         ' default credentials. Any other address sets the flag as if the caller had chosen, so
         ' later Url changes leave credentials alone.
@@ -333,4 +334,16 @@ Public Class GetLatestVersionCompletedEventArgs
         End Get
     End Property
 End Class
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")> _
+Public Delegate Sub GetPa81PromotionCompletedEventHandler(ByVal sender As Object, ByVal e As GetPa81PromotionCompletedEventArgs)
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")> _
+Public Delegate Sub GetPa82PromotionCompletedEventHandler(ByVal sender As Object, ByVal e As GetPa82PromotionCompletedEventArgs)
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")> _
+Public Delegate Sub LogStartupCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")> _
+Public Delegate Sub GetLatestVersionCompletedEventHandler(ByVal sender As Object, ByVal e As GetLatestVersionCompletedEventArgs)
 End Namespace

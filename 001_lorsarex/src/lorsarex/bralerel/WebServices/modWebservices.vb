@@ -48,11 +48,11 @@ Module modWebServices
     End Sub
 
     ''' <summary>
-    ''' A full web request is made; any exception, including a timeout or an error status, counts as
-    ''' no connection.
+    ''' A full web request to the service's address (the ServicesUrl setting) is made; any
+    ''' exception, including a timeout or an error status, counts as no connection.
     ''' </summary>
     Public Function IsConnectionAvailable() As Boolean
-        Dim pingSite As New Uri("http://www.google.com/")
+        Dim pingSite As New Uri(oWebService.Url)
         Dim request As WebRequest = WebRequest.Create(pingSite)
         Dim response As WebResponse
 

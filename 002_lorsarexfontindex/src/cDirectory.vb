@@ -1,5 +1,5 @@
 Imports System.IO
-Namespace lorsarex
+Namespace Global.lorsarex
 ''' <summary>
 ''' Collects files matching the extension patterns under Path, optionally recursing, with progress
 ''' events.
@@ -19,6 +19,10 @@ Public Class cDirectory
     ''' until cleared through pCancelRead.
     ''' </summary>
     Private _Cancel As Boolean = False
+    ''' <summary>
+    ''' Lower-cased folders that are neither read nor counted.
+    ''' </summary>
+    Private _Exclude As New List(Of String)
 #End Region
 #Region "Events"
     Public Event DirectoryChange(ByVal pDirectoryName As String)
@@ -26,6 +30,8 @@ Public Class cDirectory
     ''' pFileCount is the running total of files collected so far.
     ''' </summary>
     Public Event FileChange(ByVal pFileName As String, ByVal pFileCount As Integer)
+    Public Event eDirectoryCount(ByVal pDirectoryName As String)
+    Public Event eError(ByVal pException As Exception, ByVal pDirectory As String)
 #End Region
 #Region "Constructors"
     Public Sub New()
@@ -34,9 +40,12 @@ Public Class cDirectory
     Public Sub New(ByVal pPath As String)
         _path = pPath
     End Sub
+    Public Sub New(ByVal pExcludeList As List(Of String))
+        _Exclude = pExcludeList
+    End Sub
 #End Region
 #Region "Properties"
-    Public Property pCancelRead
+    Public Property CancelRead
         Get
             Return _Cancel
         End Get
@@ -45,12 +54,14 @@ Public Class cDirectory
         End Set
     End Property
     ''' <summary>
-    ''' Clears the results first, so each call starts fresh. Path and Extensions must be set
-    ''' beforehand.
+    ''' Clears the results first unless pClear is False, which adds to them. Path and Extensions
+    ''' must be set beforehand.
     ''' </summary>
-    Public Sub ReadFilesFromPath()
-        _files.Clear()
-        _folders.Clear()
+    Public Sub ReadFilesFromPath(Optional ByVal pClear As Boolean = True)
+        If pClear Then
+            _files.Clear()
+            _folders.Clear()
+        End If
         _FileCount = 0
         _FolderCount = 0
         DirectoryWalk(_path)
@@ -191,7 +202,7 @@ Public Class cDirectory
     Private Sub DirectoryWalk(ByVal pDir As String)
         Dim oDirInfo As New DirectoryInfo(pDir)
         Dim oFiles() As FileInfo
-        If _Cancel Then
+        If _Cancel OrElse _Exclude.Contains(pDir.ToLower) Then
             Exit Sub
         End If
         For Each sExt As String In _ext
@@ -219,13 +230,14 @@ Public Class cDirectory
                     DirectoryWalk(oFolder.FullName)
                 Next
             Catch ex As Exception
+                RaiseEvent eError(ex, pDir)
             End Try
         End If
     End Sub
     Private Sub GetCounts(ByVal pDir As String)
         Dim oDirInfo As New DirectoryInfo(pDir)
         Dim oFiles() As FileInfo
-        If _Cancel Then
+        If _Cancel OrElse _Exclude.Contains(pDir.ToLower) Then
             Exit Sub
         End If
         For Each sExt As String In _ext
@@ -244,9 +256,11 @@ Public Class cDirectory
                 ' folders.
                 _FolderCount = _FolderCount + oDirectories.Length
                 For Each oFolder In oDirectories
+                    RaiseEvent eDirectoryCount(oFolder.FullName)
                     GetCounts(oFolder.FullName)
                 Next
             Catch ex As Exception
+                RaiseEvent eError(ex, pDir)
             End Try
         End If
     End Sub
