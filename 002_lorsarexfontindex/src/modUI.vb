@@ -5,7 +5,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 
 
-Module modUI
+Public Module modUI
 
     ''' <summary>
     ''' Every item must be a cListItem, or the loop throws an InvalidCastException. With no items,

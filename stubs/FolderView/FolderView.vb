@@ -160,6 +160,11 @@ Namespace LogicNP.FolderViewControl
             If fv IsNot Nothing Then fv.AddFolderNodes(Nodes, FolderView.SubFolders(_Path, fv.ShowHiddenObjects))
         End Sub
 
+        ''' <summary>Takes this node out of the tree once its folder is gone.</summary>
+        Public Sub Delete()
+            Remove()
+        End Sub
+
         Public Sub BeginLabelEdit()
             If TreeView Is Nothing Then Exit Sub
             TreeView.LabelEdit = True
@@ -231,14 +236,14 @@ Namespace LogicNP.FolderViewControl
         End Property
 
         ''' <summary>Adds an icon for nodes' IconIndex and returns its index.</summary>
-        Public Function AddCustomIcon(ByVal pImage As Image) As Integer
+        Public Function AddCustomIcon(ByVal pIcon As Icon) As Integer
             If ImageList Is Nothing Then
                 Dim il As New ImageList With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(16, 16)}
                 ' Index 0 stays blank for nodes with no icon of their own.
                 il.Images.Add(New Bitmap(16, 16))
                 ImageList = il
             End If
-            ImageList.Images.Add(pImage)
+            ImageList.Images.Add(pIcon)
             Return ImageList.Images.Count - 1
         End Function
 

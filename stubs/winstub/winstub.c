@@ -1,6 +1,6 @@
 /*
  * Stand-in for the Windows DLLs that the program calls through Declare and DllImport
- * (gdi32, user32, kernel32, shell32, wininet, atmlib), for running it under Mono on Linux.
+ * (gdi32, user32, kernel32, shell32, uxtheme, wininet, atmlib), for running it under Mono on Linux.
  * Only the functions that the built code calls are here, with the signatures its declarations give.
  * - Fonts are answered by fontconfig, so they are true of this machine: EnumFontFamilies(Ex)A lists
  *   what fontconfig lists, Add/RemoveFontResource(Ex)A add and take away font files for this
@@ -528,6 +528,33 @@ int ToAsciiEx(int vk, int scan, const uint8_t *state, uint8_t *out, int flags, i
     if (out) out[0] = (uint8_t)ch;
     return 1;
 }
+
+/* US layout scan codes (set 1) of the keys ToAsciiEx knows: MAPVK_VK_TO_VSC (0) and MAPVK_VSC_TO_VK (1). */
+static const uint8_t us_scan[][2] = {
+    {'1', 0x02}, {'2', 0x03}, {'3', 0x04}, {'4', 0x05}, {'5', 0x06}, {'6', 0x07}, {'7', 0x08}, {'8', 0x09},
+    {'9', 0x0A}, {'0', 0x0B}, {0xBD, 0x0C}, {0xBB, 0x0D}, {'Q', 0x10}, {'W', 0x11}, {'E', 0x12}, {'R', 0x13},
+    {'T', 0x14}, {'Y', 0x15}, {'U', 0x16}, {'I', 0x17}, {'O', 0x18}, {'P', 0x19}, {0xDB, 0x1A}, {0xDD, 0x1B},
+    {'A', 0x1E}, {'S', 0x1F}, {'D', 0x20}, {'F', 0x21}, {'G', 0x22}, {'H', 0x23}, {'J', 0x24}, {'K', 0x25},
+    {'L', 0x26}, {0xBA, 0x27}, {0xDE, 0x28}, {0xC0, 0x29}, {0xDC, 0x2B}, {'Z', 0x2C}, {'X', 0x2D}, {'C', 0x2E},
+    {'V', 0x2F}, {'B', 0x30}, {'N', 0x31}, {'M', 0x32}, {0xBC, 0x33}, {0xBE, 0x34}, {0xBF, 0x35}, {0x20, 0x39},
+};
+int MapVirtualKeyEx(int code, int type, int hkl) {
+    if (type != 0 && type != 1) return 0;
+    for (size_t i = 0; i < sizeof us_scan / sizeof us_scan[0]; i++)
+        if (us_scan[i][type] == code) return us_scan[i][!type];
+    return 0;
+}
+
+/* The UTF-16 form of ToAsciiEx: the same US character, written to buff. */
+int ToUnicodeEx(int vk, int scan, const uint8_t *state, uint16_t *buff, int size, int flags, int hkl) {
+    uint8_t ch;
+    if (size < 1 || ToAsciiEx(vk, scan, state, &ch, flags, hkl) != 1) return 0;
+    if (buff) buff[0] = ch;
+    return 1;
+}
+
+/* uxtheme: no theme engine here, so a control keeps its look; S_OK. */
+int SetWindowTheme(void *hwnd, const uint16_t *app, const uint16_t *idlist) { return 0; }
 
 /* ---------- kernel32: the locale of this machine, from LC_ALL / LANG */
 

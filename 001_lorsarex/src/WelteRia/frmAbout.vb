@@ -14,7 +14,7 @@ Public Class frmAbout
 
         ' Runs after InitializeComponent, so the user's interface font reaches every control
         ' already created.
-        SetFormFont(Me, oGlobal.Settings.GetString(SettingKey.UserInterfaceFont))
+        SetFormFont(Me)
 
         ' pnlUsage and grpLicense overlap on the About tab, so exactly one of them is made
         ' visible.

@@ -12,8 +12,8 @@ Module modSystem
     End Function
 
     Public Function GetWindowsFolder() As String
-        ' The parent of the system folder, e.g. C:\Windows\System32 gives C:\Windows.
-        GetWindowsFolder = Path.GetDirectoryName(Environment.SystemDirectory)
+        ' E.g. C:\Windows; empty where the system has no Windows folder.
+        GetWindowsFolder = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
     End Function
     Public Function GetSystemFontFolder() As String
         Dim sRet As String = ""
@@ -133,6 +133,44 @@ Module modSystem
   ByVal hToken As IntPtr,
   ByVal dwFlags As Integer,
   ByVal pszPath As StringBuilder) As Integer
+    End Function
+
+    ''' <summary>
+    ''' The per-user fonts folder of Windows 10 (LocalApplicationData\Microsoft\Windows\Fonts).
+    ''' </summary>
+    Public Function GetUserFontFolder() As String
+        Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Microsoft", "Windows", "Fonts")
+    End Function
+
+    ''' <summary>
+    ''' The root of the Windows folder, e.g. C:\Windows gives C:\; empty without a Windows folder.
+    ''' </summary>
+    Public Function GetWindowsDrive() As String
+        Dim sFolder As String = GetWindowsFolder()
+        Return If(sFolder.Length = 0, "", Path.GetPathRoot(sFolder))
+    End Function
+
+    Public Function IsWindows7OrBetter() As Boolean
+        Return Environment.OSVersion.Version >= New Version(6, 1)
+    End Function
+
+    Public Function IsWindows10OrBetter() As Boolean
+        Return Environment.OSVersion.Version.Major >= 10
+    End Function
+
+    Public Function GetWindows10BuildString() As String
+        Return "Build " & Environment.OSVersion.Version.Build
+    End Function
+
+    ''' <summary>
+    ''' Major and minor version, e.g. "6.1" on Windows 7.
+    ''' </summary>
+    Public Function GetOsMajorMinorVersion() As String
+        Return Environment.OSVersion.Version.Major & "." & Environment.OSVersion.Version.Minor
+    End Function
+
+    <DllImport("uxtheme.dll", CharSet:=CharSet.Unicode)>
+    Public Function SetWindowTheme(ByVal hWnd As IntPtr, ByVal pszSubAppName As String, ByVal pszSubIdList As String) As Integer
     End Function
 
 End Module

@@ -171,7 +171,7 @@ Module modUtility
         nPfcIndex = -1
         bIsItalic = (pFont.tENUMLOGFONT.elfLogFont.lfItalic <> 0)
         sFaceName = pFont.sFaceName
-        sFontName = pFont.sFullName
+        sFontName = pFont.pFullName
 
         With pFont
             ' Italic comes from either the family flag or the LOGFONT italic byte; bold comes only
@@ -198,7 +198,7 @@ Module modUtility
                 'this font was installed before PA8 was started
                 'use the GDI+ framework to instantiate it
                 Try
-                    sActualFace = pFont.sFullName
+                    sActualFace = pFont.pFullName
                     ' When the name is not found, the Font constructor substitutes another family,
                     ' so a Name mismatch means the face is missing; the full name is tried first,
                     ' then the face name.
@@ -580,6 +580,29 @@ Module modUtility
         Return iLen
     End Function
 
+    ''' <summary>
+    ''' Centres the form on the working area of the screen it is on.
+    ''' </summary>
+    Public Sub CenterForm(ByVal pForm As Form)
+        Dim rc As Rectangle = Screen.FromControl(pForm).WorkingArea
+        pForm.StartPosition = FormStartPosition.Manual
+        pForm.Left = rc.Left + (rc.Width - pForm.Width) \ 2
+        pForm.Top = rc.Top + (rc.Height - pForm.Height) \ 2
+    End Sub
+
+    ''' <summary>
+    ''' Opens the Fonts page of Windows Settings.
+    ''' </summary>
+    Public Sub LaunchWindowsSettingsFonts()
+        LaunchURL("ms-settings:fonts")
+    End Sub
+
+    ''' <summary>
+    ''' Opens the Fonts folder, which the shell shows as the Fonts control panel.
+    ''' </summary>
+    Public Sub LaunchWindowsControlPanelFonts()
+        RunApplication(GetSystemFontFolder(), ProcessWindowStyle.Normal)
+    End Sub
 
 End Module
 End Namespace

@@ -273,7 +273,7 @@ Public Class cEnumFontFolder
                 pFamilyRow = _FontIndexer.mFindFile(pFontFamily, False, False, bOK)
                 ' Only .pfm rows that the index marks valid produce an entry. Invalid ones return
                 ' -1.
-                If pFamilyRow.IsValid = eFontValid.Yes Then
+                If pFamilyRow.IsValid = eFontValid.IsValid Then
                     oFont.pFullName = pFamilyRow.FullFamilyName
                     oFont.sFaceName = pFamilyRow.FaceName
                     oFont.nFontType = eFontType.Type1
@@ -503,7 +503,7 @@ Public Class cEnumFontFolder
                             pFamilyRow = _FontIndexer.mFindFile(sFile, False, False, bPfmUsesFontIndex)
                         End If
 
-                        oFont.pIsValid = (pFamilyRow.IsValid = eFontValid.Yes)
+                        oFont.pIsValid = (pFamilyRow.IsValid = eFontValid.IsValid)
                         oFont.pFullName = pFamilyRow.FullFamilyName
                         oFont.sFaceName = pFamilyRow.FaceName
 
@@ -546,7 +546,7 @@ Public Class cEnumFontFolder
                         End If
                         pFamilyRow = _FontIndexer.mFindFile(sFile, False, False, bPfmUsesFontIndex)
 
-                        oFont.pIsValid = (pFamilyRow.IsValid = eFontValid.Yes)
+                        oFont.pIsValid = (pFamilyRow.IsValid = eFontValid.IsValid)
                         oFont.pFullName = pFamilyRow.FullFamilyName
                         oFont.sFaceName = pFamilyRow.FaceName
                         pFontName = oFont.pFullName

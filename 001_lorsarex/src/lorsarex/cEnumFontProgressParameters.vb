@@ -16,8 +16,8 @@ Public Class cEnumFontProgressParameters
     Public nListIndex As Integer = -1
 
     Public Sub New(ByVal pEventToRaise As String, ByVal pCounterIndex As Integer, _
-                   ByVal pFontCount As Integer, ByVal pFaceName As String, ByVal pFontFamily As cFontFamily, _
-                   ByVal pListIndex As Integer)
+                   ByVal pFontCount As Integer, Optional ByVal pFaceName As String = "", Optional ByVal pFontFamily As cFontFamily = Nothing, _
+                   Optional ByVal pListIndex As Integer = -1)
 
         sEventToRaise = pEventToRaise
         nCounterIndex = pCounterIndex

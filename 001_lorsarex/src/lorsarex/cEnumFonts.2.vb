@@ -105,6 +105,14 @@ Public Class cEnumFonts
             mnEnumFontType = value
         End Set
     End Property
+    ''' <summary>
+    ''' The GDI font type that EnumFontVariations keeps: TRUETYPE_FONTTYPE for TrueType outlines,
+    ''' DEVICE_FONTTYPE for PostScript outlines read through a metric file.
+    ''' </summary>
+    Public Enum eTemplate
+        PFM_or_MetricFile = 2
+        Postscript_or_TrueType = 4
+    End Enum
     Public Shared Property pTemplateType As Integer
         Get
             Return mnTemplateType

@@ -210,7 +210,7 @@ Public Class cFontRegistry
     ''' OpenType fonts come from the list. Returns Nothing when no match is found or for other font
     ''' types.
     ''' </summary>
-    Public Function FindByFontName(pFontFullName As String, pFontType As eFontType, poAtm As cATM, ByRef pIniEntry As String) As cFontRegistryEntry
+    Public Function FindByFontName(pFontFullName As String, pFontType As eFontType, poAtm As cATM, Optional ByRef pIniEntry As String = "") As cFontRegistryEntry
         Dim loOut As cFontRegistryEntry = Nothing
         Dim lsValue As String = ""
         Dim liIndex As Integer = -1

@@ -116,7 +116,8 @@ Public Class cFontRegistryCache
             End If
         Next
         If ret = "unknown" Then
-            ret = GetFontRegistryEntry(pFontFullName, pFontType, poAtm, Nothing, True)
+            Dim oEntry As cFontRegistryEntry = oGlobal.pFontRegistry.FindByFontName(pFontFullName, pFontType, poAtm)
+            If oEntry IsNot Nothing Then ret = oEntry.pValue.ToLower
         End If
         Return ret
     End Function

@@ -292,7 +292,7 @@ Namespace lorsarex
 
             If fr Is Nothing Then Return
 
-            If fr.IsValid <> fontindex.eFontValid.Valid Then Return
+            If fr.IsValid <> fontindex.eFontValid.IsValid Then Return
 
             ' These four fields are replaced together, and only from a valid row.
             _FaceName = fr.FaceName

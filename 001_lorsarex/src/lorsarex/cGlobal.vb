@@ -54,6 +54,9 @@ Public Class cGlobal
 
     Private _HedleyMuscroft As String = "http://www.codeproject.com/KB/vista/Vista_TaskDialog_Wrapper.aspx"
     Private _KevinGre As String = "http://www.codeproject.com/KB/vista/TaskDialogWinForms.aspx"
+    Private _JimParcells As String = "http://www.codeproject.com/vb/net/VbNetExpTree.asp"
+    Private _NickWaelti As String = "http://www.codeproject.com/vb/net/AlphaGradientPanel.asp"
+    Private _AngelaMcArthur As String = "http://www.graphics-author.example"
     Private _FolderMarker As String = "http://www.foldermarker.com"
     ''' <summary>
     ''' {0} is filled by UrlRegsoftOrderForm with the version minus its dots.
@@ -169,7 +172,7 @@ Public Class cGlobal
         _FontRegistry = New cFontRegistry
         _TypeKit = New cTypeKit
 
-        _OsPlatform = modSystem.GetOsConstant()
+        _OsPlatform = fontindex.modUI.GetOsConstant()
         ' A failed connectivity check counts as offline instead of failing construction.
         Try
             _HasInternet = bralerel.WebServices.modWebServices.CheckInternetConnection
@@ -189,7 +192,7 @@ Public Class cGlobal
 
         Dim sDefaultIndexFolder As String = ""
 
-        sDefaultIndexFolder = modUtility.GetFontsFolder & "," & _FontGroup.pPath
+        sDefaultIndexFolder = modSystem.GetSystemFontFolder() & "," & _FontGroup.pPath
         sDefaultIndexFolder = sDefaultIndexFolder.ToLower
 
         Try
@@ -529,6 +532,24 @@ Public Class cGlobal
     Public ReadOnly Property KevinGreHomePage() As String
         Get
             Return _KevinGre
+        End Get
+    End Property
+
+    Public ReadOnly Property JimParcellsHomePage() As String
+        Get
+            Return _JimParcells
+        End Get
+    End Property
+
+    Public ReadOnly Property NickWaeltiHomePage() As String
+        Get
+            Return _NickWaelti
+        End Get
+    End Property
+
+    Public ReadOnly Property AngelaMcArthurHomePage() As String
+        Get
+            Return _AngelaMcArthur
         End Get
     End Property
 

@@ -77,7 +77,7 @@ Namespace lorsarex
         '******************************************************************
 
         Sub New()
-            Dim sOSName As String = modSystem.GetOSVersionString
+            Dim sOSName As String = fontindex.modUI.GetOSVersionString
             Dim xml As String = Nothing
 
             Dim lOSName As String = Nothing

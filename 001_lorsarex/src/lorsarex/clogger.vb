@@ -80,7 +80,7 @@ Public Class cLogger
 
                 WriteLine($"{My.Computer.Info.OSFullName} {System.Environment.OSVersion.ServicePack}{vbCrLf}", True)
                 If IsWindows10OrBetter() = True Then WriteLine(GetWindows10BuildString, False)
-                WriteLine($"GetOSVersion() = {GetOSVersionString()}", True)
+                WriteLine($"GetOSVersion() = {fontindex.modUI.GetOSVersionString()}", True)
                 WriteLine($"GetOsMajorMinorVersion()= {GetOsMajorMinorVersion()}", True)
                 WriteLine($"Is XP SP3 or better? {IsXpSp3OrBetter()}", True)
 

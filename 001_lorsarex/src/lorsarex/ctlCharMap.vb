@@ -922,7 +922,7 @@ ByVal nCount As Int32) As Int32
 
           If _MouseCellIndex <= UBound(_CP) Then
             ' The tooltip text is the _CP entry read for the font's character set.
-            sX = _CP(_MouseCellIndex).Item(CType(_LogFont.elfLogFont.lfCharSet, eCharacterSet))
+            sX = _CP(_MouseCellIndex).pTooltip(CType(_LogFont.elfLogFont.lfCharSet, eCharacterSet))
             b = True
 
           End If

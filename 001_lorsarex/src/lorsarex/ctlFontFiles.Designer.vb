@@ -265,7 +265,6 @@ Partial Class ctlFontFiles
         '
         Me.PropertyGrid.CommandsDisabledLinkColor = System.Drawing.SystemColors.ControlText
         Me.PropertyGrid.CommandsVisibleIfAvailable = False
-        Me.PropertyGrid.DisabledItemForeColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(1, Byte), Integer), CType(CType(1, Byte), Integer), CType(CType(1, Byte), Integer))
         Me.PropertyGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PropertyGrid.HelpVisible = False
         Me.PropertyGrid.Location = New System.Drawing.Point(0, 15)

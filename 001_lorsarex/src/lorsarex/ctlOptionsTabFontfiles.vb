@@ -1,5 +1,7 @@
 Namespace lorsarex
 Public Class ctlOptionsTabFontfiles
+    ' The rebuild cache option has no box on this page; this one, never shown, holds it for the options form.
+    Friend chkRebuildCache As New CheckBox
 
     Private Sub ctlOptionsTabFontfiles_Load(sender As Object, e As _
         EventArgs) Handles Me.Load

@@ -4,6 +4,8 @@ Option Infer Off
 Namespace lorsarex
 Public Class ctlOptionsTabUI
     Inherits ctlOptionsTabBase
+    ' The visual styles option has no box on this page; this one, never shown, holds it for the options form.
+    Friend chkVisualStyles As New CheckBox
 
     Public Sub New()
         InitializeComponent()

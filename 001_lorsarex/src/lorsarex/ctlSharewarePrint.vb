@@ -9,7 +9,7 @@ Public Class ctlSharewarePrint
 
         ' The button fonts are assigned after this call, so they are the fonts the buttons end up
         ' with.
-        modGeneric.SetFormFont(Me)
+        modForms.SetFormFont(Me)
         cmdPaypal.Font = newFont
         cmdRegsoft.Font = newFont
         ' The designer gives these labels borders; they are removed at run time.

@@ -444,4 +444,19 @@ Public Enum eMapVirtualKeyMapTypes As Integer
     MAPVK_VK_TO_VSC = 0
     MAPVK_VSC_TO_VK = 1
 End Enum
+
+''' <summary>
+''' The pitch (low bits) and family (high nibble) of a LOGFONT's lfPitchAndFamily.
+''' </summary>
+Public Enum FontPitchAndFamily As Byte
+    DEFAULT_PITCH = 0
+    FIXED_PITCH = 1
+    VARIABLE_PITCH = 2
+    FF_DONTCARE = 0
+    FF_ROMAN = &H10
+    FF_SWISS = &H20
+    FF_MODERN = &H30
+    FF_SCRIPT = &H40
+    FF_DECORATIVE = &H50
+End Enum
 End Namespace

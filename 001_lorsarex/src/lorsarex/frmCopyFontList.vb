@@ -198,7 +198,7 @@ Public Class frmCopyFontList
                 nFntIndex = CInt(lvi.Tag)
                 fntFam = pFontList(nFntIndex)
                 sField = sFields
-                sField = sField.Replace("@fontname", fntFam.sFullName)
+                sField = sField.Replace("@fontname", fntFam.pFullName)
                 Select Case fntFam.nFontType
                     Case eFontType.OpenType
                         sFontType = "OpenType"
@@ -211,7 +211,7 @@ Public Class frmCopyFontList
                         sFontType = "unknown"
                 End Select
                 sField = sField.Replace("@fonttype", sFontType)
-                sFDFilePath = fntFam.sFontFile
+                sFDFilePath = fntFam.pFontFile
                 If bIncludeFullPath = False Then
                     ' Keep only the file name, e.g. "C:\Windows\Fonts\arial.ttf" becomes
                     ' "arial.ttf".
@@ -225,7 +225,7 @@ Public Class frmCopyFontList
                 End If
                 sField = sField.Replace("@resourcename", sFDRCPath)
                 sField = sField.Replace("@resourcesize", fntFam.sMetricFileSize)
-                sField = sField.Replace("@vendor", fntFam.oFontStringData.pVendor)
+                sField = sField.Replace("@vendor", fntFam.pFontIndexRow.Vendor)
                 ' Delimiters go in last, after every field placeholder has been replaced. No
                 ' placeholder is a prefix of another, so the order among the field replacements
                 ' does not matter.

@@ -813,7 +813,7 @@ Partial Public Class frmMain
 
         ' Chr throws ArgumentException outside -32768 to 65535. Values 128 to 255 are mapped
         ' through the current code page.
-        nCharPos = ctlTabSingleChar.Item(Chr(pANSI))
+        nCharPos = ctlTabSingleChar.ctlCharPanel.pIndexOfANSI(Chr(pANSI))
 
         ' -1 means the character is not in the font. Both views are then left where they were.
         If nCharPos > -1 Then

@@ -188,7 +188,7 @@ Partial Public Class frmMain
                 sSelectionErrorText += "Do you wish to continue?"
                 ' The placeholder is replaced only after the whole text is built. Replace swaps
                 ' every occurrence, including any inside the appended protected list.
-                sSelectionErrorText = sSelectionErrorText.Replace("@windows", GetOSVersionString())
+                sSelectionErrorText = sSelectionErrorText.Replace("@windows", fontindex.modUI.GetOSVersionString())
                 nSelectionError = TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sSelectionErrorCaption, sSelectionErrorText, _
                                                    "", "", "", eTaskDialogButtons.YesNo, _
                                                    eSysIcons.Warning, eSysIcons.Application)
@@ -510,7 +510,7 @@ Partial Public Class frmMain
                     "It is not recommended that you uninstall them." & vbCrLf & vbCrLf
                 sSelectionErrorText += oSystemFonts.pProtectedList & vbCrLf
                 sSelectionErrorText += "Do you wish to continue?"
-                sSelectionErrorText = sSelectionErrorText.Replace("@windows", GetOSVersionString())
+                sSelectionErrorText = sSelectionErrorText.Replace("@windows", fontindex.modUI.GetOSVersionString())
                 nSelectionError = TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, sSelectionErrorCaption, sSelectionErrorText, _
                                                    "", "", "", eTaskDialogButtons.YesNo, _
                                                    eSysIcons.Warning, eSysIcons.Application)

@@ -443,7 +443,7 @@ Public Class frmOptionsNew
         'Font File Page
         ctlFontFiles.txtFolder.Text = oGlobal.FontGroupFolder
         ' This box is display only; SaveSettings does not read it back.
-        ctlFontFiles.txtFontCache.Text = oGlobal.FontCache.FileName
+        ctlFontFiles.txtFontIndex.Text = oGlobal.pFontIndexer.pIndexPath
         ctlFontFiles.chkRebuildCache.Checked = oGlobal.Settings.GetBool(SettingKey.RefreshFontCache)
         'Sample Sheet Page
         ctlSampleSheets.chkPrintFontName.Checked = nSet.GetBool(SettingKey.SampleSheetPrintFontName)

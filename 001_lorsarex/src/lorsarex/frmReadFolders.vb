@@ -25,7 +25,7 @@ Public Class frmReadFolders
         ' The border is dropped and the window is clipped to a rounded region built from the
         ' designer size, so this must follow InitializeComponent.
         FormBorderStyle = Windows.Forms.FormBorderStyle.None
-        Me.Region = Shape.RoundedRegion(Size, _Radius, Shape.Corner.None)
+        Me.Region = New Region(DrawingHelper.RoundedRect(Point.Empty, Size, _Radius, Corner.None))
 
         lblCurrentFile.Text = ""
         lblCurrentFont.Text = ""
@@ -55,7 +55,7 @@ Public Class frmReadFolders
         Set(ByVal Value As String)
             _TopFolderLabel = Value
             ' PathEllipsis shortens the middle of the path so it fits the label width.
-            lblFolder.Text = CompactPath(Value, lblFolder.Width, lblFolder.Font, TextFormatFlags.PathEllipsis)
+            lblFolder.Text = bralerel.string.string.CompactPath(Value, lblFolder.Width, lblFolder.Font, TextFormatFlags.PathEllipsis)
         End Set
     End Property
 
@@ -77,7 +77,7 @@ Public Class frmReadFolders
         End Get
         Set(ByVal Value As String)
             _CurrentFile = Value
-            lblCurrentFile.Text = CompactPath(Value, lblCurrentFile.Width, lblCurrentFile.Font, TextFormatFlags.PathEllipsis)
+            lblCurrentFile.Text = bralerel.string.string.CompactPath(Value, lblCurrentFile.Width, lblCurrentFile.Font, TextFormatFlags.PathEllipsis)
             ' Repaint now, because the UI thread is busy reading and would not paint otherwise.
             lblCurrentFile.Refresh()
         End Set
@@ -136,7 +136,7 @@ Public Class frmReadFolders
         ' skipped.
         _CancelRead = True
         aDir.CancelRead = True
-        _EnumFontFolder.CancelRead()
+        _EnumFontFolder.eCancelRead()
     End Sub
 
     Private Sub EnumPath()
@@ -163,7 +163,7 @@ Public Class frmReadFolders
             ProgressBar.Maximum = aFiles.Count
             AddHandler _EnumFontFolder.FontRead, AddressOf _EnumFontFolder_FontRead
             AddHandler _EnumFontFolder.FontReadStart, AddressOf _EnumFontFolder_FontReadStart
-            _EnumFontFolder.FileList = aFiles
+            _EnumFontFolder.pFileList = aFiles
             _EnumFontFolder.ReadFonts()
             RemoveHandler _EnumFontFolder.FontRead, AddressOf _EnumFontFolder_FontRead
             RemoveHandler _EnumFontFolder.FontReadStart, AddressOf _EnumFontFolder_FontReadStart
@@ -177,7 +177,7 @@ Public Class frmReadFolders
 
     Private Sub aDir_DirectoryChange(ByVal pDirectoryName As String)
         lblStatus.Text = "Reading directory structure"
-        lblCurrentFont.Text = CompactPath(pDirectoryName, lblCurrentFont.Width, lblCurrentFont.Font, TextFormatFlags.PathEllipsis)
+        lblCurrentFont.Text = bralerel.string.string.CompactPath(pDirectoryName, lblCurrentFont.Width, lblCurrentFont.Font, TextFormatFlags.PathEllipsis)
         Application.DoEvents()
     End Sub
 
@@ -194,7 +194,7 @@ Public Class frmReadFolders
         Dim sFormat As String = "Reading file {0} of {1}"
 
         lblStatus.Text = String.Format(sFormat, FormatNumber(pCount, 0), FormatNumber(pTotal, 0))
-        lblCurrentFile.Text = CompactPath(pFilename, lblCurrentFile.Width, lblCurrentFile.Font, TextFormatFlags.PathEllipsis)
+        lblCurrentFile.Text = bralerel.string.string.CompactPath(pFilename, lblCurrentFile.Width, lblCurrentFile.Font, TextFormatFlags.PathEllipsis)
 
         ProgressBar.Value = pCount
 
@@ -220,7 +220,7 @@ Public Class frmReadFolders
 
         myRect.Width -= 1
         myRect.Height -= 1
-        borderPath = Shape.RoundedRectangle(myRect, _Radius, Shape.Corner.None)
+        borderPath = DrawingHelper.RoundedRect(myRect, _Radius, Corner.None)
 
         g2.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         g2.DrawPath(Pens.Black, borderPath)

@@ -29,7 +29,7 @@ Public Class frmRefreshFonts
         Call SetFormFont(Me)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         ' The region is built from the size at construction and does not follow later resizes.
-        Me.Region = Shape.RoundedRegion(Size, _Radius, Shape.Corner.None)
+        Me.Region = New Region(DrawingHelper.RoundedRect(Point.Empty, Size, _Radius, Corner.None))
 
         ' This is set after InitializeComponent because the setter writes to the controls.
         Me.pDialogMode = tDialogMode
@@ -122,7 +122,7 @@ Public Class frmRefreshFonts
         clientRect.Height -= 1
 
         'draw into the image buffer
-        Dim ray3 As Drawing2D.GraphicsPath = Shape.RoundedRectangle(clientRect, _Radius, Shape.Corner.None)
+        Dim ray3 As Drawing2D.GraphicsPath = DrawingHelper.RoundedRect(clientRect, _Radius, Corner.None)
         aBuffer.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         aBuffer.DrawPath(shadowPen, ray3)
 

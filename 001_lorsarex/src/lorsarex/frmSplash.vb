@@ -71,8 +71,8 @@ Public Class frmSplash
 		Dim lDPI_X As Integer = 0
 		Dim lDPI_Y As Integer = 0
 		' Added for 27-Mar-2012
-		Dim IconLarge As Bitmap = Nothing
-		Dim IconSmall As Bitmap = Nothing
+		Dim IconLarge As Image = Nothing
+		Dim IconSmall As Image = Nothing
 
 		' Justification		: Set the font for this particular form
 		SetFormFont(Me)

@@ -103,5 +103,12 @@ Module modFolderView
 		Return pResult
 	End Function
 
+	''' <summary> True when the path is on a drive of this machine; a network share or a
+	'''		mapped network drive is not local.</summary>
+	Public Function PathIsLocalPath(ByVal pPath As String) As Boolean
+		If String.IsNullOrEmpty(pPath) OrElse Not System.IO.Path.IsPathRooted(pPath) OrElse pPath.StartsWith("\\") Then Return False
+		Return New System.IO.DriveInfo(System.IO.Path.GetPathRoot(pPath)).DriveType <> System.IO.DriveType.Network
+	End Function
+
 End Module
 End Namespace

@@ -21,6 +21,7 @@ Module modGlobals
     Public bDisposePFC As Boolean = IsXpSp3OrBetter()
 
     Public oUnicodeLookup As cUnicodeLookup = Nothing
+    Public oVendorList As New cVendorList
 
 End Module
 End Namespace

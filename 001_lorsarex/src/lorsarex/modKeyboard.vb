@@ -8,6 +8,12 @@ Module modKeyboard
     <DllImport("User32.dll", EntryPoint:="ToAsciiEx")>
     Private Function ToAsciiEx(ByVal uVirtKey As Integer, ByVal uScanCode As Integer, ByVal lpbKeyState As Byte(), ByVal lpChar As Byte(), ByVal uFlags As Integer, ByVal dwhkl As Integer) As Integer
     End Function
+    <DllImport("User32.dll", EntryPoint:="MapVirtualKeyEx")>
+    Private Function MapVirtualKeyEx(ByVal uCode As Integer, ByVal uMapType As Integer, ByVal dwhkl As Integer) As Integer
+    End Function
+    <DllImport("User32.dll", EntryPoint:="ToUnicodeEx", CharSet:=CharSet.Unicode)>
+    Private Function ToUnicodeEx(ByVal wVirtKey As Integer, ByVal wScanCode As Integer, ByVal lpKeyState As Byte(), ByVal pwszBuff As String, ByVal cchBuff As Integer, ByVal wFlags As Integer, ByVal dwhkl As Integer) As Integer
+    End Function
     <DllImport("User32.dll", EntryPoint:="GetKeyboardState")>
     Private Function GetKeyboardState(ByVal pbKeyState As Byte()) As Integer
     End Function

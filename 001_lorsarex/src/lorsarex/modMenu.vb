@@ -1,3 +1,4 @@
+Imports lorsarex.cIcons
 Namespace lorsarex
 Module modMenu
 
@@ -578,7 +579,7 @@ Module modMenu
         lSetting = oGlobal.Settings.GetInt(SettingKey.MenuStyle, 0)
         If lSetting = eToolstripStyle.Undefined Then
 
-            lPlatform = modSystem.GetOsConstant()
+            lPlatform = fontindex.modUI.GetOsConstant()
             Select Case lPlatform
 
                 Case fontindex.eOsPlatform.XP
@@ -617,7 +618,7 @@ Module modMenu
         lSetting = oGlobal.Settings.GetInt(SettingKey.ToolbarStyle, 0)
         If lSetting = eToolstripStyle.Undefined Then
 
-            lPlatform = modSystem.GetOsConstant()
+            lPlatform = fontindex.modUI.GetOsConstant()
             Select Case lPlatform
 
                 Case fontindex.eOsPlatform.XP
@@ -656,7 +657,7 @@ Module modMenu
         lSetting = oGlobal.Settings.GetInt(SettingKey.UserInterfaceIcons, 0)
         If lSetting = eIconStyle.Undefined Then
 
-            lPlatform = modSystem.GetOsConstant()
+            lPlatform = fontindex.modUI.GetOsConstant()
             Select Case lPlatform
 
                 Case fontindex.eOsPlatform.XP

@@ -65,5 +65,52 @@ Module printing
 
         Return s
     End Function
+
+    ''' <summary>
+    ''' Prints the font entries of the Registry editor, one line each (the entry and its status),
+    ''' in the order given, on as many pages as they need.
+    ''' </summary>
+    Public Class cPrintRegistry
+        Private WithEvents _Doc As New PrintDocument
+        Private _Entries As List(Of cRegistryEditorEntry)
+        Private _Next As Integer = 0
+
+        Public Sub New(ByVal pEntries As List(Of cRegistryEditorEntry))
+            _Entries = pEntries
+            _Doc.DocumentName = "Font Registry Entries"
+        End Sub
+
+        Public Property pPrinterSettings As PrinterSettings
+            Get
+                Return _Doc.PrinterSettings
+            End Get
+            Set(ByVal value As PrinterSettings)
+                _Doc.PrinterSettings = value
+                _Doc.DefaultPageSettings = value.DefaultPageSettings
+            End Set
+        End Property
+
+        Public Sub Print()
+            _Next = 0
+            _Doc.Print()
+        End Sub
+
+        Private Sub _Doc_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles _Doc.PrintPage
+            Dim r As Rectangle = e.MarginBounds
+            Dim y As Single = r.Top
+            Using oTitle As New Font("Arial", 12, FontStyle.Bold), oText As New Font("Arial", 9)
+                e.Graphics.DrawString(_Doc.DocumentName, oTitle, Brushes.Black, r.Left, y)
+                y += oTitle.GetHeight(e.Graphics) * 2
+                Dim h As Single = oText.GetHeight(e.Graphics)
+                While _Next < _Entries.Count AndAlso y + h <= r.Bottom
+                    e.Graphics.DrawString(_Entries(_Next).pShortStatusText, oText, Brushes.Black, r.Left, y)
+                    e.Graphics.DrawString(_Entries(_Next).pRegistryString, oText, Brushes.Black, New RectangleF(r.Left + 100, y, r.Width - 100, h))
+                    y += h
+                    _Next += 1
+                End While
+            End Using
+            e.HasMorePages = _Next < _Entries.Count
+        End Sub
+    End Class
 End Module
 End Namespace
