@@ -17,7 +17,7 @@ Public Class cATM
     Private msAtmExePath As String
     Private mbHasType1Support As String
     Private msSystemFontFolder As String
-    Private msType1FontRegKey As String
+    Private msType1FontRegKey As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Type 1 Installer\Type 1 Fonts"
 
     Private Declare Function ATMProperlyLoaded Lib "atmlib.dll" () As Boolean
     Private Declare Function ATMGetBuildStr Lib "atmlib.dll" (ByRef lpBuildString As String) As Integer
@@ -99,8 +99,7 @@ Public Class cATM
     Public Sub New()
         ' Get ATM folder, font folder, and save result for later
         Select Case Environment.OSVersion.Platform
-            ' Only these two platforms set the Type 1 registry key, and every registry lookup
-            ' below reads it.
+            ' Every registry lookup below reads the Type 1 key; other platforms keep the NT key.
             Case PlatformID.Win32Windows
                 msType1FontRegKey = "SOFTWARE\Microsoft\Windows\CurrentVersion\Type 1 Installer\Type 1 Fonts"
             Case PlatformID.Win32NT

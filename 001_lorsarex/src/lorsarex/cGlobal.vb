@@ -193,7 +193,6 @@ Public Class cGlobal
         Dim sDefaultIndexFolder As String = ""
 
         sDefaultIndexFolder = modSystem.GetSystemFontFolder() & "," & _FontGroup.pPath
-        sDefaultIndexFolder = sDefaultIndexFolder.ToLower
 
         Try
             _FontIndexer = New lorsarex.fontindex.cFontIndexer(True)

@@ -1,0 +1,23 @@
+#!/bin/sh
+# Stand-in for Windows' own font registration, which the program reads to find each installed
+# font's file: writes this machine's fonts, as fontconfig lists them, into Mono's registry key
+# HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts, one value a font:
+# "Full Name (TrueType)" or "Full Name (OpenType)" = its file's path. Run once before the program.
+# Mono keeps the machine registry under $MONO_REGISTRY_PATH, else /etc/mono/registry.
+dir="${MONO_REGISTRY_PATH:-/etc/mono/registry}/LocalMachine/software/microsoft/windows nt/currentversion/fonts"
+mkdir -p "$dir" || exit 1
+{
+    echo '<values>'
+    fc-list --format '%{fullname[0]}|%{fontformat}|%{file}\n' | sort -u | while IFS='|' read -r name format file; do
+        case "$format" in
+            TrueType) kind=TrueType ;;
+            CFF) kind=OpenType ;;
+            *) continue ;;
+        esac
+        [ -n "$name" ] || continue
+        printf '<value name="%s (%s)"\ntype="string">%s</value>\n' \
+            "$(printf '%s' "$name" | sed 's/&/\&amp;/g; s/</\&lt;/g; s/"/\&quot;/g')" "$kind" \
+            "$(printf '%s' "$file" | sed 's/&/\&amp;/g; s/</\&lt;/g')"
+    done
+    echo '</values>'
+} > "$dir/values.xml"

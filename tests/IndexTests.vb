@@ -1,0 +1,28 @@
+Imports System.IO
+Imports Xunit
+Imports lorsarex.fontindex
+
+''' <summary>The font index as the program fills and searches it.</summary>
+Public Class IndexTests
+
+    <Fact>
+    Public Sub IndexerStoresFontsAndSearchFindsThem()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "idxtest")
+        Directory.CreateDirectory(sDir)
+        For Each f In {"DejaVuSans.ttf", "DejaVuSans-Bold.ttf", "DejaVuSerif.ttf"}
+            File.Copy("/usr/share/fonts/truetype/dejavu/" & f, Path.Combine(sDir, f), True)
+        Next
+        Dim idx As New cFontIndexer(False)
+        Dim done As New Threading.ManualResetEvent(False)
+        AddHandler idx.eIndexerStopped, Sub() done.Set()
+        idx.pFontIndex.mEmptyFontfileTable()
+        idx.pFolderList = New List(Of String) From {sDir}
+        idx.mStart()
+        Assert.True(done.WaitOne(60000))
+        Dim c As New cFontIndexRow With {.FullFamilyName = "%dejavu sans%"}
+        c.IsBold = True
+        Dim r = idx.pFontIndex.mFind(New ArrayList From {c}, cFontIndex.eAndOr.And)
+        Assert.Equal({"dejavusans-bold.ttf"}, r.Select(Function(x) x.FileName.ToLower))
+    End Sub
+
+End Class

@@ -1,8 +1,0 @@
-Imports Xunit
-
-Public Class SmokeTests
-    <Fact>
-    Public Sub Placeholder_Runs()
-        Assert.True(True)
-    End Sub
-End Class
