@@ -12,7 +12,7 @@ Public Class frmAbout
         picIcon.BorderStyle = BorderStyle.None
         picIcon.Image = My.Resources.app48
 
-        ' Runs after InitializeComponent, so the user's interface font reaches every control
+        ' Runs after InitializeComponent, so the interface font reaches every control
         ' already created.
         SetFormFont(Me)
 

@@ -9,7 +9,7 @@ Namespace lorsarex
 ''' </summary>
 Public Class cFontRegistry
     Inherits List(Of cFontRegistryEntry)
-    Private aKeys(), aKeysLower(), aValues() As String
+    Private aKeys() As String = {}, aKeysLower() As String = {}, aValues() As String = {}
     Private _FontIndexer As lorsarex.fontindex.cFontIndexer = Nothing
 
     ''' <summary>

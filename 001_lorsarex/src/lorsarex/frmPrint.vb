@@ -582,6 +582,8 @@ Public Class frmPrint
             lResult = SelectObject(lHdc, lResult)
             lResult = DeleteObject(lhFont)
         Next
+        gr.ReleaseHdc(lHdc)
+        gr.Dispose()
 
     End Sub
 
