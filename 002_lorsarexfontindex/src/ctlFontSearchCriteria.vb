@@ -79,7 +79,8 @@ Public Class ctlFontSearchCriteria
     End Sub
 
     Private Sub ctlFontSearchCriteria_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ClearCriteria()
+        ' Mono binds the criteria list before Load, so the editor for the bound criterion is shown here.
+        BindCriteriaLayout()
     End Sub
     Private Sub ClearCriteria()
         txtValue.Visible = False

@@ -133,17 +133,15 @@ Public Class frmIndexOptions
         Me.lvFolders.Items.Clear()
 
         For Each lPath As String In Me._IndexOptions.pFolderList
-            ' Paths are lowercased so the matches against the fonts and groups folders ignore
-            ' case.
-            lPath = lPath.ToLower
+            ' The matches against the fonts and groups folders ignore case; the path keeps its own.
 
             lImageIndex = eImageIndex.folder
             ' The first matching case wins, so if both folders are the same path, the Windows icon
             ' is used.
             Select Case True
-                Case Is = lPath = lWindowsFolder
+                Case Is = lPath.ToLower = lWindowsFolder
                     lImageIndex = eImageIndex.windows
-                Case Is = lPath = lGroupsFolder
+                Case Is = lPath.ToLower = lGroupsFolder
                     lImageIndex = eImageIndex.group
                 Case Else
                     lImageIndex = eImageIndex.folder
@@ -330,7 +328,6 @@ Public Class frmIndexOptions
         lDialog.ShowNewFolderButton = False
         If lDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             lFolder = lDialog.SelectedPath
-            lFolder = lFolder.ToLower
             ' Image index 1 is the plain folder icon. The path is added without checking whether
             ' it is already listed.
             Me.lvFolders.Items.Add(lFolder, 1)

@@ -5,8 +5,10 @@
  * - Fonts are answered by fontconfig, so they are true of this machine: EnumFontFamilies(Ex)A lists
  *   what fontconfig lists, Add/RemoveFontResource(Ex)A add and take away font files for this
  *   process, GetGlyphIndicesW and GetFontUnicodeRanges read the selected font's character map.
- * - Drawing and windows are a renderer this machine lacks: those calls draw nothing and answer
- *   plainly (handles that are not zero, text extents from the font's height).
+ * - Text drawn on a DC that Graphics.GetHdc handed out (Mono's is libgdiplus's own Graphics) goes
+ *   through libgdiplus, with the face, size, style and colour selected into the DC. Other drawing and
+ *   windows are a renderer this machine lacks: those calls draw nothing and answer plainly
+ *   (handles that are not zero, text extents from the font's height).
  * - InternetGetConnectedState answers from WINSTUB_CONNECTION (lan, modem, proxy or offline; lan
  *   when unset). ShellExecuteEx runs "winstub-open VERB FILE [PARAMETERS]" found on PATH.
  * Mapped by <dllmap> entries in App.config; built by App.vbproj with gcc.
@@ -477,7 +479,87 @@ intptr_t SaveDC(void *hdc) { return dc_swap(hdc, 3, 0); }
 int RestoreDC(void *hdc, int level) { return 1; }
 intptr_t CreateRectRgn(int x1, int y1, int x2, int y2) { return __sync_add_and_fetch(&next_rgn, 1); }
 long SelectClipRgn(void *hdc, void *rgn) { return 2; /* SIMPLEREGION */ }
-int TextOutW(void *hdc, int x, int y, char *s, int n) { if (s) vb_string(s); return 1; }
+
+/* libgdiplus: GdipGetDC gives the Graphics itself as the DC and marks it busy until GdipReleaseDC. */
+typedef struct { float x, y, w, h; } RectF;
+int GdipGetDC(void *g, void **hdc);
+int GdipReleaseDC(void *g, void *hdc);
+int GdipCreateFontFamilyFromName(const uint16_t *name, void *collection, void **family);
+int GdipDeleteFontFamily(void *family);
+int GdipCreateFont(void *family, float size, int style, int unit, void **font);
+int GdipDeleteFont(void *font);
+int GdipCreateSolidFill(uint32_t argb, void **brush);
+int GdipDeleteBrush(void *brush);
+int GdipCreateStringFormat(int flags, int language, void **format);
+int GdipSetStringFormatAlign(void *format, int align);
+int GdipDeleteStringFormat(void *format);
+int GdipDrawString(void *g, const uint16_t *s, int n, void *font, const RectF *rc, void *format, void *brush);
+int GdipMeasureString(void *g, const uint16_t *s, int n, void *font, const RectF *rc, void *format, RectF *box, int *fitted, int *lines);
+
+/* The handles made here (GetDC, GetWindowDC) are small numbers; a Graphics is a pointer. */
+static int is_graphics(void *hdc) { return (uintptr_t)hdc > 0xFFFF && (uintptr_t)hdc > (uintptr_t)next_dc; }
+
+/* Writes the first n UTF-16 units of UTF-8 text (all when n < 0) to w; returns their number. */
+static int to_utf16(const char *text, int n, uint16_t *w) {
+    const unsigned char *p = (const unsigned char *)text;
+    int units = 0;
+    for (uint32_t c; (n < 0 || units < n) && (c = utf8_next(&p)); )
+        if (c > 0xFFFF) { w[units++] = 0xD800 + ((c - 0x10000) >> 10); w[units++] = 0xDC00 + ((c - 0x10000) & 0x3FF); }
+        else w[units++] = c;
+    w[units] = 0;
+    return units;
+}
+
+/* Draws text in rc (align 0 near, 1 centre, 2 far; flags a StringFormat's), or measures it into box. */
+static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, int flags, RectF *box) {
+    uint16_t name[64], *w = malloc((strlen(text) + 1) * 2 * sizeof *w);
+    void *family = NULL, *font = NULL, *brush = NULL, *format = NULL, *g = hdc;
+    pthread_mutex_lock(&lock);
+    DC *d = dc_of(hdc);
+    Font *f = font_of(d->font);
+    FT_Face face = face_of(hdc);
+    LOGFONTA lf;
+    memset(&lf, 0, sizeof lf);
+    if (f) lf = f->lf;
+    char face_name[33]; memcpy(face_name, lf.lfFaceName, 32); face_name[32] = 0;
+    uint32_t argb = 0xFF000000 | (d->color & 0xFF) << 16 | (d->color & 0xFF00) | (d->color >> 16 & 0xFF);
+    pthread_mutex_unlock(&lock);
+    int units = to_utf16(text, n, w);
+    GdipReleaseDC(g, hdc);
+    to_utf16(face_name, -1, name);
+    if (GdipCreateFontFamilyFromName(name, NULL, &family) && face && face->family_name) {
+        to_utf16(face->family_name, 63, name);
+        GdipCreateFontFamilyFromName(name, NULL, &family);
+    }
+    int style = (lf.lfWeight >= 600) | (lf.lfItalic ? 2 : 0) | (lf.lfUnderline ? 4 : 0) | (lf.lfStrikeOut ? 8 : 0);
+    if (family) GdipCreateFont(family, lf.lfHeight ? abs(lf.lfHeight) : 16, style, 2 /* UnitPixel */, &font);
+    GdipCreateStringFormat(flags, 0, &format);
+    GdipSetStringFormatAlign(format, align);
+    GdipCreateSolidFill(argb, &brush);
+    int ok = font && !(box ? GdipMeasureString(g, w, units, font, &rc, format, box, NULL, NULL)
+                           : GdipDrawString(g, w, units, font, &rc, format, brush));
+    if (brush) GdipDeleteBrush(brush);
+    if (format) GdipDeleteStringFormat(format);
+    if (font) GdipDeleteFont(font);
+    if (family) GdipDeleteFontFamily(family);
+    GdipGetDC(g, &g);
+    free(w);
+    return ok;
+}
+
+/* x is the text's left, centre (TA_CENTER) or right (TA_RIGHT) as the DC's alignment says; y its top. */
+int TextOutW(void *hdc, int x, int y, char *s, int n) {
+    if (!s) return 1;
+    if (is_graphics(hdc)) {
+        pthread_mutex_lock(&lock);
+        int h = dc_of(hdc)->align & 6;
+        pthread_mutex_unlock(&lock);
+        RectF rc = {h == 6 ? x - 4096 : h == 2 ? x - 8192 : x, y, 8192, 8192};
+        gdip_text(hdc, s, n, rc, h == 6 ? 1 : h == 2 ? 2 : 0, 0x1000 /* NoWrap */, NULL);
+    }
+    vb_string(s);
+    return 1;
+}
 int DeleteDC(int hdc) { return 1; }
 
 intptr_t GetWindowDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }
@@ -485,6 +567,15 @@ intptr_t GetDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }
 
 /* Extents from the selected font's height: a line is |lfHeight| (16 without a font), a character half that. */
 int DrawTextW(void *hdc, char *text, int n, RECT *rc, unsigned fmt) {
+    if (text && rc && is_graphics(hdc)) { /* DT_CENTER 1, DT_RIGHT 2, DT_WORDBREAK 0x10, DT_CALCRECT 0x400 */
+        RectF r = {rc->left, rc->top, fmt & 0x10 ? rc->right - rc->left : 8192, 8192}, box = {0, 0, 0, 0};
+        int align = fmt & 1 ? 1 : fmt & 2 ? 2 : 0, flags = fmt & 0x10 ? 0 : 0x1000;
+        gdip_text(hdc, text, n, r, align, flags, &box);
+        if (fmt & 0x400) { rc->right = rc->left + (int)(box.w + 0.99f); rc->bottom = rc->top + (int)(box.h + 0.99f); }
+        else { r.h = rc->bottom - rc->top; gdip_text(hdc, text, n, r, align, flags, NULL); }
+        vb_string(text);
+        return (int)(box.h + 0.99f);
+    }
     pthread_mutex_lock(&lock);
     Font *f = font_of(dc_of(hdc)->font);
     int line = f && f->lf.lfHeight ? abs(f->lf.lfHeight) : 16;

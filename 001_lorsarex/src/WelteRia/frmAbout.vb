@@ -32,11 +32,11 @@ Public Class frmAbout
         lblCopyright.Text = oGlobal.appCopyright
 
         lnkProducer.Text = oGlobal.appProducer
-        ' appProducer is expected to contain this name, since the link covers only that substring
+        ' appProducer contains the company name, and the link covers only that substring
         ' of the producer text.
         lnkProducer.LinkArea = New LinkArea( _
-            oGlobal.appProducer.IndexOf("Brightpath Development"), _
-            "Brightpath Development".Length)
+            oGlobal.appProducer.IndexOf(oGlobal.appCompany), _
+            oGlobal.appCompany.Length)
 
         Dim lnk As LinkLabel.Link
         ' The designer gives this label LinkArea(0, 0), so these added links are its only

@@ -285,12 +285,23 @@ Module modUtility
 
         Return nPfcIndex
     End Function
+    ''' <summary>Mono's libgdiplus gives no metrics for a family of a private font collection; the
+    ''' same face by name, which AddFontResourceEx made known, does.</summary>
+    Private Function MetricsFont(ByVal pFont As System.Drawing.Font) As System.Drawing.Font
+        Try
+            pFont.FontFamily.GetEmHeight(pFont.Style)
+            Return pFont
+        Catch ex As ArgumentException
+            Return New Font(pFont.Name, pFont.Size, pFont.Style, pFont.Unit)
+        End Try
+    End Function
     Public Function GetAscentHeight(ByVal pFont As System.Drawing.Font, ByVal g As Graphics) As Integer
         Dim nAscent As Integer
         Dim nLineSpace As Integer
         Dim sngHeight As Single
         Dim sngAscent As Single
 
+        pFont = MetricsFont(pFont)
         ' Ascent is in design units, so it is scaled by pixel height over line spacing: ascent
         ' 1800, line spacing 2400 and height 20 px give 15.
         nAscent = pFont.FontFamily.GetCellAscent(pFont.Style)
@@ -310,6 +321,7 @@ Module modUtility
         Dim sngHeight As Single
         Dim sngDescent As Single
 
+        pFont = MetricsFont(pFont)
         nDescent = pFont.FontFamily.GetCellDescent(pFont.Style)
         nLineSpace = pFont.FontFamily.GetLineSpacing(pFont.Style)
         sngHeight = pFont.GetHeight(g)

@@ -959,7 +959,7 @@ Public Class frmRegistry
     ProgressSetVisible(True)
 
     ListViewClearItems()
-    ListViewBeginUpdate()
+    ' No BeginUpdate: Mono's ListView paints between the invoked adds and fails on the stale layout.
 
     ' Any exception here ends the read with whatever entries were added so far and shows no
     ' message. The EndUpdate and progress calls after the block still run, so the list view does
@@ -1165,10 +1165,10 @@ Public Class frmRegistry
   End Sub
 
   ''' <summary>
-  ''' Only the two platform IDs are mapped; any other returns an empty string.
+  ''' Only the two platform IDs are mapped; any other keeps the NT key.
   ''' </summary>
   Private Function GetFontRegistryKey() As String
-    Dim pREKey As String = ""
+    Dim pREKey As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
     '-- get the right registry key we need...
     Select Case Environment.OSVersion.Platform
       Case PlatformID.Win32Windows

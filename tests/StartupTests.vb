@@ -1,0 +1,33 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports lorsarex
+
+''' <summary>The program's start, as modMain.main joins it, behind the licence check.</summary>
+Public Class StartupTests
+
+    <Fact>
+    Public Sub MainWindowOpensWithTheInstalledFonts()
+        oGlobal = New cGlobal
+        oGlobal.Settings.AutoWrite = False
+        oRecentlyInstalled = New cRecentlyInstalled
+        oGlobal.FontGroup.InitFontGroup()
+        oUnicodeLookup = New cUnicodeLookup
+        ' modMain ends here for an expired copy: the main window is only built behind the check.
+        Assert.False(oGlobal.IsExpired)
+        oGlobal.mInitFontIndex()
+        Dim oSplash As New frmSplash
+        Dim oMain As New frmMain(New cLogger("log_test.txt", True, True, "Test log"), oSplash)
+        oSplash.Owner = oMain
+        oMain.Show()
+        For i As Integer = 1 To 50
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+        Assert.Equal(4, oMain.tabFonts.TabCount)
+        Assert.Equal(7, oMain.tabMain.TabCount)
+        ' The Installed Fonts list shows the fonts of this machine.
+        Assert.True(oMain.ctlInstalledFonts.ctlFLV.lv.Items.Count > 0)
+        oMain.Close()
+    End Sub
+
+End Class
