@@ -27,7 +27,16 @@ Public Class StartupTests
         Assert.Equal(7, oMain.tabMain.TabCount)
         ' The Installed Fonts list shows the fonts of this machine.
         Assert.True(oMain.ctlInstalledFonts.ctlFLV.lv.Items.Count > 0)
+        ' Closing an unregistered copy shows the licence notice, modal: answer it.
+        Dim t As New Timer With {.Interval = 500}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If TypeOf f Is frmShareware Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
         oMain.Close()
+        t.Stop()
     End Sub
 
 End Class

@@ -3,7 +3,8 @@
 # font's file: writes this machine's fonts, as fontconfig lists them, into Mono's registry key
 # HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts, one value a font:
 # "Full Name (TrueType)" or "Full Name (OpenType)" = its file's path; and the Fonts folder of the
-# user's shell folders (HKEY_CURRENT_USER\...\Explorer\Shell Folders), the machine's font folder.
+# user's shell folders (HKEY_CURRENT_USER\...\Explorer\Shell Folders): the folder that the DLL
+# stand-in's SHGetFolderPath names, where the program installs fonts.
 # Run once before the program. Mono keeps the machine registry under $MONO_REGISTRY_PATH, else
 # /etc/mono/registry, and the user's under ~/.mono/registry.
 dir="${MONO_REGISTRY_PATH:-/etc/mono/registry}/LocalMachine/software/microsoft/windows nt/currentversion/fonts"
@@ -25,4 +26,5 @@ mkdir -p "$dir" || exit 1
 } > "$dir/values.xml"
 user="$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/explorer/shell folders"
 mkdir -p "$user" || exit 1
-printf '<values>\n<value name="Fonts"\ntype="string">/usr/share/fonts</value>\n</values>\n' > "$user/values.xml"
+mkdir -p "$HOME/.local/share/fonts"
+printf '<values>\n<value name="Fonts"\ntype="string">%s</value>\n</values>\n' "$HOME/.local/share/fonts" > "$user/values.xml"

@@ -260,6 +260,8 @@ Public Class frmPrint
         If rdoCatalog.Checked Then
             If oCurrentCatalog IsNot Nothing Then ctlPrintPreview.ppMain.Document = oCurrentCatalog.Document
         End If
+        ' Mono's preview keeps the pages of the previous document until told to drop them.
+        ctlPrintPreview.ppMain.InvalidatePreview()
         ctlPrintPreview.Invalidate()
     End Sub
 

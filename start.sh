@@ -1,0 +1,15 @@
+#!/usr/bin/env bash
+# Builds and starts the program under Mono: fills Mono's font registry from fontconfig
+# (stubs/winstub/fontregistry.sh), starts the web-service stand-in beside the program and puts
+# the host-program stand-ins (stubs/host) on PATH. Without a display it runs under Xvfb.
+set -e
+cd "$(dirname "$0")"
+dotnet build 001_lorsarex/src/App.vbproj -nologo -v q
+dotnet build stubs/ServiceStandIn/ServiceStandIn.vbproj -nologo -v q
+sh stubs/winstub/fontregistry.sh
+(cd stubs/ServiceStandIn/bin/Debug/net48 && exec mono ServiceStandIn.exe 8731) &
+SERVICE=$!
+trap 'kill $SERVICE 2>/dev/null' EXIT
+export PATH="$PWD/stubs/host:$PATH" MONO_IOMAP=all
+APP=001_lorsarex/src/bin/Debug/net48/App.exe
+if [ -n "$DISPLAY" ]; then mono "$APP"; else xvfb-run -a -s "-screen 0 1280x1024x24" mono "$APP"; fi
