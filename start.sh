@@ -10,6 +10,9 @@ sh stubs/winstub/fontregistry.sh
 (cd stubs/ServiceStandIn/bin/Debug/net48 && exec mono ServiceStandIn.exe 8731) &
 SERVICE=$!
 trap 'kill $SERVICE 2>/dev/null' EXIT
-export PATH="$PWD/stubs/host:$PATH" MONO_IOMAP=all
+# PROCESSOR_ARCHITECTURE is always set on Windows, and the program reads it (cGlobal.CpuIs64Bit).
+export PATH="$PWD/stubs/host:$PATH" MONO_IOMAP=all PROCESSOR_ARCHITECTURE=AMD64
+# Printing goes to the PDF printer of CUPS (Debian cups and printer-driver-cups-pdf) where it runs.
+pgrep -x cupsd >/dev/null || cupsd 2>/dev/null || true
 APP=001_lorsarex/src/bin/Debug/net48/App.exe
 if [ -n "$DISPLAY" ]; then mono "$APP"; else xvfb-run -a -s "-screen 0 1280x1024x24" mono "$APP"; fi

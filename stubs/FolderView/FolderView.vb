@@ -258,8 +258,13 @@ Namespace LogicNP.FolderViewControl
             While node IsNot Nothing AndAlso Not String.Equals(node.Path, target, StringComparison.OrdinalIgnoreCase)
                 node.LoadChildren()
                 Dim nextNode As FOVTreeNode = Nothing
-                For Each n As FOVTreeNode In node.Nodes
-                    If IsUnder(target, n.Path) Then nextNode = n
+                For nPass As Integer = 1 To 2
+                    ' A folder made since this node was read is found by reading it again.
+                    If nPass = 2 Then node.RefreshChildren()
+                    For Each n As FOVTreeNode In node.Nodes
+                        If IsUnder(target, n.Path) Then nextNode = n
+                    Next
+                    If nextNode IsNot Nothing Then Exit For
                 Next
                 node = nextNode
             End While

@@ -11,7 +11,9 @@ dir="${MONO_REGISTRY_PATH:-/etc/mono/registry}/LocalMachine/software/microsoft/w
 mkdir -p "$dir" || exit 1
 {
     echo '<values>'
-    fc-list --format '%{fullname[0]}|%{fontformat}|%{file}\n' | sort -u | while IFS='|' read -r name format file; do
+    fc-list --format '%{fullname}|%{fullnamelang}|%{fontformat}|%{file}\n' | sort -u | while IFS='|' read -r names langs format file; do
+        # The last English full name is the legacy (GDI) one, as the DLL stand-in enumerates it.
+        name=$(printf '%s\n%s\n' "$names" "$langs" | awk -F, 'NR==1{n=split($0,a)} NR==2{split($0,l); b=a[1]; for(i=1;i<=n;i++) if(l[i]~/^en/) b=a[i]; print b}')
         case "$format" in
             TrueType) kind=TrueType ;;
             CFF) kind=OpenType ;;

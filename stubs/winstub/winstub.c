@@ -19,6 +19,7 @@
 #include <fontconfig/fcfreetype.h>
 #include <ft2build.h>
 #include FT_FREETYPE_H
+#include FT_TRUETYPE_TABLES_H
 #include <pthread.h>
 #include <stdint.h>
 #include <stdlib.h>
@@ -75,7 +76,7 @@ static const struct { int cs; const char *script; uint32_t csb; FcChar32 a, b; }
 
 typedef struct {
     char face[32], full[64], style[32], file[1024];
-    int index, weight, italic, mono, type, ntmflags;
+    int index, weight, italic, mono, type, ntmflags, family;
     uint32_t csb; /* code-page bits, as in FONTSIGNATURE.fsCsb[0] */
 } Entry;
 
@@ -108,6 +109,23 @@ static int entry_cmp(const void *a, const void *b) {
     return strcmp(x->full, y->full);
 }
 
+/* GDI's family bits from the OS/2 table: the PANOSE kind and serif style, else the IBM family class */
+static int os2_family(FT_Library lib, const char *file, int index) {
+    FT_Face f; int fam = 0;
+    if (!lib || FT_New_Face(lib, file, index, &f)) return 0;
+    TT_OS2 *os2 = FT_Get_Sfnt_Table(f, FT_SFNT_OS2);
+    if (os2) {
+        int kind = os2->panose[0], serif = os2->panose[1], cls = os2->sFamilyClass >> 8;
+        if (kind == 2 && serif >= 2) fam = serif >= 11 && serif <= 13 ? 0x20 /* FF_SWISS */ : 0x10 /* FF_ROMAN */;
+        else if (kind == 3 || cls == 10) fam = 0x40; /* FF_SCRIPT */
+        else if (kind == 4 || kind == 5 || cls == 9 || cls == 12) fam = 0x50; /* FF_DECORATIVE */
+        else if (cls >= 1 && cls <= 7) fam = 0x10;
+        else if (cls == 8) fam = 0x20;
+    }
+    FT_Done_Face(f);
+    return fam;
+}
+
 static Cache *cache_get(void) {
     pthread_mutex_lock(&lock);
     if (!cache) {
@@ -118,6 +136,8 @@ static Cache *cache_get(void) {
             FC_CHARSET, FC_CAPABILITY, (char *)0);
         FcFontSet *fs = FcFontList(NULL, pat, os);
         Cache *c = calloc(1, sizeof *c);
+        FT_Library lib = NULL;
+        FT_Init_FreeType(&lib);
         c->e = calloc(fs ? fs->nfont + 1 : 1, sizeof(Entry));
         for (int i = 0; fs && i < fs->nfont; i++) {
             FcPattern *p = fs->fonts[i];
@@ -135,6 +155,7 @@ static Cache *cache_get(void) {
             e->weight = FcWeightToOpenType((int)w);
             e->italic = FcPatternGetInteger(p, FC_SLANT, 0, &v) == FcResultMatch && v != FC_SLANT_ROMAN;
             e->mono = FcPatternGetInteger(p, FC_SPACING, 0, &v) == FcResultMatch && v >= FC_MONO;
+            e->family = e->mono ? 0x30 /* FF_MODERN */ : os2_family(lib, e->file, e->index);
             const char *fmt = FcPatternGetString(p, FC_FONTFORMAT, 0, &s) == FcResultMatch ? (char *)s : "";
             /* raster 1, device 2, TrueType 4; NTM_TT_OPENTYPE 0x40000, NTM_PS_OPENTYPE 0x20000, NTM_TYPE1 0x100000 */
             if (!strcmp(fmt, "TrueType")) {
@@ -159,6 +180,7 @@ static Cache *cache_get(void) {
                 c->e[n - 1].weight != c->e[i].weight || c->e[n - 1].italic != c->e[i].italic)
                 c->e[n++] = c->e[i];
         c->n = n;
+        if (lib) FT_Done_FreeType(lib);
         if (fs) FcFontSetDestroy(fs);
         FcObjectSetDestroy(os);
         FcPatternDestroy(pat);
@@ -200,8 +222,8 @@ static int call_back(const Entry *e, int cs, FONTENUMPROC proc, intptr_t lParam)
     lf.elfLogFont.lfOutPrecision = e->type == 1 ? 1 : 3;
     lf.elfLogFont.lfClipPrecision = 2;
     lf.elfLogFont.lfQuality = 1;
-    /* low bits: 1 fixed, 2 variable pitch; FF_MODERN 0x30 for monospaced faces */
-    lf.elfLogFont.lfPitchAndFamily = e->mono ? (1 | 0x30) : 2;
+    /* low bits: 1 fixed, 2 variable pitch; high nibble the family (FF_MODERN 0x30 for monospaced faces) */
+    lf.elfLogFont.lfPitchAndFamily = (e->mono ? 1 : 2) | e->family;
     copy_utf8(lf.elfLogFont.lfFaceName, e->face, 32);
     copy_utf8(lf.elfFullName, e->full, 64);
     copy_utf8(lf.elfStyle, e->style, 32);
@@ -212,7 +234,7 @@ static int call_back(const Entry *e, int cs, FONTENUMPROC proc, intptr_t lParam)
     tm.tmFirstChar = 0x20; tm.tmLastChar = 0xFF; tm.tmDefaultChar = 0x1F; tm.tmBreakChar = 0x20;
     tm.tmItalic = lf.elfLogFont.lfItalic; tm.tmCharSet = (uint8_t)cs;
     /* in TEXTMETRIC the low bit set means variable pitch; 4 TrueType, 2 vector, 8 device */
-    tm.tmPitchAndFamily = (e->mono ? 0x30 : 1) | (e->type == 4 ? 6 : e->type == 2 ? 0x0A : 0);
+    tm.tmPitchAndFamily = (e->mono ? 0 : 1) | e->family | (e->type == 4 ? 6 : e->type == 2 ? 0x0A : 0);
     tm.ntmFlags = e->ntmflags; tm.ntmSizeEM = 2048; tm.ntmCellHeight = height; tm.ntmAvgWidth = avg;
     tm.fsCsb[0] = e->csb;
     return proc(&lf, &tm, e->type, lParam);

@@ -55,6 +55,8 @@ Module modUtility
 
         oProcess.StartInfo.FileName = pPath
         oProcess.StartInfo.WindowStyle = pWindowStyle
+        ' Mono's shell start finds xdg-open for a folder or document but never runs it: hand it over.
+        If Environment.OSVersion.Platform = PlatformID.Unix AndAlso (IO.Directory.Exists(pPath) OrElse IO.File.Exists(pPath)) Then oProcess.StartInfo.FileName = "xdg-open" : oProcess.StartInfo.Arguments = """" & pPath & """"
 
         Try
             oProcess.Start()
@@ -105,7 +107,8 @@ Module modUtility
         End If
 
         Try
-            Process.Start(pURL)
+            ' Mono's shell start finds xdg-open for an address but never runs it: hand it over.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & pURL & """") Else Process.Start(pURL)
 
         Catch ex As Exception
             sTitle = "Printer's Apprentice could not connect to the Internet."

@@ -793,8 +793,10 @@ Public Class cEnumFontFolder
 
         bVert = ((lpNTM.ntmFlags And &H100000) = &H100000)
         bPS = ((lpNTM.ntmFlags And &H20000) = &H20000) Or ((lpNTM.ntmFlags And &H40000) = &H40000)
-        ' This runs for every matching font and overwrites the previous copy.
-        ' mbEnableFontSmoothing is passed through to the copied LOGFONT.
+        ' A lookup by family lists every style of it, so once a font is copied only the one with
+        ' the asked full name overwrites it. mbEnableFontSmoothing is passed through to the copied
+        ' LOGFONT.
+        If mbEnumerated And TmpStr2 <> _CurrentFont.pFullName Then Return 1
         CopyLogFont(lpNLF, _CurrentFont.tEnumLogFont, mbEnableFontSmoothing)
         CopyNewTextMetric(lpNTM, _CurrentFont.tNewTextMetric)
         mbEnumerated = True

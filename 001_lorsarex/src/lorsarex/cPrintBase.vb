@@ -169,6 +169,8 @@ Public MustInherit Class cPrintBase
         End Get
         Set(ByVal value As Boolean)
             _Printing = value
+            ' Mono's preview leaves its own controller on the document, so a print puts ours back.
+            If value Then myDoc.PrintController = New cPrintController()
         End Set
     End Property
 

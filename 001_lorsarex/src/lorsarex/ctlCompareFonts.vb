@@ -337,7 +337,6 @@ Public Class ctlCompareFonts
         pToolStripImage = Nothing
         pSolidBrush.Dispose()
         pSolidBrush = Nothing
-        pG.Dispose()
 
 
         pRect = Nothing

@@ -428,6 +428,8 @@ Public Class ctlFontListview
             rtn = colInstalled
         ElseIf aspect = "pSystem".ToLower OrElse aspect = "S".ToLower Then
             rtn = colSystem
+        ElseIf aspect = "H".ToLower Then
+            rtn = colHidden
         ElseIf aspect = "pFontFamily".ToLower Then
             rtn = colFamily
         ElseIf aspect = "pFileName".ToLower Then

@@ -128,7 +128,7 @@ Partial Class ctlFontTitlePanel
         'ctlFontTitlePanel
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
-        Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.Controls.Add(Me.lnkAction)
         Me.Controls.Add(Me.lblSystem)
         Me.Controls.Add(Me.imgSystem)

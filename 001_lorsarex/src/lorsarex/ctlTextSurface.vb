@@ -415,7 +415,9 @@ Public Class ctlTextSurface
 
         End Try
         ' The control resizes itself to the measured text height on every native paint. If the
-        ' first call throws, the height becomes 0.
+        ' first call throws, the height becomes 0. Mono drops the double buffer of a paint that
+        ' resizes the control, so a changed height asks for one more paint.
+        If Me.Height <> lnRowHeight Then Invalidate()
         Me.Height = lnRowHeight
         ' The old font is restored before DeleteObject, so the created font is no longer selected
         ' into the DC when it is freed.

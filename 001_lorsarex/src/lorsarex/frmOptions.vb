@@ -88,9 +88,13 @@ Public Class frmOptions
         ' pnlOptions.Size, so each page fits exactly instead of overrunning the client area and
         ' triggering the panel's AutoScroll bars.
         pnlOptions.BorderStyle = BorderStyle.None
+        ' The pages carry their own lblTitle at the top; the base class's caption band would cover it.
+        For Each oPage As ctlOptionsTabBase In pnlOptions.Controls : oPage.AlphaGradientPanel1.Visible = False : Next
         ' Pages are filled before the list is built because setting SelectedIndex in
         ' InitOptionsList raises SelectedIndexChanged and shows a page at once. HideAllPages must
-        ' also run first, or every page would stay visible under the selected one.
+        ' also run first, or every page would stay visible under the selected one. Under Mono each
+        ' page's Load (BorderStyle) recreates its window later; a page hidden by then stays blank.
+        Application.DoEvents()
         RestoreSettings()
         InitAllPages()
         HideAllPages()
