@@ -7,11 +7,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub MainWindowOpensWithTheInstalledFonts()
-        oGlobal = New cGlobal
-        oGlobal.Settings.AutoWrite = False
-        oRecentlyInstalled = New cRecentlyInstalled
-        oGlobal.FontGroup.InitFontGroup()
-        oUnicodeLookup = New cUnicodeLookup
+        EnsureGlobals()
         ' modMain ends here for an expired copy: the main window is only built behind the check.
         Assert.False(oGlobal.IsExpired)
         oGlobal.mInitFontIndex()

@@ -258,14 +258,15 @@ Namespace LogicNP.FolderViewControl
             While node IsNot Nothing AndAlso Not String.Equals(node.Path, target, StringComparison.OrdinalIgnoreCase)
                 node.LoadChildren()
                 Dim nextNode As FOVTreeNode = Nothing
-                For nPass As Integer = 1 To 2
-                    ' A folder made since this node was read is found by reading it again.
-                    If nPass = 2 Then node.RefreshChildren()
-                    For Each n As FOVTreeNode In node.Nodes
-                        If IsUnder(target, n.Path) Then nextNode = n
-                    Next
-                    If nextNode IsNot Nothing Then Exit For
+                For Each n As FOVTreeNode In node.Nodes
+                    If IsUnder(target, n.Path) Then nextNode = n
                 Next
+                If nextNode Is Nothing AndAlso Directory.Exists(target) Then
+                    ' A folder made since this node was read is added to it.
+                    Dim sRest As String = target.Substring(If(node.Path.EndsWith(Path.DirectorySeparatorChar), node.Path.Length, node.Path.Length + 1))
+                    AddFolderNodes(node.Nodes, {Path.Combine(node.Path, sRest.Split(Path.DirectorySeparatorChar)(0))})
+                    nextNode = CType(node.Nodes(node.Nodes.Count - 1), FOVTreeNode)
+                End If
                 node = nextNode
             End While
             If node Is Nothing Then Return Nothing
