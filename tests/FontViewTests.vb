@@ -5,14 +5,6 @@ Imports lorsarex
 ''' <summary>The font view tabs: the style a font file is shown in, and the compare list's drawing.</summary>
 Public Class FontViewTests
 
-    ''' <summary>A font of the Font Files tab, as cEnumFontFolder reads it.</summary>
-    Private Shared Function FontFileFont(ByVal pFullName As String) As cFontFamily
-        EnsureGlobals()
-        Dim ff As New cFontFamily With {.pFullName = pFullName, .sFaceName = "DejaVu Sans", .nFontType = eFontType.TrueType}
-        Call New cEnumFontFolder().EnumSingleFont(ff)
-        Return ff
-    End Function
-
     <Fact>
     Public Sub FontFileIsShownInItsOwnStyle()
         ' Enumerating the family lists every style: the font keeps the one whose full name is its own.

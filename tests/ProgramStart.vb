@@ -9,5 +9,15 @@ Friend Module ProgramStart
         oRecentlyInstalled = New cRecentlyInstalled
         oGlobal.FontGroup.InitFontGroup()
         oUnicodeLookup = New cUnicodeLookup
+        oGlobal.mInitFontIndex()
     End Sub
+
+    ''' <summary>A font of the Font Files tab, as cEnumFontFolder reads it.</summary>
+    Friend Function FontFileFont(ByVal pFullName As String, Optional ByVal pFaceName As String = "DejaVu Sans") As cFontFamily
+        EnsureGlobals()
+        Dim ff As New cFontFamily With {.pFullName = pFullName, .sFaceName = pFaceName, .nFontType = eFontType.TrueType,
+            .pFontFile = "/usr/share/fonts/truetype/dejavu/" & pFullName.Replace(" ", "") & ".ttf"}
+        Call New cEnumFontFolder().EnumSingleFont(ff)
+        Return ff
+    End Function
 End Module

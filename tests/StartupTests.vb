@@ -8,9 +8,8 @@ Public Class StartupTests
     <Fact>
     Public Sub MainWindowOpensWithTheInstalledFonts()
         EnsureGlobals()
-        ' modMain ends here for an expired copy: the main window is only built behind the check.
+        ' modMain ends before this for an expired copy: the main window is only built behind the check.
         Assert.False(oGlobal.IsExpired)
-        oGlobal.mInitFontIndex()
         Dim oSplash As New frmSplash
         Dim oMain As New frmMain(New cLogger("log_test.txt", True, True, "Test log"), oSplash)
         oSplash.Owner = oMain
