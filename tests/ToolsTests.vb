@@ -52,4 +52,18 @@ Public Class ToolsTests
         Assert.Equal({"http://example.test/faq#a", sDir}, File.ReadAllLines(sLog).OrderBy(Function(x) x.Length).Reverse().ToArray())
     End Sub
 
+    <Fact>
+    Public Sub ScreensOpenWithTheirResources()
+        EnsureGlobals()
+        ' Each reads its images and texts through its resources; About also joins the global texts.
+        For Each f As Form In New Form() {New frmShareware(frmShareware.LicenseDisplayMode.InApplication), New frmSharewarePrint,
+                                         New frmRegistry, New frmRegistryEdit, New frmAbout,
+                                         New lorsarex.fontindex.frmIndex(oGlobal.pFontIndexOptions)}
+            f.Show()
+            Application.DoEvents()
+            f.Close()
+            f.Dispose()
+        Next
+    End Sub
+
 End Class
