@@ -399,6 +399,11 @@ Namespace LogicNP.FolderViewControl
             Dim node As FOVTreeNode = TryCast(e.Node, FOVTreeNode)
             If node Is Nothing Then Exit Sub
             Dim label As String = If(e.Label, node.Text)
+            ' A name that cannot be a folder name is refused before anyone hears of it.
+            If label.Length = 0 OrElse label.IndexOfAny(Path.GetInvalidFileNameChars()) > -1 Then
+                e.CancelEdit = True
+                Exit Sub
+            End If
             Dim args As New FolderViewNodeLabelEditEventArgs(node, label)
             RaiseEvent AfterLabelEdit(Me, args)
             If args.Cancel OrElse e.CancelEdit OrElse label = node.Text Then Exit Sub

@@ -517,6 +517,12 @@ int GdipSetStringFormatAlign(void *format, int align);
 int GdipDeleteStringFormat(void *format);
 int GdipDrawString(void *g, const uint16_t *s, int n, void *font, const RectF *rc, void *format, void *brush);
 int GdipMeasureString(void *g, const uint16_t *s, int n, void *font, const RectF *rc, void *format, RectF *box, int *fitted, int *lines);
+int GdipSaveGraphics(void *g, unsigned *state);
+int GdipRestoreGraphics(void *g, unsigned state);
+int GdipResetWorldTransform(void *g);
+int GdipSetPageUnit(void *g, int unit);
+int GdipSetPageScale(void *g, float scale);
+int GdipGetDpiX(void *g, float *dpi);
 
 /* The handles made here (GetDC, GetWindowDC) are small numbers; a Graphics is a pointer. */
 static int is_graphics(void *hdc) { return (uintptr_t)hdc > 0xFFFF && (uintptr_t)hdc > (uintptr_t)next_dc; }
@@ -532,7 +538,13 @@ static int to_utf16(const char *text, int n, uint16_t *w) {
     return units;
 }
 
-/* Draws text in rc (align 0 near, 1 centre, 2 far; flags a StringFormat's), or measures it into box. */
+/* Draws text in rc (align 0 near, 1 centre, 2 far; flags a StringFormat's), or measures it into box.
+   A DC's coordinates are device pixels from the page's corner, so the Graphics' transform and page
+   unit are set aside meanwhile for Display, which is a pixel on a screen and 1/100 inch on a printer
+   (a dpi above the screen's 96): there the text's place and size are scaled by 100/dpi (libgdiplus'
+   printer pages ignore the page scale, and clip to a layout rectangle wrongly, so there it clips not).
+   A positive lfHeight is the cell height (the OS/2 table's win ascent and descent), a negative one
+   the character (em) height. */
 static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, int flags, RectF *box) {
     uint16_t name[64], *w = malloc((strlen(text) + 1) * 2 * sizeof *w);
     void *family = NULL, *font = NULL, *brush = NULL, *format = NULL, *g = hdc;
@@ -545,25 +557,40 @@ static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, in
     if (f) lf = f->lf;
     char face_name[33]; memcpy(face_name, lf.lfFaceName, 32); face_name[32] = 0;
     uint32_t argb = 0xFF000000 | (d->color & 0xFF) << 16 | (d->color & 0xFF00) | (d->color >> 16 & 0xFF);
+    TT_OS2 *os2 = face ? FT_Get_Sfnt_Table(face, FT_SFNT_OS2) : NULL;
+    float em = lf.lfHeight ? abs(lf.lfHeight) : 16;
+    if (lf.lfHeight > 0 && os2 && os2->usWinAscent + os2->usWinDescent)
+        em = em * face->units_per_EM / (os2->usWinAscent + os2->usWinDescent);
     pthread_mutex_unlock(&lock);
     int units = to_utf16(text, n, w);
     GdipReleaseDC(g, hdc);
+    unsigned state = 0;
+    float dpi = 96;
+    GdipGetDpiX(g, &dpi);
+    GdipSaveGraphics(g, &state);
+    GdipResetWorldTransform(g);
+    GdipSetPageUnit(g, 1 /* UnitDisplay */);
+    GdipSetPageScale(g, 1);
+    float k = dpi > 96 ? 100 / dpi : 1;
+    RectF at = {rc.x * k, rc.y * k, rc.w * k, rc.h * k};
     to_utf16(face_name, -1, name);
     if (GdipCreateFontFamilyFromName(name, NULL, &family) && face && face->family_name) {
         to_utf16(face->family_name, 63, name);
         GdipCreateFontFamilyFromName(name, NULL, &family);
     }
     int style = (lf.lfWeight >= 600) | (lf.lfItalic ? 2 : 0) | (lf.lfUnderline ? 4 : 0) | (lf.lfStrikeOut ? 8 : 0);
-    if (family) GdipCreateFont(family, lf.lfHeight ? abs(lf.lfHeight) : 16, style, 2 /* UnitPixel */, &font);
-    GdipCreateStringFormat(flags, 0, &format);
+    if (family) GdipCreateFont(family, em * k, style, 0 /* UnitWorld */, &font);
+    GdipCreateStringFormat(k < 1 ? flags | 0x4000 /* NoClip */ : flags, 0, &format);
     GdipSetStringFormatAlign(format, align);
     GdipCreateSolidFill(argb, &brush);
-    int ok = font && !(box ? GdipMeasureString(g, w, units, font, &rc, format, box, NULL, NULL)
-                           : GdipDrawString(g, w, units, font, &rc, format, brush));
+    int ok = font && !(box ? GdipMeasureString(g, w, units, font, &at, format, box, NULL, NULL)
+                           : GdipDrawString(g, w, units, font, &at, format, brush));
+    if (ok && box) { box->x /= k; box->y /= k; box->w /= k; box->h /= k; }
     if (brush) GdipDeleteBrush(brush);
     if (format) GdipDeleteStringFormat(format);
     if (font) GdipDeleteFont(font);
     if (family) GdipDeleteFontFamily(family);
+    GdipRestoreGraphics(g, state);
     GdipGetDC(g, &g);
     free(w);
     return ok;

@@ -157,7 +157,7 @@ Public Class frmAbout
         Dim sUrl As String = oGlobal.UrlCompanyBlog
 
         ' An empty URL setting leaves the link inert instead of starting a process.
-        If sUrl.Length > 0 Then Process.Start(sUrl)
+        If sUrl.Length > 0 Then LaunchURL(sUrl)
 
     End Sub
 
@@ -166,7 +166,7 @@ Public Class frmAbout
 
         Dim sUrl As String = oGlobal.UrlCompanyHomePage
 
-        If sUrl.Length > 0 Then Process.Start(sUrl)
+        If sUrl.Length > 0 Then LaunchURL(sUrl)
 
 
     End Sub

@@ -31,7 +31,7 @@ Public Class frmExpired
         Dim softwareurl As String = oGlobal.UrlCompanyHomePage
         ' An empty address does nothing; the link's own text is never opened.
         If softwareurl.Length > 0 Then
-            System.Diagnostics.Process.Start(softwareurl)
+            LaunchURL(softwareurl)
         End If
     End Sub
 

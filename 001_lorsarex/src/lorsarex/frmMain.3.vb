@@ -246,9 +246,13 @@ Partial Public Class frmMain
 
         Select Case nNewWindowState
 
+            ' Mono raises Resize while a window shown from the tray is still Minimized, so only the
+            ' change into Minimized hides it.
             Case FormWindowState.Minimized
-                TrayIcon.Visible = True
-                Me.Visible = False
+                If nPrevWindowState <> FormWindowState.Minimized Then
+                    TrayIcon.Visible = True
+                    Me.Visible = False
+                End If
 
             ' Only a restore straight from Minimized to Normal brings the window back from the
             ' tray. A Normal resize that follows any other state changes nothing.

@@ -1,0 +1,59 @@
+Imports System.IO
+Imports Microsoft.Win32
+Imports Xunit
+Imports lorsarex
+
+''' <summary>Installing and uninstalling fonts as frmInstallFonts and frmUninstallFonts do.</summary>
+Public Class InstallTests
+
+    Private Const FONTS_KEY As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
+
+    Private Shared Function RegisteredFile(ByVal pIniEntry As String) As String
+        Using k As RegistryKey = Registry.LocalMachine.OpenSubKey(FONTS_KEY)
+            Return CStr(k.GetValue(pIniEntry))
+        End Using
+    End Function
+
+    Private Shared Function Manager(ByVal pFile As String, ByVal pIniEntry As String) As cFontManager
+        EnsureGlobals()
+        Return New cFontManager With {.pLogger = New cLogger("log_install_test.txt", False, False, "Test"),
+            .pFontFile = pFile, .pFontName = "Install Test Mono", .pIniEntry = pIniEntry, .pFontType = eFontType.TrueType}
+    End Function
+
+    <Fact>
+    Public Sub FontInstalledInPlaceIsRegisteredAndMovedAwayOnUninstall()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "Install Test")
+        Dim sMoved As String = Path.Combine(Path.GetTempPath(), "Moved Test")
+        For Each d In {sDir, sMoved}
+            If Directory.Exists(d) Then Directory.Delete(d, True)
+            Directory.CreateDirectory(d)
+        Next
+        Dim sFile As String = Path.Combine(sDir, "InstallTestMono.ttf")
+        File.Copy("/usr/share/fonts/truetype/dejavu/DejaVuSansMono.ttf", sFile)
+        Dim sEntry As String = "Install Test Mono (TrueType)"
+
+        Dim m As cFontManager = Manager(sFile, sEntry)
+        m.pTargetOption = FontInstallTargetOption.nLeaveInPlace
+        Assert.Equal(fmResultCode.Success, m.Install().ResultCode)
+        ' Left in place: the registry names the file where it is, capitals kept.
+        Assert.Equal(sFile, RegisteredFile(sEntry))
+
+        m = Manager(sFile, sEntry)
+        m.pUninstallTargetOption = FontUninstallTargetOption.nMoveFonts
+        m.pTargetFolder = sMoved
+        Assert.Equal(fmResultCode.Success, m.Uninstall().ResultCode)
+        Assert.Null(RegisteredFile(sEntry))
+        Assert.False(File.Exists(sFile))
+        Assert.True(File.Exists(Path.Combine(sMoved, "InstallTestMono.ttf")))
+    End Sub
+
+    <Fact>
+    Public Sub SystemFontsAreGuardedFromUninstall()
+        EnsureGlobals()
+        Dim s As New cSystemFonts
+        s.pFilesToCheck = New ArrayList({"arial.ttf", "mine.ttf"})
+        Assert.Equal(1, CInt(s.pProtectedCount))
+        Assert.Contains("arial.ttf", s.pProtectedList)
+    End Sub
+
+End Class
