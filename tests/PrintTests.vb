@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.IO
 Imports Xunit
@@ -6,11 +7,10 @@ Imports lorsarex
 ''' <summary>The printed outputs, read through the print preview as frmPrint shows them.</summary>
 Public Class PrintTests
 
-    <Fact>
-    Public Sub CatalogPreviewsTheChosenFonts()
+    ''' <summary>Previews the Single Column catalog of the fonts; returns its pages' dark pixels.</summary>
+    Private Shared Function PreviewCatalog(ByVal pFonts As cFontFamily(), ByRef pPages As Integer) As Integer
         Dim oList As New cFontFamilyCollection
-        oList.Add(FontFileFont("DejaVu Sans"))
-        oList.Add(FontFileFont("DejaVu Serif", "DejaVu Serif"))
+        For Each f In pFonts : oList.Add(f) : Next
         Dim oCatalog As New cPrintCatalog
         oCatalog.pFontsToPrint = oList
         oCatalog.Style = New cFontSheet("Single Column - 1 Line", "", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pdl", "catalog1-single.xml"))
@@ -18,7 +18,29 @@ Public Class PrintTests
         Dim oPreview As New PreviewPrintController
         oCatalog.Document.PrintController = oPreview
         oCatalog.Document.Print()
-        Assert.Single(oPreview.GetPreviewPageInfo())
+        Dim aPages As PreviewPageInfo() = oPreview.GetPreviewPageInfo()
+        pPages = aPages.Length
+        Dim nDark As Integer = 0
+        Using bmp As New Bitmap(aPages(0).Image)
+            For x As Integer = 0 To bmp.Width - 1 Step 2
+                For y As Integer = 0 To bmp.Height - 1 Step 2
+                    If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then nDark += 1
+                Next
+            Next
+        End Using
+        Return nDark
+    End Function
+
+    <Fact>
+    Public Sub CatalogPreviewsEachChosenFont()
+        Dim nPages As Integer
+        Dim nOne As Integer = PreviewCatalog({FontFileFont("DejaVu Sans")}, nPages)
+        Assert.Equal(1, nPages)
+        Dim nThree As Integer = PreviewCatalog({FontFileFont("DejaVu Sans"), FontFileFont("DejaVu Serif", "DejaVu Serif"),
+                                                FontFileFont("DejaVu Sans Mono", "DejaVu Sans Mono")}, nPages)
+        Assert.Equal(1, nPages)
+        ' Each font's line is drawn on the page, in its own face.
+        Assert.True(nThree > nOne * 1.5, nOne & " / " & nThree)
     End Sub
 
 End Class

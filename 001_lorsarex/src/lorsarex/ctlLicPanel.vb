@@ -28,6 +28,13 @@ Public Class ctlLicPanel
         End Try
     End Sub
 
+    ' Mono rebuilds a window whose BorderStyle changes once it exists and leaves the old copy on
+    ' screen, so the border that Load drops is dropped before the window is made.
+    Protected Overrides Sub CreateHandle()
+        If Not IsDevEnv() Then Me.BorderStyle = BorderStyle.None
+        MyBase.CreateHandle()
+    End Sub
+
     Private Sub ctlLicPanel_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim link As LinkLabel.Link
