@@ -137,8 +137,9 @@ Public Class frmException
             Case "email"
                 url = url.Replace("@url", oGlobal.UrlEmail)
                 url = url.Replace("@subject", "Printer's Apprentice Exception")
-                ' Opens the mailto URL with the system's default mail handler.
-                System.Diagnostics.Process.Start(url)
+                ' Opens the mailto URL with the system's default mail handler (through LaunchURL,
+                ' which hands it to the host where Mono's shell start can't).
+                LaunchURL(url)
 
 
         End Select
