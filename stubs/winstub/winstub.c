@@ -621,7 +621,11 @@ int DrawTextW(void *hdc, char *text, int n, RECT *rc, unsigned fmt) {
         int align = fmt & 1 ? 1 : fmt & 2 ? 2 : 0, flags = fmt & 0x10 ? 0 : 0x1000;
         gdip_text(hdc, text, n, r, align, flags, &box);
         if (fmt & 0x400) { rc->right = rc->left + (int)(box.w + 0.99f); rc->bottom = rc->top + (int)(box.h + 0.99f); }
-        else { r.h = rc->bottom - rc->top; gdip_text(hdc, text, n, r, align, flags, NULL); }
+        else { /* drawn in rc, where centred or right-aligned text is placed, clipped unless DT_NOCLIP (0x100) */
+            r.h = rc->bottom - rc->top;
+            if (rc->right > rc->left) r.w = rc->right - rc->left;
+            gdip_text(hdc, text, n, r, align, fmt & 0x100 ? flags | 0x4000 : flags, NULL);
+        }
         vb_string(text);
         return (int)(box.h + 0.99f);
     }

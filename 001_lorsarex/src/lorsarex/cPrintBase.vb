@@ -151,6 +151,16 @@ Public MustInherit Class cPrintBase
 
     Protected MustOverride Sub myDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
+    ''' <summary>
+    ''' Mono's PrintDocument ignores OriginAtMargins, so the page origin is moved to the margins
+    ''' here, as .NET does, before a subclass draws the page.
+    ''' </summary>
+    Private Sub myDoc_OriginAtMargins(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles myDoc.PrintPage
+        If myDoc.OriginAtMargins AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+            e.Graphics.TranslateTransform(e.MarginBounds.Left - e.PageSettings.HardMarginX, e.MarginBounds.Top - e.PageSettings.HardMarginY)
+        End If
+    End Sub
+
 
     Protected MustOverride Sub myDoc_EndPrint(ByVal sender As Object, ByVal e As PrintEventArgs)
 

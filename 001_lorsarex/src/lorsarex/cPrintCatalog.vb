@@ -61,8 +61,10 @@ Namespace lorsarex
             _PDL.pHKL = pHKL
             _PDL.FileName = _Style.Path
             _WaterMark = _Style.Name
-            ' The template is loaded once per print job and reused for every page.
+            ' The template is loaded once per print job and reused for every page. Its margins
+            ' are the page's, as DrawTextOnControl places text from them.
             _PDL.ReadXML()
+            myDoc.DefaultPageSettings.Margins = New Printing.Margins(_PDL.Margins.Left, _PDL.Margins.Right, _PDL.Margins.Top, _PDL.Margins.Bottom)
 
         End Sub
 
