@@ -43,4 +43,23 @@ Public Class PrintTests
         Assert.True(nThree > nOne * 1.5, nOne & " / " & nThree)
     End Sub
 
+    <Fact>
+    Public Sub SampleSheetsPrintAPageForEachFont()
+        Dim oList As New cFontFamilyCollection
+        oList.Add(FontFileFont("DejaVu Sans"))
+        oList.Add(FontFileFont("DejaVu Serif", "DejaVu Serif"))
+        ' As frmPrint passes its sample sheet list, with the chosen sheets marked to print.
+        Dim oSheets As New cFontSheetCollection
+        For Each sFile In {"fontinfo.xml", "keyboard.xml"}
+            oSheets.Add(New cFontSheet(sFile, "", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pdl", sFile)) With {.PrintMe = True})
+        Next
+        Dim oSample As New cPrintSample
+        oSample.pFontsToPrint = oList
+        oSample.pPrintSelection = oSheets
+        Dim oPreview As New PreviewPrintController
+        oSample.Document.PrintController = oPreview
+        oSample.Document.Print()
+        Assert.Equal(4, oPreview.GetPreviewPageInfo().Length)
+    End Sub
+
 End Class
