@@ -16,7 +16,17 @@ Public Class WebServiceTests
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Dim t As New Thread(Sub() AppDomain.CurrentDomain.ExecuteAssembly(Path.Combine(sDir, "ServiceStandIn.exe"), {CStr(port)})) With {.IsBackground = True}
         t.Start()
-        Thread.Sleep(1000)
+        ' Wait until the stand-in listens.
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do
+            Try
+                Using c As New TcpClient("127.0.0.1", port)
+                End Using
+                Exit Do
+            Catch ex As SocketException When sw.ElapsedMilliseconds < 15000
+                Thread.Sleep(200)
+            End Try
+        Loop
         Dim ws As New lorsarex.svcBRALEREL.services With {.Url = "http://127.0.0.1:" & port & "/services.asmx"}
         ws.LogStartup("8.2.40.1", False)
         Assert.Contains(vbTab & "8.2.40.1" & vbTab & "false", File.ReadAllText(Path.Combine(sDir, "startups.log")))
