@@ -338,6 +338,8 @@ Namespace LogicNP.FolderViewControl
                 AddFolderNodes(Nodes, {Normalize(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)), Path.GetPathRoot(Path.GetFullPath("."))})
             End If
             EndUpdate()
+            ' A folder tree always has a folder selected, the first one at start.
+            If SelectedNode Is Nothing AndAlso Nodes.Count > 0 Then SelectedNode = Nodes(0)
         End Sub
 
         Friend Shared Function Normalize(ByVal pPath As String) As String

@@ -152,6 +152,7 @@ Partial Class ctlFontFiles
         Me.chkIncludeSub.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.chkIncludeSub.AutoSize = True
         Me.chkIncludeSub.Location = New System.Drawing.Point(3, 121)
+        Me.chkIncludeSub.Margin = New System.Windows.Forms.Padding(3, 0, 3, 0)
         Me.chkIncludeSub.Name = "chkIncludeSub"
         Me.chkIncludeSub.Size = New System.Drawing.Size(115, 16)
         Me.chkIncludeSub.TabIndex = 2

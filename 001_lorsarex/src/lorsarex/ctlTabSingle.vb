@@ -317,7 +317,7 @@ Public Class ctlTabSingle
   End Sub
 
   Private Sub ctlCharPanel_Resize(sender As Object, e As EventArgs) Handles ctlCharPanel.Resize
-
+    ctlCharPanel.mRefreshFontDisplay()
   End Sub
   ''' <summary>
   ''' Sets the character trackbar's range to 1 through the panel's glyph count and keeps the shown
