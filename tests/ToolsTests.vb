@@ -57,7 +57,7 @@ Public Class ToolsTests
         EnsureGlobals()
         ' Each reads its images and texts through its resources; About also joins the global texts.
         For Each f As Form In New Form() {New frmShareware(frmShareware.LicenseDisplayMode.InApplication), New frmSharewarePrint,
-                                         New frmRegistry, New frmRegistryEdit, New frmAbout,
+                                         New frmRegistry, New frmRegistryEdit, New frmAbout, New frmExpired, New frmEnterCode,
                                          New lorsarex.fontindex.frmIndex(oGlobal.pFontIndexOptions)}
             f.Show()
             Application.DoEvents()
