@@ -14,5 +14,10 @@ trap 'kill $SERVICE 2>/dev/null' EXIT
 export PATH="$PWD/stubs/host:$PATH" MONO_IOMAP=all PROCESSOR_ARCHITECTURE=AMD64
 # Printing goes to the PDF printer of CUPS (Debian cups and printer-driver-cups-pdf) where it runs.
 pgrep -x cupsd >/dev/null || cupsd 2>/dev/null || true
+# Debian's printer-driver-cups-pdf adds its queue only where cupsd ran at install time: add it here.
+for i in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
+lpstat -p >/dev/null 2>&1 || { lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd \
+    -o printer-is-shared=no && lpadmin -d PDF; } || true
+for i in $(seq 20); do lpstat -p >/dev/null 2>&1 && break; sleep 0.5; done
 APP=001_lorsarex/src/bin/Debug/net48/App.exe
 if [ -n "$DISPLAY" ]; then mono "$APP"; else xvfb-run -a -s "-screen 0 1280x1024x24" mono "$APP"; fi
