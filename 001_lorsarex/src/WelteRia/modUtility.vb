@@ -80,7 +80,7 @@ Module modUtility
         Dim sTitle As String = ""
 
         oProcInfo.FileName = "explorer.exe"
-        oProcInfo.Arguments = "/select," & pFileName
+        oProcInfo.Arguments = "/select,""" & pFileName & """"
         oProcInfo.WindowStyle = pWindowStyle
         Try
             Process.Start(oProcInfo)
