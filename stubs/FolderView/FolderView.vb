@@ -376,6 +376,8 @@ Namespace LogicNP.FolderViewControl
             If e.Button <> MouseButtons.Right Then Exit Sub
             Dim node As FOVTreeNode = TryCast(GetNodeAt(e.Location), FOVTreeNode)
             If node Is Nothing Then Exit Sub
+            ' As a shell folder tree does, the right-clicked folder becomes the selected one.
+            SelectedNode = node
             Dim args As New PopupContextMenuEventArgs(node)
             RaiseEvent PopupContextMenu(Me, args)
             If Not args.Cancel AndAlso _ContextMenu IsNot Nothing Then _ContextMenu.Show(Me, e.Location)
