@@ -2,7 +2,8 @@
 ' serves. Written from the program's callers (ctlFontFiles, modFolderView, frmAddtoFontGroup): a
 ' TreeView over the real folders of this machine that loads children when a node is expanded,
 ' reports the selected folder, creates and renames folders, and raises the events the program
-' handles.
+' handles. A tree rooted at a folder follows the folders made, removed or renamed under it, as a
+' shell folder tree does from the shell's change notices.
 Imports System.IO
 
 Namespace LogicNP.FolderViewControl
@@ -160,6 +161,26 @@ Namespace LogicNP.FolderViewControl
             If fv IsNot Nothing Then fv.AddFolderNodes(Nodes, FolderView.SubFolders(_Path, fv.ShowHiddenObjects))
         End Sub
 
+        ''' <summary>Adds the subfolders made and takes out those removed since this folder was read.</summary>
+        Friend Sub SyncChildren()
+            Dim fv As FolderView = TryCast(TreeView, FolderView)
+            If fv Is Nothing Then Exit Sub
+            Dim folders As List(Of String) = FolderView.SubFolders(_Path, fv.ShowHiddenObjects)
+            If Not _Loaded Then
+                ' Unread, the node only shows whether it can be expanded.
+                If Nodes.Count = 0 AndAlso folders.Count > 0 Then Nodes.Add(New TreeNode())
+                If Nodes.Count > 0 AndAlso folders.Count = 0 Then Nodes.Clear()
+                Exit Sub
+            End If
+            For Each c As FOVTreeNode In Nodes.OfType(Of FOVTreeNode).ToList()
+                If Not folders.Contains(c.Path) Then c.Remove()
+            Next
+            Dim known As New HashSet(Of String)(Nodes.OfType(Of FOVTreeNode).Select(Function(c) c.Path))
+            For i As Integer = 0 To folders.Count - 1
+                If Not known.Contains(folders(i)) Then fv.InsertFolderNode(Nodes, Math.Min(i, Nodes.Count), folders(i))
+            Next
+        End Sub
+
         ''' <summary>Takes this node out of the tree once its folder is gone.</summary>
         Public Sub Delete()
             Remove()
@@ -178,6 +199,7 @@ Namespace LogicNP.FolderViewControl
         Private _RootFolder As String = ""
         Private _Loaded As Boolean
         Private _ContextMenu As ContextMenuStrip
+        Private _Watcher As FileSystemWatcher
 
         Public Event Initialize(ByVal sender As Object, ByVal e As InitializeEventArgs)
         Public Event NodeAdd(ByVal sender As Object, ByVal e As FolderViewEventArgs)
@@ -313,12 +335,53 @@ Namespace LogicNP.FolderViewControl
 
         Friend Sub AddFolderNodes(ByVal pNodes As TreeNodeCollection, ByVal pPaths As IEnumerable(Of String))
             For Each p As String In pPaths
-                Dim node As New FOVTreeNode(p)
-                ' A placeholder child gives the node its expand button until its folders are read.
-                If SubFolders(p, ShowHiddenObjects).Count > 0 Then node.Nodes.Add(New TreeNode())
-                pNodes.Add(node)
-                RaiseEvent NodeAdd(Me, New FolderViewEventArgs(node))
+                InsertFolderNode(pNodes, pNodes.Count, p)
             Next
+        End Sub
+
+        Friend Sub InsertFolderNode(ByVal pNodes As TreeNodeCollection, ByVal pIndex As Integer, ByVal pPath As String)
+            Dim node As New FOVTreeNode(pPath)
+            ' A placeholder child gives the node its expand button until its folders are read.
+            If SubFolders(pPath, ShowHiddenObjects).Count > 0 Then node.Nodes.Add(New TreeNode())
+            pNodes.Insert(pIndex, node)
+            RaiseEvent NodeAdd(Me, New FolderViewEventArgs(node))
+        End Sub
+
+        ''' <summary>While the tree has a window, watches the folders under its root folder.</summary>
+        Private Sub WatchRoot()
+            If _Watcher IsNot Nothing Then _Watcher.Dispose()
+            _Watcher = Nothing
+            If Not IsHandleCreated OrElse _RootFolder.Length = 0 OrElse Not Directory.Exists(_RootFolder) Then Exit Sub
+            _Watcher = New FileSystemWatcher(_RootFolder) With {.IncludeSubdirectories = True, .NotifyFilter = NotifyFilters.DirectoryName}
+            AddHandler _Watcher.Created, AddressOf FolderChanged
+            AddHandler _Watcher.Deleted, AddressOf FolderChanged
+            AddHandler _Watcher.Renamed, AddressOf FolderChanged
+            _Watcher.EnableRaisingEvents = True
+        End Sub
+
+        ''' <summary>Called on the watcher's thread: the folder that holds the change is read again on the tree's.</summary>
+        Private Sub FolderChanged(ByVal sender As Object, ByVal e As FileSystemEventArgs)
+            Try
+                BeginInvoke(New Action(Of String)(AddressOf SyncFolder), Path.GetDirectoryName(e.FullPath))
+                If TypeOf e Is RenamedEventArgs Then BeginInvoke(New Action(Of String)(AddressOf SyncFolder), Path.GetDirectoryName(CType(e, RenamedEventArgs).OldFullPath))
+            Catch ex As InvalidOperationException
+                ' The tree's window is gone: there is nothing to show.
+            End Try
+        End Sub
+
+        Private Sub SyncFolder(ByVal pPath As String)
+            ' Only the nodes already read are followed down to the folder.
+            Dim target As String = Normalize(pPath)
+            Dim node As FOVTreeNode = Nothing
+            Dim nodes As TreeNodeCollection = Me.Nodes
+            Dim found As Boolean = True
+            While found AndAlso (node Is Nothing OrElse Not String.Equals(node.Path, target, StringComparison.OrdinalIgnoreCase))
+                found = False
+                For Each n As FOVTreeNode In nodes.OfType(Of FOVTreeNode)
+                    If IsUnder(target, n.Path) Then node = n : nodes = n.Nodes : found = True : Exit For
+                Next
+            End While
+            If found Then node.SyncChildren()
         End Sub
 
         Private Sub EnsureLoaded()
@@ -338,6 +401,7 @@ Namespace LogicNP.FolderViewControl
                 AddFolderNodes(Nodes, {Normalize(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)), Path.GetPathRoot(Path.GetFullPath("."))})
             End If
             EndUpdate()
+            WatchRoot()
             ' A folder tree always has a folder selected, the first one at start.
             If SelectedNode Is Nothing AndAlso Nodes.Count > 0 Then SelectedNode = Nodes(0)
         End Sub
@@ -356,7 +420,14 @@ Namespace LogicNP.FolderViewControl
 
         Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
             MyBase.OnHandleCreated(e)
+            If _Loaded Then WatchRoot()
             EnsureLoaded()
+        End Sub
+
+        Protected Overrides Sub OnHandleDestroyed(ByVal e As EventArgs)
+            If _Watcher IsNot Nothing Then _Watcher.Dispose()
+            _Watcher = Nothing
+            MyBase.OnHandleDestroyed(e)
         End Sub
 
         Protected Overrides Sub OnBeforeExpand(ByVal e As TreeViewCancelEventArgs)
