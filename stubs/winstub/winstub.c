@@ -541,8 +541,9 @@ static int to_utf16(const char *text, int n, uint16_t *w) {
 /* Draws text in rc (align 0 near, 1 centre, 2 far; flags a StringFormat's), or measures it into box.
    A DC's coordinates are device pixels from the page's corner, so the Graphics' transform and page
    unit are set aside meanwhile for Display, which is a pixel on a screen and 1/100 inch on a printer
-   (a dpi above the screen's 96): there the text's place and size are scaled by 100/dpi (libgdiplus'
-   printer pages ignore the page scale, and clip to a layout rectangle wrongly, so there it clips not).
+   (a dpi above the screen's 96): there the text's place and size are scaled by 72/dpi, as libgdiplus'
+   printer pages take a text's units as points (and ignore the page scale, and clip to a layout
+   rectangle where the text is not, so there it clips not).
    A positive lfHeight is the cell height (the OS/2 table's win ascent and descent), a negative one
    the character (em) height. */
 static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, int flags, RectF *box) {
@@ -571,7 +572,7 @@ static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, in
     GdipResetWorldTransform(g);
     GdipSetPageUnit(g, 1 /* UnitDisplay */);
     GdipSetPageScale(g, 1);
-    float k = dpi > 96 ? 100 / dpi : 1;
+    float k = dpi > 96 ? 72 / dpi : 1;
     RectF at = {rc.x * k, rc.y * k, rc.w * k, rc.h * k};
     to_utf16(face_name, -1, name);
     if (GdipCreateFontFamilyFromName(name, NULL, &family) && face && face->family_name) {

@@ -153,10 +153,12 @@ Public MustInherit Class cPrintBase
 
     ''' <summary>
     ''' Mono's PrintDocument ignores OriginAtMargins, so the page origin is moved to the margins
-    ''' here, as .NET does, before a subclass draws the page.
+    ''' here, as .NET does, before a subclass draws the page. Mono hands every page of a job the
+    ''' same Graphics, so the last page's shift is undone first.
     ''' </summary>
     Private Sub myDoc_OriginAtMargins(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles myDoc.PrintPage
         If myDoc.OriginAtMargins AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+            e.Graphics.ResetTransform()
             e.Graphics.TranslateTransform(e.MarginBounds.Left - e.PageSettings.HardMarginX, e.MarginBounds.Top - e.PageSettings.HardMarginY)
         End If
     End Sub
@@ -215,6 +217,26 @@ Public MustInherit Class cPrintBase
     Public Sub New()
         Document.PrinterSettings = oGlobal.PrinterSettings
         Document.PrintController = New cPrintController()
+    End Sub
+
+    ''' <summary>
+    ''' Draws text in its box as the preview does. A printer page of Mono (a dpi above the screen's)
+    ''' draws text 100/72 too large and too far from the origin, its 1/100-inch units taken as
+    ''' points, while lines go right, and clips the text to where its box would be. There the text
+    ''' is scaled back and clipped to its box here.
+    ''' </summary>
+    Friend Shared Sub DrawPageString(ByVal g As Graphics, ByVal s As String, ByVal f As Font, ByVal b As Brush, ByVal r As RectangleF, ByVal sf As StringFormat)
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse g.DpiX <= 96 Then
+            g.DrawString(s, f, b, r, sf)
+            Return
+        End If
+        Dim oState As Drawing2D.GraphicsState = g.Save()
+        If (sf.FormatFlags And StringFormatFlags.NoClip) = 0 AndAlso r.Width > 0 AndAlso r.Height > 0 Then g.IntersectClip(r)
+        g.ScaleTransform(0.72F, 0.72F)
+        Dim sfNoClip As New StringFormat(sf)
+        sfNoClip.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoClip
+        g.DrawString(s, f, b, r, sfNoClip)
+        g.Restore(oState)
     End Sub
 
     ''' <summary>
@@ -338,7 +360,7 @@ Public MustInherit Class cPrintBase
         e.Graphics.FillRectangle(Brushes.White, _MyRect)
         ' Centre alignment makes X the horizontal middle of each line. Y moves up by half the text
         ' height so the block is centred vertically.
-        e.Graphics.DrawString(myString, DrawFont, Brushes.Red, imgButtonX, imgButtonY - (imgBtnHeight_StringSize / 2), sf)
+        DrawPageString(e.Graphics, myString, DrawFont, Brushes.Red, New RectangleF(imgButtonX, imgButtonY - (imgBtnHeight_StringSize / 2), 0, 0), sf)
 
         'Clean things up
         _MyPen.Dispose()

@@ -844,7 +844,7 @@ Public Class cPrintKeyboard
                 ' Other keys go through the GDI path, which uses the LOGFONT of the chosen family.
                 If pKey.IsSpecialKey Or sm = False Then
                     g.TextRenderingHint = System.Drawing.Text.TextRenderingHint.SystemDefault
-                    g.DrawString(pChar, lLabelFont, Brushes.Black, pKey.Rect, sf)
+                    cPrintBase.DrawPageString(g, pChar, lLabelFont, Brushes.Black, pKey.Rect, sf)
                 Else
                     DrawTextOnControl(pChar, pDisplayFont.Height, g, pKey.Rect)
                 End If
@@ -856,7 +856,7 @@ Public Class cPrintKeyboard
             If pPrintKeyLabel And pChar.Length > 0 And Not pKey.IsSpecialKey Then
                 Dim lRect As Rectangle
                 lRect = New Rectangle(pKey.Rect.Right - 10, pKey.Rect.Bottom - 12, 10, 12)
-                g.DrawString(pChar, pKeyLabelFont, Brushes.Black, lRect)
+                cPrintBase.DrawPageString(g, pChar, pKeyLabelFont, Brushes.Black, lRect, New StringFormat)
                 lRect = Nothing
             End If
 

@@ -439,7 +439,7 @@ Public Class cSampleSheetPDL
                     If bDrawWin32 Then
                         Me.DrawTextOnControl(sText, oDrawFontFamily, CInt(fFont.SizeInPoints), g, Rectangle.Round(r), el)
                     Else
-                        g.DrawString(sText, fFont, brush, r, oStringFormat)
+                        cPrintBase.DrawPageString(g, sText, fFont, brush, r, oStringFormat)
                     End If
                 Catch ex As Exception
                 End Try
@@ -513,6 +513,10 @@ Public Class cSampleSheetPDL
     ''' come out as 0.
     ''' </summary>
     Private Sub DrawTextOnControl(ByVal pTextToDraw As String, ByVal pFontFamily As cFontFamily, ByVal pSize As Integer, ByVal pG As System.Drawing.Graphics, ByVal pRect As Rectangle, ByVal pSheetElement As cSampleSheetElement)
+        ' DrawText clips to its box, which a printer page of Mono does not (see DrawPageString),
+        ' so on a printer the Graphics clips it.
+        Dim oState As Drawing2D.GraphicsState = pG.Save()
+        If pRect.Width > 0 AndAlso pRect.Height > 0 AndAlso pG.DpiX > 96 Then pG.IntersectClip(pRect)
         Dim hDC As IntPtr = pG.GetHdc()
         Dim lf As ENUMLOGFONT = pFontFamily.tEnumLogFont
         Dim hOldFont As Integer, hFont As Integer, nRet As Integer
@@ -593,6 +597,7 @@ Public Class cSampleSheetPDL
         nRet = SelectObject(hDC, hOldFont)
         nRet = DeleteObject(hFont)
         pG.ReleaseHdc(hDC)
+        pG.Restore(oState)
         hFont = 0
 
         ' We can control the output of text by using the value of the format
