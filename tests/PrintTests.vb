@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.Diagnostics
 Imports System.Drawing.Printing
 Imports System.IO
 Imports Xunit
@@ -60,6 +61,34 @@ Public Class PrintTests
         oSample.Document.PrintController = oPreview
         oSample.Document.Print()
         Assert.Equal(4, oPreview.GetPreviewPageInfo().Length)
+    End Sub
+
+    <Fact>
+    Public Sub PrintedCatalogHoldsEachFontNameAndPageNumber()
+        Dim oList As New cFontFamilyCollection
+        Dim aNames As String() = {"DejaVu Sans", "DejaVu Serif", "DejaVu Sans Mono"}
+        For Each sName In aNames : oList.Add(FontFileFont(sName, sName)) : Next
+        ' Catalog 2 as frmPrint offers it: a page a font, each with its name and page number.
+        Dim sFile As String = If(bralerel.printing.IsA4Paper, "catalog2A4.xml", "catalog2.xml")
+        Dim oCatalog As New cPrintCatalog
+        oCatalog.pFontsToPrint = oList
+        oCatalog.Style = New cFontSheet("Catalog 2", "", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pdl", sFile))
+        oCatalog.Title = "Test catalog"
+        ' Printed as Print does, through the printer's own page, into a file rather than the queue.
+        Dim sPs As String = Path.Combine(Path.GetTempPath(), "printtest-" & Guid.NewGuid().ToString("N"))
+        oCatalog.Document.PrinterSettings = New PrinterSettings With {.PrintToFile = True, .PrintFileName = sPs & ".ps"}
+        oCatalog.pPrinting = True
+        oCatalog.Document.Print()
+        ' Ghostscript makes the PDF, which keeps only the text not clipped away, then reads its text.
+        For Each sArgs In {"-sDEVICE=pdfwrite -o " & sPs & ".pdf " & sPs & ".ps", "-sDEVICE=txtwrite -o " & sPs & ".txt " & sPs & ".pdf"}
+            Process.Start(New ProcessStartInfo("gs", "-q " & sArgs) With {.UseShellExecute = False}).WaitForExit()
+        Next
+        Dim aLines As String() = File.ReadAllLines(sPs & ".txt")
+        For Each sExt In {".ps", ".pdf", ".txt"} : File.Delete(sPs & sExt) : Next
+        For i As Integer = 0 To aNames.Length - 1
+            Assert.Contains(aLines, Function(l) l.Trim() = aNames(i))
+            Assert.Contains(aLines, Function(l) l.Trim() = CStr(i + 1))
+        Next
     End Sub
 
 End Class
