@@ -9,7 +9,7 @@ Public Class ToolsTests
     <Fact>
     Public Sub OptionsPageShowsItsControls()
         EnsureGlobals()
-        Dim bInPage As Boolean = False, bBandHidden As Boolean = False, nPages As Integer = 0
+        Dim bInPage As Boolean = False, bBandHidden As Boolean = False, nPages As Integer = 0, nLines As Integer() = Nothing
         Using f As New frmOptions
             ' As Tools > Options opens it: modal, in the General mode.
             f.pOptionsMode = eOptionsMode.General
@@ -22,6 +22,8 @@ Public Class ToolsTests
                                    ' The page's controls sit in the page's own window, and the base caption band is hidden.
                                    bInPage = f.ctlTabFontViewing.grpGeneral.Parent.Handle = f.ctlTabFontViewing.Handle
                                    bBandHidden = Not f.ctlTabFontViewing.AlphaGradientPanel1.Visible
+                                   ' Each sample text list holds its 15 lines once, though Mono recreates the pages' windows.
+                                   nLines = {f.ctlFontCatalog.cboSampleText1.Items.Count, f.ctlSampleSheets.cboSampleText4.Items.Count}
                                    f.Close()
                                End Sub
             ' Load pumps messages itself, so the check starts once the dialog is shown.
@@ -31,6 +33,7 @@ Public Class ToolsTests
         Assert.Equal(8, nPages)
         Assert.True(bInPage)
         Assert.True(bBandHidden)
+        Assert.Equal({15, 15}, nLines)
     End Sub
 
     <Fact>

@@ -4,6 +4,16 @@ Namespace lorsarex
 ''' </summary>
 Public Class ctlOptionsTabBase
 
+    ''' <summary>
+    ''' Load comes once, before the page is first shown. Mono raises it again each time a BorderStyle
+    ''' change recreates the page's window (the page's own Load, frmOptions' pnlOptions), which
+    ''' filled the pages' lists three times.
+    ''' </summary>
+    Private bLoaded As Boolean
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        If Not bLoaded Then bLoaded = True : MyBase.OnLoad(e)
+    End Sub
+
     Private Sub ctlOptionsTabBase_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub

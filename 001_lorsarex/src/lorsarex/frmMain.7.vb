@@ -429,12 +429,12 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Refresh is bound to the menu item and to the refresh events of the font files, installed
-    ''' fonts and search controls.
+    ''' Refresh is bound to the menu item and to the refresh events of the font files, font groups,
+    ''' installed fonts and search controls.
     ''' </summary>
     Private Sub mnuToolsRefreshFontList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
     Handles mnuToolsRefreshFontList.Click, _
-    ctlFontFiles.emnuRefresh_Click, ctlInstalledFonts.emnuRefresh_Click, _
+    ctlFontFiles.emnuRefresh_Click, ctlFontGroups.emnuRefresh_Click, ctlInstalledFonts.emnuRefresh_Click, _
     ctlFontSearch.emnuRefresh_Click
         ' DoEvents handles pending window messages first, so the closing menu repaints before the
         ' refresh starts.
@@ -478,7 +478,7 @@ Partial Public Class frmMain
             sMsg = "The font groups folder is either missing or invalid." & vbCrLf & vbCrLf
             sMsg &= "Would you like to use the Options to set up your font groups folder?"
             If cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg, _
-                                        "", "", "", eTaskDialogButtons.OK, eSysIcons.Information, eSysIcons.Information) = _
+                                        "", "", "", eTaskDialogButtons.YesNo, eSysIcons.Information, eSysIcons.Information) = _
                                         DialogResult.Yes Then
                 Me.ShowOptionsDialog(eOptionsPage.General)
             End If
