@@ -99,15 +99,15 @@ Partial Class ctlFontSearchUI
         Me.lnkRemove.ActiveLinkColor = System.Drawing.Color.Blue
         Me.lnkRemove.AutoSize = True
         Me.lnkRemove.Image = My.Resources.Resources.delete16_7
-        Me.lnkRemove.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lnkRemove.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.lnkRemove.Location = New System.Drawing.Point(57, 0)
         Me.lnkRemove.Name = "lnkRemove"
-        Me.lnkRemove.Padding = New System.Windows.Forms.Padding(20, 2, 0, 2)
+        Me.lnkRemove.Padding = New System.Windows.Forms.Padding(0, 2, 20, 2)
         Me.lnkRemove.Size = New System.Drawing.Size(67, 17)
         Me.lnkRemove.TabIndex = 22
         Me.lnkRemove.TabStop = True
         Me.lnkRemove.Text = "Remove"
-        Me.lnkRemove.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lnkRemove.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkStatus
         '
@@ -125,16 +125,16 @@ Partial Class ctlFontSearchUI
         Me.lnkAdd.ActiveLinkColor = System.Drawing.Color.Blue
         Me.lnkAdd.AutoSize = True
         Me.lnkAdd.Image = My.Resources.Resources.add16_7
-        Me.lnkAdd.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lnkAdd.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.lnkAdd.LinkArea = New System.Windows.Forms.LinkArea(0, 3)
         Me.lnkAdd.Location = New System.Drawing.Point(0, 0)
         Me.lnkAdd.Name = "lnkAdd"
-        Me.lnkAdd.Padding = New System.Windows.Forms.Padding(20, 2, 0, 2)
+        Me.lnkAdd.Padding = New System.Windows.Forms.Padding(0, 2, 20, 2)
         Me.lnkAdd.Size = New System.Drawing.Size(46, 17)
         Me.lnkAdd.TabIndex = 21
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "Add"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'ctlFontSearchUI
         '

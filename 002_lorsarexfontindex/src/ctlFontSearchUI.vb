@@ -147,6 +147,8 @@ Public Class ctlFontSearchUI
 
         ' This places the button flush with the right edge; its anchor keeps it there on resize.
         cmdSearch.Left = Me.Width - cmdSearch.Width
+        ' The status link follows its caption, whose width depends on the font the control inherits.
+        lnkStatus.Left = lblIndexStatus.Right
 
         mResetCriteria()
         mArrangeCriteria()

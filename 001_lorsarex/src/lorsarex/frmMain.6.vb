@@ -457,7 +457,7 @@ Partial Public Class frmMain
 		End If
 
 		' The Font Files and Font Groups lists are not counted here. Their fonts are taken from
-		' the folder list further down.
+		' the folder list further down, and counted in PrintAllFontsShowPrintDialog once read.
 		Select Case mnActiveFontList
 			Case eFontListSelection.InstalledFonts
 				nTotalNumber = ctlInstalledFonts.ctlFLV.lv.Items.Count
@@ -574,8 +574,12 @@ Partial Public Class frmMain
 			oPFL.Add(item)
 		Next item
 
-		oFPL = New frmPrintLoader(oPFL)
-		nResult = oFPL.ShowDialog()
+		If oPFL.Count = 0 Then
+			TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, "No fonts are selected.", "There are no fonts in this folder to print!", "", "", "", TaskDialog.eTaskDialogButtons.OK, TaskDialog.eSysIcons.Information, TaskDialog.eSysIcons.Information)
+		Else
+			oFPL = New frmPrintLoader(oPFL)
+			nResult = oFPL.ShowDialog()
+		End If
 		If nResult = DialogResult.OK Then
 			oFormPrint = New frmPrint(mnActiveFontList, pHKL, oPFL)
 			modUtility.CenterFormToParent(Me, oFormPrint)
