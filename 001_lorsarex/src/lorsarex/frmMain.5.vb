@@ -559,6 +559,9 @@ Partial Public Class frmMain
         End Select
 
         '  -- deselect any selected fonts in the listview to be uninstalled --
+        ' The focus leaves the title panel's link first: deselecting clears its links, and Mono
+        ' looks up the focused link again when the focus moves on to the dialog.
+        olv.Focus()
         SelectNoFonts(False)
 
         '  -- discover whether we are moving a current font and let it release its resources --
