@@ -130,6 +130,7 @@ Partial Public Class frmMain
         ctlTabText.mSaveSettings()
 
         lfrmOptions.pOptionsMode = eOptionsMode.General
+        lfrmOptions.pCurrentPage = pTab
         lsResult = lfrmOptions.ShowDialog(Me)
         ' Pending window messages are processed so the area under the closed dialog can repaint
         ' before the refresh work below.

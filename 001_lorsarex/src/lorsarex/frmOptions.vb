@@ -144,7 +144,7 @@ Public Class frmOptions
             Case eOptionsMode.General
                 oLI = New cOptionsListItem("General Options", eOptionsPage.General, ctlTabUI)
                 lstOptions.Items.Add(oLI)
-                nSet = 0
+                nSet = CInt(_CurrentPage)
                 oLI = New cOptionsListItem("Font Viewing", eOptionsPage.FontViewing, ctlTabFontViewing)
                 lstOptions.Items.Add(oLI)
                 oLI = New cOptionsListItem("Menus & Colors", eOptionsPage.MenuColor, ctlTabColors)
@@ -185,9 +185,9 @@ Public Class frmOptions
         ' members do not affect what is painted.
         lstOptions.ValueMember = "pPage"
         lstOptions.DisplayMember = "pText"
-        ' nSet is an Object, so this comparison is late bound. General mode selects General
-        ' Options, FontCatalog mode selects Font Catalogs, and FontSampleSheet mode selects Sample
-        ' Sheets at index 1.
+        ' nSet is an Object, so this comparison is late bound. General mode selects the page set in
+        ' pCurrentPage (General Options unless the caller asks for another), FontCatalog mode selects
+        ' Font Catalogs, and FontSampleSheet mode selects Sample Sheets at index 1.
         If nSet > -1 Then
             lstOptions.SelectedIndex = CInt(nSet)
         End If
