@@ -3,8 +3,12 @@
  * (gdi32, user32, kernel32, shell32, uxtheme, wininet, atmlib), for running it under Mono on Linux.
  * Only the functions that the built code calls are here, with the signatures its declarations give.
  * - Fonts are answered by fontconfig, so they are true of this machine: EnumFontFamilies(Ex)A lists
- *   what fontconfig lists, Add/RemoveFontResource(Ex)A add and take away font files for this
- *   process, GetGlyphIndicesW and GetFontUnicodeRanges read the selected font's character map.
+ *   what fontconfig lists, and, as Windows loads every registered font when a session starts, the
+ *   font files that the registry's Fonts key names by their full path (Mono's registry, read from
+ *   MONO_REGISTRY_PATH); a Type 1 font that a TrueType or OpenType twin stands for is left out, as
+ *   Windows lists only the registered format. Add/RemoveFontResource(Ex)A add and take away font
+ *   files for this process, any loaded one, with paths compared without case as Windows does.
+ *   GetGlyphIndicesW and GetFontUnicodeRanges read the selected font's character map.
  * - Text drawn on a DC that Graphics.GetHdc handed out (Mono's is libgdiplus's own Graphics) goes
  *   through libgdiplus, with the face, size, style and colour selected into the DC. Other drawing and
  *   windows are a renderer this machine lacks: those calls draw nothing and answer plainly
@@ -90,6 +94,63 @@ static void copy_utf8(char *dst, const char *src, size_t size) {
     dst[n] = 0;
 }
 
+/* ---------- the font files loaded for this session beside fontconfig's own: the registry's and
+   those added since; and the files of fontconfig's list that RemoveFontResource took away */
+
+typedef struct { char *path; int count; } Added;
+static Added added[512], removed[512];
+static int nadded, nremoved, session;
+
+static int find(const Added *list, int n, const char *path) { /* n when it is not there */
+    int i;
+    for (i = 0; i < n && strcasecmp(list[i].path, path); i++) ;
+    return i;
+}
+
+static void to_unix_path(const char *in, char *out, size_t size) {
+    const char *bar = strrchr(in, '|'); /* a Type 1 font comes as "metric|font" */
+    copy_utf8(out, bar ? bar + 1 : in, size);
+    for (char *p = out; *p; p++) if (*p == '\\') *p = '/';
+}
+
+/* The file of fontconfig's own list (not an added one) that path names, whatever its case; NULL if none. */
+static const char *system_file(const char *path) {
+    FcFontSet *fs = FcConfigGetFonts(NULL, FcSetSystem);
+    FcChar8 *s;
+    for (int i = 0; fs && i < fs->nfont; i++)
+        if (FcPatternGetString(fs->fonts[i], FC_FILE, 0, &s) == FcResultMatch && !strcasecmp((char *)s, path)) return (char *)s;
+    return NULL;
+}
+
+/* Loads the font files that the registry's Fonts key names by a full path, once, as Windows does
+   when a session starts (a bare file name is in the font folder, which fontconfig reads). Mono keeps
+   the key's values in values.xml, each string value's text on the line that ends it. Under lock. */
+static void session_start(void) {
+    const char *base = getenv("MONO_REGISTRY_PATH");
+    char name[1024], line[2048], path[1024];
+    if (session) return;
+    session = 1;
+    FcInit();
+    snprintf(name, sizeof name, "%s/LocalMachine/software/microsoft/windows nt/currentversion/fonts/values.xml",
+             base && *base ? base : "/etc/mono/registry");
+    FILE *in = fopen(name, "r");
+    while (in && fgets(line, sizeof line, in)) {
+        char *v = strstr(line, "type=\"string\">"), *end = v ? strstr(v, "</value>") : NULL, *o = line;
+        if (!end) continue;
+        static const char *ent[][2] = {{"&amp;", "&"}, {"&lt;", "<"}, {"&gt;", ">"}, {"&quot;", "\""}, {"&apos;", "'"}};
+        for (char *t = v + 14; t < end; ) { /* the XML text, unescaped in place */
+            size_t k = 0;
+            while (k < 5 && strncmp(t, ent[k][0], strlen(ent[k][0]))) k++;
+            if (k < 5) { *o++ = ent[k][1][0]; t += strlen(ent[k][0]); } else *o++ = *t++;
+        }
+        *o = 0;
+        to_unix_path(line, path, sizeof path);
+        if (path[0] != '/' || access(path, R_OK) || system_file(path) || find(added, nadded, path) < nadded || nadded == 512) continue;
+        if (FcConfigAppFontAddFile(NULL, (FcChar8 *)path)) { added[nadded].path = strdup(path); added[nadded++].count = 1; }
+    }
+    if (in) fclose(in);
+}
+
 /* Fontconfig lists the typographic name first and the legacy (GDI) one after it: take the last English one. */
 static const char *pick(FcPattern *p, const char *obj, const char *langobj) {
     FcChar8 *s, *lang, *best = NULL;
@@ -109,11 +170,17 @@ static int entry_cmp(const void *a, const void *b) {
     return strcmp(x->full, y->full);
 }
 
-/* GDI's family bits from the OS/2 table: the PANOSE kind and serif style, else the IBM family class */
-static int os2_family(FT_Library lib, const char *file, int index) {
+/* GDI's family bits from the OS/2 table: the PANOSE kind and serif style, else the IBM family class.
+   *symbol tells whether the font's own encoding is font-specific (a Windows symbol character map, a
+   PostScript font's custom built-in encoding, or the OS/2 symbol code page): GDI's SYMBOL_CHARSET. */
+static int os2_family(FT_Library lib, const char *file, int index, int *symbol) {
     FT_Face f; int fam = 0;
+    *symbol = 0;
     if (!lib || FT_New_Face(lib, file, index, &f)) return 0;
     TT_OS2 *os2 = FT_Get_Sfnt_Table(f, FT_SFNT_OS2);
+    for (int i = 0; i < f->num_charmaps; i++)
+        if (f->charmaps[i]->encoding == FT_ENCODING_MS_SYMBOL || f->charmaps[i]->encoding == FT_ENCODING_ADOBE_CUSTOM) *symbol = 1;
+    if (os2 && os2->version != 0xFFFF && (os2->ulCodePageRange1 & SYMBOL_BIT)) *symbol = 1;
     if (os2) {
         int kind = os2->panose[0], serif = os2->panose[1], cls = os2->sFamilyClass >> 8;
         if (kind == 2 && serif >= 2) fam = serif >= 11 && serif <= 13 ? 0x20 /* FF_SWISS */ : 0x10 /* FF_ROMAN */;
@@ -129,7 +196,7 @@ static int os2_family(FT_Library lib, const char *file, int index) {
 static Cache *cache_get(void) {
     pthread_mutex_lock(&lock);
     if (!cache) {
-        FcInit();
+        session_start();
         FcPattern *pat = FcPatternCreate();
         FcObjectSet *os = FcObjectSetBuild(FC_FAMILY, FC_FAMILYLANG, FC_STYLE, FC_STYLELANG, FC_FULLNAME,
             FC_FULLNAMELANG, FC_WEIGHT, FC_SLANT, FC_SPACING, FC_FONTFORMAT, FC_FILE, FC_INDEX,
@@ -150,12 +217,15 @@ static Cache *cache_get(void) {
             if (*full) copy_utf8(e->full, full, sizeof e->full);
             else { char buf[128]; snprintf(buf, sizeof buf, "%s %s", e->face, e->style); copy_utf8(e->full, buf, sizeof e->full); }
             if (FcPatternGetString(p, FC_FILE, 0, &s) == FcResultMatch) copy_utf8(e->file, (char *)s, sizeof e->file);
+            if (find(removed, nremoved, e->file) < nremoved) continue;
             if (FcPatternGetInteger(p, FC_INDEX, 0, &v) == FcResultMatch) e->index = v;
             FcPatternGetDouble(p, FC_WEIGHT, 0, &w);
             e->weight = FcWeightToOpenType((int)w);
             e->italic = FcPatternGetInteger(p, FC_SLANT, 0, &v) == FcResultMatch && v != FC_SLANT_ROMAN;
             e->mono = FcPatternGetInteger(p, FC_SPACING, 0, &v) == FcResultMatch && v >= FC_MONO;
-            e->family = e->mono ? 0x30 /* FF_MODERN */ : os2_family(lib, e->file, e->index);
+            int symbol;
+            e->family = os2_family(lib, e->file, e->index, &symbol);
+            if (e->mono) e->family = 0x30; /* FF_MODERN */
             const char *fmt = FcPatternGetString(p, FC_FONTFORMAT, 0, &s) == FcResultMatch ? (char *)s : "";
             /* raster 1, device 2, TrueType 4; NTM_TT_OPENTYPE 0x40000, NTM_PS_OPENTYPE 0x20000, NTM_TYPE1 0x100000 */
             if (!strcmp(fmt, "TrueType")) {
@@ -167,14 +237,22 @@ static Cache *cache_get(void) {
             e->ntmflags |= e->italic ? 0x01 : 0;
             e->ntmflags |= e->weight >= 600 ? 0x20 : 0;
             if (!e->italic && e->weight < 600) e->ntmflags |= 0x40;
-            if (FcPatternGetCharSet(p, FC_CHARSET, 0, &set) == FcResultMatch)
+            if (!symbol && FcPatternGetCharSet(p, FC_CHARSET, 0, &set) == FcResultMatch)
                 for (int k = 0; k < NCHARSETS; k++)
                     if (FcCharSetHasChar(set, charsets[k].a) && FcCharSetHasChar(set, charsets[k].b)) e->csb |= charsets[k].csb;
             if (!e->csb) e->csb = SYMBOL_BIT;
             c->n++;
         }
+        int n = 0; /* a Type 1 font whose style a TrueType or OpenType font of its face gives is left out */
+        for (int i = 0; i < c->n; i++) {
+            int twin = 0;
+            for (int j = 0; j < c->n && (c->e[i].ntmflags & 0x100000) && !twin; j++)
+                twin = !(c->e[j].ntmflags & 0x100000) && !strcasecmp(c->e[j].face, c->e[i].face) && !strcasecmp(c->e[j].style, c->e[i].style);
+            if (!twin) c->e[n++] = c->e[i];
+        }
+        c->n = n;
         qsort(c->e, c->n, sizeof(Entry), entry_cmp);
-        int n = 0; /* the same style in two files or folders is listed once */
+        n = 0; /* the same style in two files or folders is listed once */
         for (int i = 0; i < c->n; i++)
             if (!n || strcasecmp(c->e[n - 1].face, c->e[i].face) || strcmp(c->e[n - 1].full, c->e[i].full) ||
                 c->e[n - 1].weight != c->e[i].weight || c->e[n - 1].italic != c->e[i].italic)
@@ -282,16 +360,6 @@ int EnumFontFamiliesA(void *hdc, const char *family, FONTENUMPROC proc, int lPar
 
 /* ---------- adding and removing font files for this process */
 
-typedef struct { char *path; int count; } Added;
-static Added added[512];
-static int nadded;
-
-static void to_unix_path(const char *in, char *out, size_t size) {
-    const char *bar = strrchr(in, '|'); /* a Type 1 font comes as "metric|font" */
-    copy_utf8(out, bar ? bar + 1 : in, size);
-    for (char *p = out; *p; p++) if (*p == '\\') *p = '/';
-}
-
 int AddFontResourceExA(const char *file, int fl, void *pdv) {
     char path[1024]; int count = 0;
     if (!file) return 0;
@@ -300,9 +368,14 @@ int AddFontResourceExA(const char *file, int fl, void *pdv) {
     count = (int)FcFreeTypeQueryAll((FcChar8 *)path, -1, NULL, NULL, NULL);
     if (count == 0) return 0;
     pthread_mutex_lock(&lock);
-    if (FcConfigAppFontAddFile(NULL, (FcChar8 *)path)) {
-        int i;
-        for (i = 0; i < nadded && strcmp(added[i].path, path); i++) ;
+    session_start();
+    int i = find(removed, nremoved, path);
+    if (i < nremoved) { /* a font of fontconfig's list that was taken away comes back */
+        free(removed[i].path);
+        removed[i] = removed[--nremoved];
+        cache_drop();
+    } else if (FcConfigAppFontAddFile(NULL, (FcChar8 *)path)) {
+        i = find(added, nadded, path);
         if (i == nadded && nadded < 512) added[nadded++].path = strdup(path);
         if (i < nadded) added[i].count++;
         cache_drop();
@@ -311,22 +384,29 @@ int AddFontResourceExA(const char *file, int fl, void *pdv) {
     return count;
 }
 
+/* Takes away any loaded font file: an added one when it was added as often as it is removed, else one of fontconfig's list. */
 int RemoveFontResourceExA(const char *file, int fl, void *pdv) {
-    char path[1024]; int i;
+    char path[1024]; int ok = 1;
     if (!file) return 0;
     to_unix_path(file, path, sizeof path);
     pthread_mutex_lock(&lock);
-    for (i = 0; i < nadded && strcmp(added[i].path, path); i++) ;
-    if (i == nadded) { pthread_mutex_unlock(&lock); return 0; }
-    if (--added[i].count == 0) { /* fontconfig clears application fonts only all at once */
-        free(added[i].path);
-        added[i] = added[--nadded];
-        FcConfigAppFontClear(NULL);
-        for (int j = 0; j < nadded; j++) FcConfigAppFontAddFile(NULL, (FcChar8 *)added[j].path);
-        cache_drop();
+    session_start();
+    int i = find(added, nadded, path);
+    if (i < nadded) {
+        if (--added[i].count == 0) { /* fontconfig clears application fonts only all at once */
+            free(added[i].path);
+            added[i] = added[--nadded];
+            FcConfigAppFontClear(NULL);
+            for (int j = 0; j < nadded; j++) FcConfigAppFontAddFile(NULL, (FcChar8 *)added[j].path);
+        }
+    } else {
+        const char *real = system_file(path);
+        ok = real && find(removed, nremoved, real) == nremoved && nremoved < 512;
+        if (ok) removed[nremoved++].path = strdup(real);
     }
+    if (ok) cache_drop();
     pthread_mutex_unlock(&lock);
-    return 1;
+    return ok;
 }
 
 long AddFontResourceA(const char *file) { return AddFontResourceExA(file, 0, NULL); }
@@ -334,7 +414,7 @@ long RemoveFontResourceA(const char *file) { return RemoveFontResourceExA(file, 
 
 /* ---------- fonts, device contexts and the font selected into each */
 
-typedef struct { int used; LOGFONTA lf; FT_Face face; } Font;
+typedef struct { int used; LOGFONTA lf; FT_Face face; char *file; } Font;
 #define NFONTS 4096
 #define FONT_BASE 0x4000
 static Font fonts[NFONTS];
@@ -345,9 +425,13 @@ typedef struct { intptr_t hdc; int font, align, color, bkmode, bkcolor, saved; }
 static DC dcs[NDCS];
 static int ndc_next, next_dc = 0x1000, next_rgn = 0x2000;
 
+static int new_graphics(void *hdc);
+
 static DC *dc_of(void *hdc) { /* under lock; the oldest entry gives way when the table is full */
-    for (int i = 0; i < NDCS; i++) if (dcs[i].hdc == (intptr_t)hdc) return &dcs[i];
-    DC *d = &dcs[ndc_next++ % NDCS];
+    DC *d = NULL;
+    for (int i = 0; i < NDCS && !d; i++) if (dcs[i].hdc == (intptr_t)hdc) d = &dcs[i];
+    if (!new_graphics(hdc) && d) return d;
+    if (!d) d = &dcs[ndc_next++ % NDCS];
     memset(d, 0, sizeof *d);
     d->hdc = (intptr_t)hdc; d->bkmode = 2; d->bkcolor = 0xFFFFFF;
     return d;
@@ -381,6 +465,7 @@ int DeleteObject(int obj) {
     Font *f = font_of(obj);
     if (f) {
         if (f->face) FT_Done_Face(f->face);
+        free(f->file);
         memset(f, 0, sizeof *f);
         for (int i = 0; i < NDCS; i++) if (dcs[i].font == obj) dcs[i].font = 0;
     }
@@ -412,6 +497,7 @@ static FT_Face face_of(void *hdc) {
         FcPatternGetInteger(m, FC_INDEX, 0, &index);
         if (!ft) FT_Init_FreeType(&ft);
         if (FT_New_Face(ft, (char *)file, index, &face)) face = NULL;
+        if (f && face) f->file = strdup((char *)file);
     }
     if (m) FcPatternDestroy(m);
     if (f) f->face = face;
@@ -523,9 +609,31 @@ int GdipResetWorldTransform(void *g);
 int GdipSetPageUnit(void *g, int unit);
 int GdipSetPageScale(void *g, float scale);
 int GdipGetDpiX(void *g, float *dpi);
+int GdipSetStringFormatHotkeyPrefix(void *format, int prefix);
+int GdipGetTextContrast(void *g, unsigned *contrast);
+int GdipSetTextContrast(void *g, unsigned contrast);
+int GdipNewPrivateFontCollection(void **collection);
+int GdipPrivateAddFontFile(void *collection, const uint16_t *file);
+int GdipGetFontCollectionFamilyCount(void *collection, int *count);
+int GdipGetFontCollectionFamilyList(void *collection, int sought, void **families, int *found);
 
 /* The handles made here (GetDC, GetWindowDC) are small numbers; a Graphics is a pointer. */
 static int is_graphics(void *hdc) { return (uintptr_t)hdc > 0xFFFF && (uintptr_t)hdc > (uintptr_t)next_dc; }
+
+/* A DC that Graphics.GetHdc hands out starts with the default state, as on Windows. libgdiplus hands
+   out the Graphics itself, and a new Graphics may stand where a freed one stood: the DC state of a
+   Graphics is kept here under a mark in its text contrast (which libgdiplus keeps and draws nothing
+   with), and a Graphics without the mark is a new one, now marked. Under lock. */
+#define DC_MARK 5
+static int new_graphics(void *g) {
+    unsigned contrast = DC_MARK;
+    if (!is_graphics(g) || GdipGetTextContrast(g, &contrast) || contrast == DC_MARK) return 0;
+    void *hdc = g;
+    GdipReleaseDC(g, hdc);
+    GdipSetTextContrast(g, DC_MARK);
+    GdipGetDC(g, &hdc);
+    return 1;
+}
 
 /* Writes the first n UTF-16 units of UTF-8 text (all when n < 0) to w; returns their number. */
 static int to_utf16(const char *text, int n, uint16_t *w) {
@@ -544,8 +652,11 @@ static int to_utf16(const char *text, int n, uint16_t *w) {
    (a dpi above the screen's 96): there the text's place and size are scaled by 100/dpi (libgdiplus'
    printer pages ignore the page scale, and clip to a layout rectangle wrongly, so there it clips not).
    A positive lfHeight is the cell height (the OS/2 table's win ascent and descent), a negative one
-   the character (em) height. */
-static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, int flags, RectF *box) {
+   the character (em) height. A font file loaded here is drawn from a private collection of its own,
+   since libgdiplus keeps the face it first found for a name. prefix is a StringFormat's HotkeyPrefix. */
+static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, int flags, int prefix, RectF *box) {
+    static struct { char *path; void *fonts; } own[64];
+    static int nown;
     uint16_t name[64], *w = malloc((strlen(text) + 1) * 2 * sizeof *w);
     void *family = NULL, *font = NULL, *brush = NULL, *format = NULL, *g = hdc;
     pthread_mutex_lock(&lock);
@@ -558,6 +669,14 @@ static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, in
     char face_name[33]; memcpy(face_name, lf.lfFaceName, 32); face_name[32] = 0;
     uint32_t argb = 0xFF000000 | (d->color & 0xFF) << 16 | (d->color & 0xFF00) | (d->color >> 16 & 0xFF);
     TT_OS2 *os2 = face ? FT_Get_Sfnt_Table(face, FT_SFNT_OS2) : NULL;
+    int k_own = f && f->file && find(added, nadded, f->file) < nadded ? 0 : -1;
+    while (k_own >= 0 && k_own < nown && strcmp(own[k_own].path, f->file)) k_own++;
+    if (k_own == nown && nown < 64) { /* its collection, made once */
+        uint16_t wfile[1024];
+        to_utf16(f->file, 1000, wfile);
+        if (GdipNewPrivateFontCollection(&own[nown].fonts) == 0 && GdipPrivateAddFontFile(own[nown].fonts, wfile) == 0) own[nown++].path = strdup(f->file);
+    }
+    void *fonts = k_own >= 0 && k_own < nown ? own[k_own].fonts : NULL;
     float em = lf.lfHeight ? abs(lf.lfHeight) : 16;
     if (lf.lfHeight > 0 && os2 && os2->usWinAscent + os2->usWinDescent)
         em = em * face->units_per_EM / (os2->usWinAscent + os2->usWinDescent);
@@ -574,7 +693,14 @@ static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, in
     float k = dpi > 96 ? 100 / dpi : 1;
     RectF at = {rc.x * k, rc.y * k, rc.w * k, rc.h * k};
     to_utf16(face_name, -1, name);
-    if (GdipCreateFontFamilyFromName(name, NULL, &family) && face && face->family_name) {
+    int count = 0, found = 0;
+    if (fonts && GdipGetFontCollectionFamilyCount(fonts, &count) == 0 && count > 0) {
+        void **list = calloc(count, sizeof *list);
+        GdipGetFontCollectionFamilyList(fonts, count, list, &found);
+        for (int i = 0; i < found; i++) if (i) GdipDeleteFontFamily(list[i]); else family = list[0];
+        free(list);
+    }
+    if (!family && GdipCreateFontFamilyFromName(name, NULL, &family) && face && face->family_name) {
         to_utf16(face->family_name, 63, name);
         GdipCreateFontFamilyFromName(name, NULL, &family);
     }
@@ -582,6 +708,7 @@ static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, in
     if (family) GdipCreateFont(family, em * k, style, 0 /* UnitWorld */, &font);
     GdipCreateStringFormat(k < 1 ? flags | 0x4000 /* NoClip */ : flags, 0, &format);
     GdipSetStringFormatAlign(format, align);
+    GdipSetStringFormatHotkeyPrefix(format, prefix);
     GdipCreateSolidFill(argb, &brush);
     int ok = font && !(box ? GdipMeasureString(g, w, units, font, &at, format, box, NULL, NULL)
                            : GdipDrawString(g, w, units, font, &at, format, brush));
@@ -604,7 +731,7 @@ int TextOutW(void *hdc, int x, int y, char *s, int n) {
         int h = dc_of(hdc)->align & 6;
         pthread_mutex_unlock(&lock);
         RectF rc = {h == 6 ? x - 4096 : h == 2 ? x - 8192 : x, y, 8192, 8192};
-        gdip_text(hdc, s, n, rc, h == 6 ? 1 : h == 2 ? 2 : 0, 0x1000 /* NoWrap */, NULL);
+        gdip_text(hdc, s, n, rc, h == 6 ? 1 : h == 2 ? 2 : 0, 0x1000 /* NoWrap */, 0, NULL);
     }
     vb_string(s);
     return 1;
@@ -619,12 +746,15 @@ int DrawTextW(void *hdc, char *text, int n, RECT *rc, unsigned fmt) {
     if (text && rc && is_graphics(hdc)) { /* DT_CENTER 1, DT_RIGHT 2, DT_WORDBREAK 0x10, DT_CALCRECT 0x400 */
         RectF r = {rc->left, rc->top, fmt & 0x10 ? rc->right - rc->left : 8192, 8192}, box = {0, 0, 0, 0};
         int align = fmt & 1 ? 1 : fmt & 2 ? 2 : 0, flags = fmt & 0x10 ? 0 : 0x1000;
-        gdip_text(hdc, text, n, r, align, flags, &box);
+        /* "&" marks the next character as a prefix and "&&" stands for "&", unless DT_NOPREFIX (0x800);
+           DT_HIDEPREFIX (0x100000) draws no underline: HotkeyPrefix Show 1, Hide 2, None 0 */
+        int prefix = fmt & 0x800 ? 0 : fmt & 0x100000 ? 2 : 1;
+        gdip_text(hdc, text, n, r, align, flags, prefix, &box);
         if (fmt & 0x400) { rc->right = rc->left + (int)(box.w + 0.99f); rc->bottom = rc->top + (int)(box.h + 0.99f); }
         else { /* drawn in rc, where centred or right-aligned text is placed, clipped unless DT_NOCLIP (0x100) */
             r.h = rc->bottom - rc->top;
             if (rc->right > rc->left) r.w = rc->right - rc->left;
-            gdip_text(hdc, text, n, r, align, fmt & 0x100 ? flags | 0x4000 : flags, NULL);
+            gdip_text(hdc, text, n, r, align, fmt & 0x100 ? flags | 0x4000 : flags, prefix, NULL);
         }
         vb_string(text);
         return (int)(box.h + 0.99f);
