@@ -17,7 +17,7 @@ Public Class InstallTests
     Private Shared Function Manager(ByVal pFile As String, ByVal pIniEntry As String) As cFontManager
         EnsureGlobals()
         Return New cFontManager With {.pLogger = New cLogger("log_install_test.txt", False, False, "Test"),
-            .pFontFile = pFile, .pFontName = "Install Test Mono", .pIniEntry = pIniEntry, .pFontType = eFontType.TrueType}
+            .pFontFile = pFile, .pFontName = pIniEntry.Replace(" (TrueType)", ""), .pIniEntry = pIniEntry, .pFontType = eFontType.TrueType}
     End Function
 
     <Fact>
@@ -45,6 +45,26 @@ Public Class InstallTests
         Assert.Null(RegisteredFile(sEntry))
         Assert.False(File.Exists(sFile))
         Assert.True(File.Exists(Path.Combine(sMoved, "InstallTestMono.ttf")))
+    End Sub
+
+    <Fact>
+    Public Sub FontRegisteredBeforeTheRunUninstallsAndInstallsAgain()
+        ' Registered and loaded when the session started, never added by this process.
+        Dim sFile As String = "/usr/share/fonts/truetype/dejavu/DejaVuSansMono-Oblique.ttf"
+        Dim sEntry As String = "DejaVu Sans Mono Oblique (TrueType)"
+        Assert.Equal(sFile, RegisteredFile(sEntry))
+
+        Dim m As cFontManager = Manager(sFile, sEntry)
+        m.pUninstallTargetOption = FontUninstallTargetOption.nLeaveInPlace
+        m.pTargetFolder = ""
+        Assert.Equal(fmResultCode.Success, m.Uninstall().ResultCode)
+        Assert.Null(RegisteredFile(sEntry))
+        Assert.True(File.Exists(sFile))
+
+        m = Manager(sFile, sEntry)
+        m.pTargetOption = FontInstallTargetOption.nLeaveInPlace
+        Assert.Equal(fmResultCode.Success, m.Install().ResultCode)
+        Assert.Equal(sFile, RegisteredFile(sEntry))
     End Sub
 
     <Fact>

@@ -660,9 +660,7 @@ Public Class cEnumFonts
                         End If
 
                         pFamily.nFontType = eFontType.OpenType
-                        ' The stored path is lower-cased; the size, system and index lookups use
-                        ' the path as found.
-                        pFamily.pFontFile = sFontFile.ToLower
+                        pFamily.pFontFile = sFontFile
                         pFamily.lFontFileSize = FileSize(sFontFile)
                         pFamily.sFontFileSize = FileSizeString(pFamily.lFontFileSize)
                         pFamily.pIsSystem = oGlobal.pSystemFonts.IsFileSystemFont(sFontFile)
