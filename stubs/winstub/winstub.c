@@ -24,6 +24,7 @@
 #include <ft2build.h>
 #include FT_FREETYPE_H
 #include FT_TRUETYPE_TABLES_H
+#include <dlfcn.h>
 #include <pthread.h>
 #include <stdint.h>
 #include <stdlib.h>
@@ -99,7 +100,7 @@ static void copy_utf8(char *dst, const char *src, size_t size) {
 
 typedef struct { char *path; int count; } Added;
 static Added added[512], removed[512];
-static int nadded, nremoved, session;
+static int nadded, nremoved, session, font_changes;
 
 static int find(const Added *list, int n, const char *path) { /* n when it is not there */
     int i;
@@ -146,7 +147,7 @@ static void session_start(void) {
         *o = 0;
         to_unix_path(line, path, sizeof path);
         if (path[0] != '/' || access(path, R_OK) || system_file(path) || find(added, nadded, path) < nadded || nadded == 512) continue;
-        if (FcConfigAppFontAddFile(NULL, (FcChar8 *)path)) { added[nadded].path = strdup(path); added[nadded++].count = 1; }
+        if (FcConfigAppFontAddFile(NULL, (FcChar8 *)path)) { added[nadded].path = strdup(path); added[nadded++].count = 1; font_changes++; }
     }
     if (in) fclose(in);
 }
@@ -278,6 +279,7 @@ static void cache_put(Cache *c) {
 }
 
 static void cache_drop(void) { /* under lock */
+    font_changes++;
     if (cache && --cache->refs == 0) { free(cache->e); free(cache); }
     cache = NULL;
 }
@@ -612,10 +614,7 @@ int GdipGetDpiX(void *g, float *dpi);
 int GdipSetStringFormatHotkeyPrefix(void *format, int prefix);
 int GdipGetTextContrast(void *g, unsigned *contrast);
 int GdipSetTextContrast(void *g, unsigned contrast);
-int GdipNewPrivateFontCollection(void **collection);
-int GdipPrivateAddFontFile(void *collection, const uint16_t *file);
-int GdipGetFontCollectionFamilyCount(void *collection, int *count);
-int GdipGetFontCollectionFamilyList(void *collection, int sought, void **families, int *found);
+int GdipNewInstalledFontCollection(void **collection);
 
 /* The handles made here (GetDC, GetWindowDC) are small numbers; a Graphics is a pointer. */
 static int is_graphics(void *hdc) { return (uintptr_t)hdc > 0xFFFF && (uintptr_t)hdc > (uintptr_t)next_dc; }
@@ -627,12 +626,11 @@ static int is_graphics(void *hdc) { return (uintptr_t)hdc > 0xFFFF && (uintptr_t
 #define DC_MARK 5
 static int new_graphics(void *g) {
     unsigned contrast = DC_MARK;
-    if (!is_graphics(g) || GdipGetTextContrast(g, &contrast) || contrast == DC_MARK) return 0;
     void *hdc = g;
-    GdipReleaseDC(g, hdc);
-    GdipSetTextContrast(g, DC_MARK);
+    if (!is_graphics(g) || GdipReleaseDC(g, hdc)) return 0; /* a busy Graphics answers nothing else */
+    if (!GdipGetTextContrast(g, &contrast) && contrast != DC_MARK) GdipSetTextContrast(g, DC_MARK);
     GdipGetDC(g, &hdc);
-    return 1;
+    return contrast != DC_MARK;
 }
 
 /* Writes the first n UTF-16 units of UTF-8 text (all when n < 0) to w; returns their number. */
@@ -652,11 +650,14 @@ static int to_utf16(const char *text, int n, uint16_t *w) {
    (a dpi above the screen's 96): there the text's place and size are scaled by 100/dpi (libgdiplus'
    printer pages ignore the page scale, and clip to a layout rectangle wrongly, so there it clips not).
    A positive lfHeight is the cell height (the OS/2 table's win ascent and descent), a negative one
-   the character (em) height. A font file loaded here is drawn from a private collection of its own,
-   since libgdiplus keeps the face it first found for a name. prefix is a StringFormat's HotkeyPrefix. */
+   the character (em) height. prefix is a StringFormat's HotkeyPrefix.
+   libgdiplus keeps the face it first found for a name, and the text renderer (Pango) of its installed
+   font collection the fonts it first listed: after a font file is added or removed here, that
+   renderer is told so, and an added file's face is asked for by its name without blanks and in lower
+   case, which fontconfig takes for the same family and which the program's first asking can't have
+   fixed to another face. */
 static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, int flags, int prefix, RectF *box) {
-    static struct { char *path; void *fonts; } own[64];
-    static int nown;
+    static int seen;
     uint16_t name[64], *w = malloc((strlen(text) + 1) * 2 * sizeof *w);
     void *family = NULL, *font = NULL, *brush = NULL, *format = NULL, *g = hdc;
     pthread_mutex_lock(&lock);
@@ -669,14 +670,18 @@ static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, in
     char face_name[33]; memcpy(face_name, lf.lfFaceName, 32); face_name[32] = 0;
     uint32_t argb = 0xFF000000 | (d->color & 0xFF) << 16 | (d->color & 0xFF00) | (d->color >> 16 & 0xFF);
     TT_OS2 *os2 = face ? FT_Get_Sfnt_Table(face, FT_SFNT_OS2) : NULL;
-    int k_own = f && f->file && find(added, nadded, f->file) < nadded ? 0 : -1;
-    while (k_own >= 0 && k_own < nown && strcmp(own[k_own].path, f->file)) k_own++;
-    if (k_own == nown && nown < 64) { /* its collection, made once */
-        uint16_t wfile[1024];
-        to_utf16(f->file, 1000, wfile);
-        if (GdipNewPrivateFontCollection(&own[nown].fonts) == 0 && GdipPrivateAddFontFile(own[nown].fonts, wfile) == 0) own[nown++].path = strdup(f->file);
+    if (f && f->file && find(added, nadded, f->file) < nadded) {
+        char *o = face_name;
+        for (char *c = face_name; *c; c++) if (*c != ' ') *o++ = *c >= 'A' && *c <= 'Z' ? *c + 32 : *c;
+        *o = 0;
     }
-    void *fonts = k_own >= 0 && k_own < nown ? own[k_own].fonts : NULL;
+    if (seen != font_changes) {
+        /* libgdiplus 6's installed collection: {font set, config, Pango font map} */
+        void **installed = NULL, *pango = dlopen("libpangoft2-1.0.so.0", RTLD_LAZY | RTLD_NOLOAD);
+        void (*changed)(void *) = pango ? (void (*)(void *))dlsym(pango, "pango_fc_font_map_config_changed") : NULL;
+        if (changed && GdipNewInstalledFontCollection((void **)&installed) == 0 && installed && installed[2]) changed(installed[2]);
+        seen = font_changes;
+    }
     float em = lf.lfHeight ? abs(lf.lfHeight) : 16;
     if (lf.lfHeight > 0 && os2 && os2->usWinAscent + os2->usWinDescent)
         em = em * face->units_per_EM / (os2->usWinAscent + os2->usWinDescent);
@@ -693,14 +698,7 @@ static int gdip_text(void *hdc, const char *text, int n, RectF rc, int align, in
     float k = dpi > 96 ? 100 / dpi : 1;
     RectF at = {rc.x * k, rc.y * k, rc.w * k, rc.h * k};
     to_utf16(face_name, -1, name);
-    int count = 0, found = 0;
-    if (fonts && GdipGetFontCollectionFamilyCount(fonts, &count) == 0 && count > 0) {
-        void **list = calloc(count, sizeof *list);
-        GdipGetFontCollectionFamilyList(fonts, count, list, &found);
-        for (int i = 0; i < found; i++) if (i) GdipDeleteFontFamily(list[i]); else family = list[0];
-        free(list);
-    }
-    if (!family && GdipCreateFontFamilyFromName(name, NULL, &family) && face && face->family_name) {
+    if (GdipCreateFontFamilyFromName(name, NULL, &family) && face && face->family_name) {
         to_utf16(face->family_name, 63, name);
         GdipCreateFontFamilyFromName(name, NULL, &family);
     }
