@@ -1,0 +1,184 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Microsoft.Win32
+Imports Xunit
+Imports lorsarex
+
+''' <summary>The main window, started as modMain.main starts it, with a Font Files folder of a few fonts open.</summary>
+Public Class MainWindowFixture
+    Implements IDisposable
+
+    Public ReadOnly Main As frmMain
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "menujobs")
+
+    Public Sub New()
+        EnsureGlobals()
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+        Directory.CreateDirectory(Folder)
+        For Each f In {"dejavu/DejaVuSans.ttf", "dejavu/DejaVuSans-Bold.ttf", "dejavu/DejaVuSansMono.ttf",
+                       "liberation/LiberationMono-Bold.ttf", "liberation/LiberationSerif-Regular.ttf"}
+            File.Copy("/usr/share/fonts/truetype/" & f, Path.Combine(Folder, Path.GetFileName(f)))
+        Next
+        Dim oSplash As New frmSplash
+        Main = New frmMain(New cLogger("log_test.txt", True, True, "Test log"), oSplash)
+        oSplash.Owner = Main
+        Main.Show()
+        Pump(Function() False, 1000)
+    End Sub
+
+    ''' <summary>Pumps messages until pDone holds or the time is up.</summary>
+    Public Shared Sub Pump(ByVal pDone As Func(Of Boolean), Optional ByVal pMs As Integer = 20000)
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do Until pDone() OrElse sw.ElapsedMilliseconds > pMs
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Shows the Font Files tab, or the Font Groups tab, on a folder chosen in its folder tree.</summary>
+    Public Function ShowFolder(ByVal pTab As Integer, ByVal pPath As String, ByVal pCount As Integer) As ctlFontFiles
+        Main.tabFonts.SelectedIndex = pTab
+        Dim c As ctlFontFiles = If(pTab = 1, Main.ctlFontFiles, Main.ctlFontGroups)
+        c.lvTree.SelectNode(pPath, True)
+        Pump(Function() c.ctlFLV.lv.Items.Count = pCount AndAlso c.pCurrentPath = pPath)
+        Return c
+    End Function
+
+    ''' <summary>Clicks a menu item (Nothing: closes the window); each step answers, in turn, the next window that opens.</summary>
+    Public Sub Click(ByVal pItem As ToolStripItem, ParamArray pSteps As Action(Of Form)())
+        Dim nStep As Integer = 0, oLast As Form = Main
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                               If f Is oLast OrElse Not f.Visible OrElse nStep = pSteps.Length Then Return
+                               oLast = f
+                               nStep += 1
+                               ' Run outside the tick: a step may open the next modal window.
+                               Dim a As Action(Of Form) = pSteps(nStep - 1)
+                               f.BeginInvoke(Sub() a(f))
+                           End Sub
+        t.Start()
+        If pItem Is Nothing Then Main.Close() Else pItem.PerformClick()
+        t.Stop()
+        Assert.Equal(pSteps.Length, nStep)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ' Closing an unregistered copy shows the licence notice, modal.
+        Click(Nothing, Sub(f) f.Close())
+    End Sub
+End Class
+
+''' <summary>Menu jobs on the main window's font lists: save / copy the list, select, copy to a font group, the registry editor.</summary>
+Public Class MenuJobTests
+    Implements IClassFixture(Of MainWindowFixture)
+
+    Private ReadOnly W As MainWindowFixture
+    Private ReadOnly Rows As String() = {"DejaVu Sans|TrueType|DejaVuSans.ttf", "DejaVu Sans Bold|TrueType|DejaVuSans-Bold.ttf",
+        "DejaVu Sans Mono|TrueType|DejaVuSansMono.ttf", "Liberation Mono Bold|TrueType|LiberationMono-Bold.ttf",
+        "Liberation Serif|TrueType|LiberationSerif-Regular.ttf"}
+
+    Public Sub New(ByVal pFixture As MainWindowFixture)
+        W = pFixture
+    End Sub
+
+    Private Shared Function Names(ByVal pItems As IEnumerable) As String()
+        Return pItems.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SavedAndCopiedFontListsHoldTheRowsInTheChosenForm()
+        W.ShowFolder(1, W.Folder, 5)
+        Dim s As Settings = oGlobal.Settings
+        s.SetValue(SettingKey.cflFields, "Name,Font Type,Font File")
+        s.SetValue(SettingKey.cflDelimiter, 44)
+        s.SetValue(SettingKey.cflHeaderRow, False)
+        s.SetValue(SettingKey.cflFullPath, False)
+        Dim sFile As String = Path.Combine(W.Folder, "list.txt")
+        ' File > Save Font List: tab and header chosen, then the file named in the save dialog.
+        W.Click(W.Main.mnuFileSaveFontListTS,
+                Sub(f)
+                    Dim d As frmCopyFontListNew = CType(f, frmCopyFontListNew)
+                    d.rdoTab.Checked = True
+                    d.chkHeader.Checked = True
+                    d.cmdOK.PerformClick()
+                End Sub,
+                Sub(f)
+                    f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                    CType(f.AcceptButton, Button).PerformClick()
+                End Sub,
+                Sub(f) f.Close())
+        Dim aLines As String() = File.ReadAllLines(sFile)
+        Assert.Equal({"Uninstalled Fonts", W.Folder}, aLines.Take(2))
+        Assert.Equal({"Name|Font Type|Font File"}.Concat(Rows).Select(Function(r) r.Replace("|", vbTab)),
+                     aLines.SkipWhile(Function(l) Not l.StartsWith("---")).Skip(1).Where(Function(l) l.Length > 0))
+        ' Edit > Copy Font List: comma, no header, to the clipboard.
+        W.Click(W.Main.mnuEditCopyFontList,
+                Sub(f)
+                    Dim d As frmCopyFontListNew = CType(f, frmCopyFontListNew)
+                    d.rdoComma.Checked = True
+                    d.chkHeader.Checked = False
+                    d.cmdOK.PerformClick()
+                End Sub,
+                Sub(f) f.Close())
+        Assert.Equal(String.Join(vbCrLf, Rows).Replace("|", ",") & vbCrLf, Clipboard.GetText())
+    End Sub
+
+    <Fact>
+    Public Sub SelectMenuSelectsTheFontsOfAStyleFormatAndFamily()
+        Dim lv As ListView = W.ShowFolder(1, W.Folder, 5).ctlFLV.lv
+        W.Click(W.Main.mnuSelectStyleBold)
+        Assert.Equal({"DejaVu Sans Bold", "Liberation Mono Bold"}, Names(lv.SelectedItems))
+        W.Click(W.Main.mnuSelectFamilyMonospaced)
+        Assert.Equal({"DejaVu Sans Mono", "Liberation Mono Bold"}, Names(lv.SelectedItems))
+        W.Click(W.Main.mnuSelectFileFormatTrueType)
+        Assert.Equal(5, lv.SelectedItems.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CopyToFontGroupCopiesTheChosenFontsIntoTheGroup()
+        Dim sGroup As String = Path.Combine(oGlobal.FontGroupFolder, "Menu Test Group")
+        If Directory.Exists(sGroup) Then Directory.Delete(sGroup, True)
+        Directory.CreateDirectory(sGroup)
+        Dim lv As ListView = W.ShowFolder(1, W.Folder, 5).ctlFLV.lv
+        lv.SelectedItems.Clear()
+        lv.Items(0).Selected = True
+        lv.Items(3).Selected = True
+        W.Click(W.Main.mnuEditCopyToFontGroup,
+                Sub(f)
+                    Dim d As frmAddtoFontGroup = CType(f, frmAddtoFontGroup)
+                    d.lvFolder.SelectNode(sGroup, True)
+                    d.cmdOK.PerformClick()
+                End Sub,
+                Sub(f) f.Close())
+        Assert.Equal({"DejaVuSans.ttf", "LiberationMono-Bold.ttf"}, Directory.GetFiles(sGroup).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
+        Assert.Equal({"DejaVu Sans", "Liberation Mono Bold"}, Names(W.ShowFolder(2, sGroup, 2).ctlFLV.lv.Items))
+    End Sub
+
+    <Fact>
+    Public Sub RegistryEditorMarksAMissingFileAndDeletesItsEntry()
+        Const FONTS_KEY As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts", GHOST As String = "Menu Test Ghost (TrueType)"
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(FONTS_KEY)
+            k.SetValue(GHOST, "/nonexistent/MenuTestGhost.ttf")
+        End Using
+        Dim sStatus As String = Nothing
+        ' The list is read in the background; the entry is chosen and deleted, Yes; closing tells of the change.
+        W.Click(W.Main.mnuToolsRegistryEditor,
+                Sub(f)
+                    Dim d As frmRegistry = CType(f, frmRegistry)
+                    MainWindowFixture.Pump(Function() d.lvRegistry.FindItemWithText(GHOST) IsNot Nothing)
+                    Dim i As ListViewItem = d.lvRegistry.FindItemWithText(GHOST)
+                    sStatus = i.SubItems(frmRegistry.eCol.Status).Text
+                    i.Selected = True
+                    d.cmdDelete.PerformClick()
+                    d.cmdOK.PerformClick()
+                End Sub,
+                Sub(f) f.AcceptButton.PerformClick(),
+                Sub(f) f.Close())
+        Assert.Equal("File missing", sStatus)
+        Using k As RegistryKey = Registry.LocalMachine.OpenSubKey(FONTS_KEY)
+            Assert.Null(k.GetValue(GHOST))
+        End Using
+    End Sub
+
+End Class
