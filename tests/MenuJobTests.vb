@@ -19,11 +19,20 @@ Public Class MainWindowFixture
                        "liberation/LiberationMono-Bold.ttf", "liberation/LiberationSerif-Regular.ttf"}
             File.Copy("/usr/share/fonts/truetype/" & f, Path.Combine(Folder, Path.GetFileName(f)))
         Next
+        NoFontInCharacterMap()
         Dim oSplash As New frmSplash
         Main = New frmMain(New cLogger("log_test.txt", True, True, "Test log"), oSplash)
         oSplash.Owner = Main
         Main.Show()
         Pump(Function() False, 1000)
+    End Sub
+
+    ''' <summary>
+    ''' ctlCharMap keeps the loaded font in Shared fields, and the main window's designer sets the map's value size to 0
+    ''' before a font is loaded: a second main window in this process starts, as the first did, with no font loaded.
+    ''' </summary>
+    Private Shared Sub NoFontInCharacterMap()
+        GetType(ctlCharMap).GetField("_LogFont", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
     End Sub
 
     ''' <summary>Pumps messages until pDone holds or the time is up.</summary>
@@ -66,6 +75,7 @@ Public Class MainWindowFixture
     Public Sub Dispose() Implements IDisposable.Dispose
         ' Closing an unregistered copy shows the licence notice, modal.
         Click(Nothing, Sub(f) f.Close())
+        NoFontInCharacterMap()
     End Sub
 End Class
 
