@@ -48,28 +48,41 @@ Public Class MainWindowFixture
     Public Function ShowFolder(ByVal pTab As Integer, ByVal pPath As String, ByVal pCount As Integer) As ctlFontFiles
         Main.tabFonts.SelectedIndex = pTab
         Dim c As ctlFontFiles = If(pTab = 1, Main.ctlFontFiles, Main.ctlFontGroups)
+        ' The tab first reads the folder that it showed last; the folder is chosen once that read is done.
+        Dim fIdle As Func(Of Boolean) = Function() Main.oStatus.State <> StatusBarState.ReadingFontFiles
+        Pump(fIdle)
         c.lvTree.SelectNode(pPath, True)
-        Pump(Function() c.ctlFLV.lv.Items.Count = pCount AndAlso c.pCurrentPath = pPath)
+        Pump(Function() fIdle() AndAlso c.ctlFLV.lv.Items.Count = pCount AndAlso c.pCurrentPath = pPath)
+        Assert.Equal(pCount, c.ctlFLV.lv.Items.Count)
         Return c
     End Function
 
     ''' <summary>Clicks a menu item (Nothing: closes the window); each step answers, in turn, the next window that opens.</summary>
     Public Sub Click(ByVal pItem As ToolStripItem, ParamArray pSteps As Action(Of Form)())
-        Dim nStep As Integer = 0, oLast As Form = Main
+        Dim nStep As Integer = 0, oLast As Form = Nothing, sFault As String = Nothing
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
-                               Dim f As Form = Application.OpenForms(Application.OpenForms.Count - 1)
-                               If f Is oLast OrElse Not f.Visible OrElse nStep = pSteps.Length Then Return
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault()
+                               If f Is Nothing OrElse f Is Main OrElse f Is oLast OrElse Not f.Visible Then Return
                                oLast = f
                                nStep += 1
-                               ' Run outside the tick: a step may open the next modal window.
-                               Dim a As Action(Of Form) = pSteps(nStep - 1)
-                               f.BeginInvoke(Sub() a(f))
+                               ' Run outside the tick: a step may open the next modal window. A fault, or a window
+                               ' that no step expects, closes the window.
+                               Dim a As Action(Of Form) = If(nStep > pSteps.Length, Nothing, pSteps(nStep - 1))
+                               f.BeginInvoke(Sub()
+                                                 Try
+                                                     a(f)
+                                                 Catch ex As Exception
+                                                     sFault = ex.ToString()
+                                                     f.Close()
+                                                 End Try
+                                             End Sub)
                            End Sub
         t.Start()
         If pItem Is Nothing Then Main.Close() Else pItem.PerformClick()
         t.Stop()
         Assert.Equal(pSteps.Length, nStep)
+        Assert.Null(sFault)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -177,10 +190,11 @@ Public Class MenuJobTests
                 Sub(f)
                     Dim d As frmRegistry = CType(f, frmRegistry)
                     MainWindowFixture.Pump(Function() d.lvRegistry.FindItemWithText(GHOST) IsNot Nothing)
-                    Dim i As ListViewItem = d.lvRegistry.FindItemWithText(GHOST)
-                    sStatus = i.SubItems(frmRegistry.eCol.Status).Text
-                    i.Selected = True
-                    d.cmdDelete.PerformClick()
+                    For Each i As ListViewItem In d.lvRegistry.Items.Cast(Of ListViewItem).Where(Function(x) x.Text = GHOST).ToList()
+                        sStatus = i.SubItems(frmRegistry.eCol.Status).Text
+                        i.Selected = True
+                        d.cmdDelete.PerformClick()
+                    Next
                     d.cmdOK.PerformClick()
                 End Sub,
                 Sub(f) f.AcceptButton.PerformClick(),
