@@ -67,6 +67,37 @@ Public Class InstallTests
         Assert.Equal(sFile, RegisteredFile(sEntry))
     End Sub
 
+    Private Declare Function FcConfigBuildFonts Lib "libfontconfig.so.1" (ByVal pConfig As IntPtr) As Boolean
+
+    <Fact>
+    Public Sub FontOnViewWhoseFileIsDeletedGivesWayToTheNextFace()
+        ' DejaVu Sans Mono under a family name of its own, in the Fonts folder, listed by fontconfig as at the next start.
+        Dim oLatin1 As Text.Encoding = Text.Encoding.GetEncoding(28591)
+        Dim sFont As String = oLatin1.GetString(File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/DejaVuSansMono.ttf"))
+        For Each oEncoding In {oLatin1, Text.Encoding.BigEndianUnicode}
+            sFont = sFont.Replace(oLatin1.GetString(oEncoding.GetBytes("DejaVu")), oLatin1.GetString(oEncoding.GetBytes("Vanish")))
+        Next
+        EnsureGlobals()
+        Dim sFile As String = Path.Combine(oGlobal.SystemFontFolder, "VanishSansMono.ttf")
+        File.WriteAllBytes(sFile, oLatin1.GetBytes(sFont))
+        Dim sEntry As String = "Vanish Sans Mono (TrueType)"
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(FONTS_KEY)
+            k.SetValue(sEntry, "VanishSansMono.ttf")
+        End Using
+        FcConfigBuildFonts(IntPtr.Zero)
+
+        Dim m As cFontManager = Manager(sFile, sEntry)
+        m.pUninstallTargetOption = FontUninstallTargetOption.nDeleteFonts
+        m.pTargetFolder = ""
+        Assert.Equal(fmResultCode.Success, m.Uninstall().ResultCode)
+        Assert.False(File.Exists(sFile))
+        ' The view's character map of the font still on view answers for the face that stands in for it.
+        Dim lf As New ENUMLOGFONT
+        lf.elfLogFont.lfFaceName = "Vanish Sans Mono"
+        lf.elfLogFont.lfWeight = 400
+        Assert.NotEmpty(GetUnicodeRangesForFont(lf))
+    End Sub
+
     <Fact>
     Public Sub SystemFontsAreGuardedFromUninstall()
         EnsureGlobals()

@@ -96,11 +96,11 @@ static void copy_utf8(char *dst, const char *src, size_t size) {
 }
 
 /* ---------- the font files loaded for this session beside fontconfig's own: the registry's and
-   those added since; and the files of fontconfig's list that RemoveFontResource took away */
+   those added since */
 
 typedef struct { char *path; int count; } Added;
-static Added added[512], removed[512];
-static int nadded, nremoved, session, font_changes;
+static Added added[512];
+static int nadded, session, font_changes;
 
 static int find(const Added *list, int n, const char *path) { /* n when it is not there */
     int i;
@@ -121,6 +121,22 @@ static const char *system_file(const char *path) {
     for (int i = 0; fs && i < fs->nfont; i++)
         if (FcPatternGetString(fs->fonts[i], FC_FILE, 0, &s) == FcResultMatch && !strcasecmp((char *)s, path)) return (char *)s;
     return NULL;
+}
+
+/* Takes the fonts of a file (whatever its case) out of fontconfig's own list, so that none of fontconfig's
+   users (the enumeration here, its matching, libgdiplus' text renderer) offers them again; the number
+   taken. Under lock. */
+static int forget(const char *path) {
+    FcFontSet *fs = FcConfigGetFonts(NULL, FcSetSystem);
+    FcChar8 *s;
+    int n = 0;
+    for (int i = 0; fs && i < fs->nfont; i++)
+        if (FcPatternGetString(fs->fonts[i], FC_FILE, 0, &s) == FcResultMatch && !strcasecmp((char *)s, path)) {
+            FcPatternDestroy(fs->fonts[i]);
+            memmove(fs->fonts + i, fs->fonts + i + 1, (fs->nfont - i - 1) * sizeof *fs->fonts);
+            fs->nfont--; i--; n++;
+        }
+    return n;
 }
 
 /* Loads the font files that the registry's Fonts key names by a full path, once, as Windows does
@@ -218,7 +234,6 @@ static Cache *cache_get(void) {
             if (*full) copy_utf8(e->full, full, sizeof e->full);
             else { char buf[128]; snprintf(buf, sizeof buf, "%s %s", e->face, e->style); copy_utf8(e->full, buf, sizeof e->full); }
             if (FcPatternGetString(p, FC_FILE, 0, &s) == FcResultMatch) copy_utf8(e->file, (char *)s, sizeof e->file);
-            if (find(removed, nremoved, e->file) < nremoved) continue;
             if (FcPatternGetInteger(p, FC_INDEX, 0, &v) == FcResultMatch) e->index = v;
             FcPatternGetDouble(p, FC_WEIGHT, 0, &w);
             e->weight = FcWeightToOpenType((int)w);
@@ -371,13 +386,8 @@ int AddFontResourceExA(const char *file, int fl, void *pdv) {
     if (count == 0) return 0;
     pthread_mutex_lock(&lock);
     session_start();
-    int i = find(removed, nremoved, path);
-    if (i < nremoved) { /* a font of fontconfig's list that was taken away comes back */
-        free(removed[i].path);
-        removed[i] = removed[--nremoved];
-        cache_drop();
-    } else if (FcConfigAppFontAddFile(NULL, (FcChar8 *)path)) {
-        i = find(added, nadded, path);
+    if (FcConfigAppFontAddFile(NULL, (FcChar8 *)path)) { /* one that fontconfig forgot comes back as an added one */
+        int i = find(added, nadded, path);
         if (i == nadded && nadded < 512) added[nadded++].path = strdup(path);
         if (i < nadded) added[i].count++;
         cache_drop();
@@ -386,7 +396,8 @@ int AddFontResourceExA(const char *file, int fl, void *pdv) {
     return count;
 }
 
-/* Takes away any loaded font file: an added one when it was added as often as it is removed, else one of fontconfig's list. */
+/* Takes away any loaded font file: an added one when it was added as often as it is removed, else one
+   of fontconfig's list, which fontconfig then forgets. */
 int RemoveFontResourceExA(const char *file, int fl, void *pdv) {
     char path[1024]; int ok = 1;
     if (!file) return 0;
@@ -401,11 +412,7 @@ int RemoveFontResourceExA(const char *file, int fl, void *pdv) {
             FcConfigAppFontClear(NULL);
             for (int j = 0; j < nadded; j++) FcConfigAppFontAddFile(NULL, (FcChar8 *)added[j].path);
         }
-    } else {
-        const char *real = system_file(path);
-        ok = real && find(removed, nremoved, real) == nremoved && nremoved < 512;
-        if (ok) removed[nremoved++].path = strdup(real);
-    }
+    } else ok = forget(path) > 0;
     if (ok) cache_drop();
     pthread_mutex_unlock(&lock);
     return ok;
@@ -475,7 +482,8 @@ int DeleteObject(int obj) {
     return 1;
 }
 
-/* The face that fontconfig matches to the LOGFONT of the DC's font, opened once per font. Under lock. */
+/* The face that fontconfig matches to the LOGFONT of the DC's font, opened once per font; a file of
+   fontconfig's list that is gone is forgotten and the next match answers. Under lock. */
 static FT_Face face_of(void *hdc) {
     Font *f = font_of(dc_of(hdc)->font);
     LOGFONTA lf;
@@ -491,17 +499,21 @@ static FT_Face face_of(void *hdc) {
     FcPatternAddInteger(p, FC_SLANT, lf.lfItalic ? FC_SLANT_ITALIC : FC_SLANT_ROMAN);
     FcConfigSubstitute(NULL, p, FcMatchPattern);
     FcDefaultSubstitute(p);
-    m = FcFontMatch(NULL, p, &r);
-    FcPatternDestroy(p);
     FT_Face face = NULL;
-    FcChar8 *file; int index = 0;
-    if (m && FcPatternGetString(m, FC_FILE, 0, &file) == FcResultMatch) {
-        FcPatternGetInteger(m, FC_INDEX, 0, &index);
-        if (!ft) FT_Init_FreeType(&ft);
-        if (FT_New_Face(ft, (char *)file, index, &face)) face = NULL;
-        if (f && face) f->file = strdup((char *)file);
-    }
-    if (m) FcPatternDestroy(m);
+    FcChar8 *file; int index = 0, gone;
+    do {
+        m = FcFontMatch(NULL, p, &r);
+        gone = 0;
+        if (m && FcPatternGetString(m, FC_FILE, 0, &file) == FcResultMatch) {
+            FcPatternGetInteger(m, FC_INDEX, 0, &index);
+            if (!ft) FT_Init_FreeType(&ft);
+            if (FT_New_Face(ft, (char *)file, index, &face)) { face = NULL; gone = access((char *)file, F_OK) && forget((char *)file); }
+            if (gone) cache_drop();
+            if (f && face) f->file = strdup((char *)file);
+        }
+        if (m) FcPatternDestroy(m);
+    } while (gone);
+    FcPatternDestroy(p);
     if (f) f->face = face;
     return face;
 }
