@@ -881,10 +881,10 @@ Public Class ctlInstalledFonts
 
                 ff = ffc.Item(iH)
 
-                ' Only the font types listed in the first case set bFamilyAdd. Families of any
-                ' other type never reach the dialog.
+                ' Only types stored as files are passed on; PrinterDevice and any type not listed
+                ' here leave bFamilyAdd False and are skipped.
                 Select Case ff.nFontType
-                    Case eFontType.WindowsService, eFontType.WindowsStoreApp, eFontType.TypeKitFont, eFontType.WindowsAppLocal
+                    Case eFontType.Raster, eFontType.Vector, eFontType.TrueType, eFontType.OpenType, eFontType.Type1
                         bFamilyAdd = True
                     Case eFontType.PrinterDevice
                         'Printer devioce fonts are added as a TypeKitFont and
