@@ -179,6 +179,29 @@ Public Class MenuJobTests
     End Sub
 
     <Fact>
+    Public Sub CopyToFontGroupCopiesTheSelectedInstalledFonts()
+        Dim sGroup As String = Path.Combine(oGlobal.FontGroupFolder, "Menu Test Installed")
+        If Directory.Exists(sGroup) Then Directory.Delete(sGroup, True)
+        Directory.CreateDirectory(sGroup)
+        W.Main.tabFonts.SelectedIndex = 0
+        Dim lv As ListView = W.Main.ctlInstalledFonts.ctlFLV.lv
+        MainWindowFixture.Pump(Function() lv.FindItemWithText("DejaVu Sans Mono") IsNot Nothing)
+        For Each i As ListViewItem In lv.Items
+            i.Selected = i.Text = "DejaVu Sans" OrElse i.Text = "DejaVu Sans Mono"
+        Next
+        W.Click(W.Main.mnuEditCopyToFontGroup,
+                Sub(f)
+                    Dim d As frmAddtoFontGroup = CType(f, frmAddtoFontGroup)
+                    d.lvFolder.SelectNode(sGroup, True)
+                    d.cmdOK.PerformClick()
+                End Sub,
+                Sub(f) f.Close())
+        Assert.Equal({"DejaVuSans.ttf", "DejaVuSansMono.ttf"}, Directory.GetFiles(sGroup).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
+        Assert.Equal({"DejaVu Sans", "DejaVu Sans Mono"}, Names(W.ShowFolder(2, sGroup, 2).ctlFLV.lv.Items))
+        Directory.Delete(sGroup, True)
+    End Sub
+
+    <Fact>
     Public Sub RegistryEditorMarksAMissingFileAndDeletesItsEntry()
         Const FONTS_KEY As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts", GHOST As String = "Menu Test Ghost (TrueType)"
         Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(FONTS_KEY)
