@@ -158,15 +158,11 @@ Public Class MenuJobTests
         Assert.Equal(5, lv.SelectedItems.Count)
     End Sub
 
-    <Fact>
-    Public Sub CopyToFontGroupCopiesTheChosenFontsIntoTheGroup()
-        Dim sGroup As String = Path.Combine(oGlobal.FontGroupFolder, "Menu Test Group")
+    ''' <summary>Edit > Copy to Font Group of the selected fonts into a new, empty group; the group's folder.</summary>
+    Private Function CopySelectedToNewGroup(ByVal pName As String) As String
+        Dim sGroup As String = Path.Combine(oGlobal.FontGroupFolder, pName)
         If Directory.Exists(sGroup) Then Directory.Delete(sGroup, True)
         Directory.CreateDirectory(sGroup)
-        Dim lv As ListView = W.ShowFolder(1, W.Folder, 5).ctlFLV.lv
-        lv.SelectedItems.Clear()
-        lv.Items(0).Selected = True
-        lv.Items(3).Selected = True
         W.Click(W.Main.mnuEditCopyToFontGroup,
                 Sub(f)
                     Dim d As frmAddtoFontGroup = CType(f, frmAddtoFontGroup)
@@ -174,28 +170,29 @@ Public Class MenuJobTests
                     d.cmdOK.PerformClick()
                 End Sub,
                 Sub(f) f.Close())
+        Return sGroup
+    End Function
+
+    <Fact>
+    Public Sub CopyToFontGroupCopiesTheChosenFontsIntoTheGroup()
+        Dim lv As ListView = W.ShowFolder(1, W.Folder, 5).ctlFLV.lv
+        lv.SelectedItems.Clear()
+        lv.Items(0).Selected = True
+        lv.Items(3).Selected = True
+        Dim sGroup As String = CopySelectedToNewGroup("Menu Test Group")
         Assert.Equal({"DejaVuSans.ttf", "LiberationMono-Bold.ttf"}, Directory.GetFiles(sGroup).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
         Assert.Equal({"DejaVu Sans", "Liberation Mono Bold"}, Names(W.ShowFolder(2, sGroup, 2).ctlFLV.lv.Items))
     End Sub
 
     <Fact>
     Public Sub CopyToFontGroupCopiesTheSelectedInstalledFonts()
-        Dim sGroup As String = Path.Combine(oGlobal.FontGroupFolder, "Menu Test Installed")
-        If Directory.Exists(sGroup) Then Directory.Delete(sGroup, True)
-        Directory.CreateDirectory(sGroup)
         W.Main.tabFonts.SelectedIndex = 0
         Dim lv As ListView = W.Main.ctlInstalledFonts.ctlFLV.lv
         MainWindowFixture.Pump(Function() lv.FindItemWithText("DejaVu Sans Mono") IsNot Nothing)
         For Each i As ListViewItem In lv.Items
             i.Selected = i.Text = "DejaVu Sans" OrElse i.Text = "DejaVu Sans Mono"
         Next
-        W.Click(W.Main.mnuEditCopyToFontGroup,
-                Sub(f)
-                    Dim d As frmAddtoFontGroup = CType(f, frmAddtoFontGroup)
-                    d.lvFolder.SelectNode(sGroup, True)
-                    d.cmdOK.PerformClick()
-                End Sub,
-                Sub(f) f.Close())
+        Dim sGroup As String = CopySelectedToNewGroup("Menu Test Installed")
         Assert.Equal({"DejaVuSans.ttf", "DejaVuSansMono.ttf"}, Directory.GetFiles(sGroup).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
         Assert.Equal({"DejaVu Sans", "DejaVu Sans Mono"}, Names(W.ShowFolder(2, sGroup, 2).ctlFLV.lv.Items))
         Directory.Delete(sGroup, True)
