@@ -521,12 +521,13 @@ Partial Public Class frmMain
         ' before the dialog reference is dropped.
         If bChange Then
             Select Case mnActiveFontList
-                Case eFontListSelection.All
+                ' RefreshFonts re-reads the installed fonts when their tab is active.
+                Case eFontListSelection.All, eFontListSelection.InstalledFonts
                     Me.RefreshFonts()
-                ' For the installed and uninstalled lists, the installed fonts are also re-read.
+                ' With the Font Files tab active, the installed fonts are re-read after it.
                 ' ReadMode must be set to Refresh before ReadFonts is called. With FontGroups or
                 ' FontSearch active, nothing is refreshed at all.
-                Case eFontListSelection.InstalledFonts, eFontListSelection.UninstalledFonts
+                Case eFontListSelection.UninstalledFonts
                     Me.RefreshFonts()
                     Me.ctlInstalledFonts.ReadMode = FontReadMode.Refresh
                     Me.ctlInstalledFonts.ReadFonts()
