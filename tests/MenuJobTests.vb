@@ -198,19 +198,19 @@ Public Class MenuJobTests
         Directory.Delete(sGroup, True)
     End Sub
 
-    <Fact>
-    Public Sub RegistryEditorMarksAMissingFileAndDeletesItsEntry()
-        Const FONTS_KEY As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts", GHOST As String = "Menu Test Ghost (TrueType)"
+    ''' <summary>Tools > Font Registry Editor: a Fonts value for a missing file, chosen and deleted, Yes; closing tells of the change. The status it showed.</summary>
+    Private Function DeleteMissingInRegistryEditor(ByVal pGhost As String) As String
+        Const FONTS_KEY As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
         Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(FONTS_KEY)
-            k.SetValue(GHOST, "/nonexistent/MenuTestGhost.ttf")
+            k.SetValue(pGhost, "/nonexistent/MenuTestGhost.ttf")
         End Using
         Dim sStatus As String = Nothing
-        ' The list is read in the background; the entry is chosen and deleted, Yes; closing tells of the change.
         W.Click(W.Main.mnuToolsRegistryEditor,
                 Sub(f)
                     Dim d As frmRegistry = CType(f, frmRegistry)
-                    MainWindowFixture.Pump(Function() d.lvRegistry.FindItemWithText(GHOST) IsNot Nothing)
-                    For Each i As ListViewItem In d.lvRegistry.Items.Cast(Of ListViewItem).Where(Function(x) x.Text = GHOST).ToList()
+                    ' The list is read in the background.
+                    MainWindowFixture.Pump(Function() d.lvRegistry.FindItemWithText(pGhost) IsNot Nothing)
+                    For Each i As ListViewItem In d.lvRegistry.Items.Cast(Of ListViewItem).Where(Function(x) x.Text = pGhost).ToList()
                         sStatus = i.SubItems(frmRegistry.eCol.Status).Text
                         i.Selected = True
                         d.cmdDelete.PerformClick()
@@ -219,10 +219,30 @@ Public Class MenuJobTests
                 End Sub,
                 Sub(f) f.AcceptButton.PerformClick(),
                 Sub(f) f.Close())
-        Assert.Equal("File missing", sStatus)
         Using k As RegistryKey = Registry.LocalMachine.OpenSubKey(FONTS_KEY)
-            Assert.Null(k.GetValue(GHOST))
+            Assert.Null(k.GetValue(pGhost))
         End Using
+        Return sStatus
+    End Function
+
+    <Fact>
+    Public Sub RegistryEditorMarksAMissingFileAndDeletesItsEntry()
+        Assert.Equal("File missing", DeleteMissingInRegistryEditor("Menu Test Ghost (TrueType)"))
+    End Sub
+
+    <Fact>
+    Public Sub RegistryEditorChangeWithInstalledFontsActiveReadsEachInstalledFontOnce()
+        W.Main.tabFonts.SelectedIndex = 0
+        Dim fIdle As Func(Of Boolean) = Function() W.Main.oStatus.State <> StatusBarState.ReadingInstalledFonts
+        MainWindowFixture.Pump(fIdle)
+        DeleteMissingInRegistryEditor("Menu Test Ghost Installed (TrueType)")
+        MainWindowFixture.Pump(fIdle)
+        ' Each row names its own entry in the font list, and no font has two rows.
+        Dim oList = W.Main.ctlInstalledFonts.EnumFonts.pFontList
+        Dim aRows As cFontListviewItem() = W.Main.ctlInstalledFonts.ctlFLV.lv.Items.Cast(Of BrightIdeasSoftware.OLVListItem).Select(Function(i) CType(i.RowObject, cFontListviewItem)).ToArray()
+        Assert.Equal(oList.Count, aRows.Length)
+        Assert.All(aRows, Sub(r) Assert.Equal(oList(r.pFontListIndex).pFullName, r.pFullName))
+        Assert.Equal(aRows.Length, aRows.Select(Function(r) r.pFullName).Distinct().Count())
     End Sub
 
 End Class
