@@ -14,10 +14,8 @@ Public Class StartupTests
         Dim oMain As New frmMain(New cLogger("log_test.txt", True, True, "Test log"), oSplash)
         oSplash.Owner = oMain
         oMain.Show()
-        For i As Integer = 1 To 50
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Next
+        ' The Installed Fonts list is read in the background: wait for the read's end.
+        MainWindowFixture.Pump(Function() oMain.oStatus.State <> StatusBarState.ReadingInstalledFonts)
         Assert.Equal(4, oMain.tabFonts.TabCount)
         Assert.Equal(7, oMain.tabMain.TabCount)
         ' The Installed Fonts list shows the fonts of this machine.
