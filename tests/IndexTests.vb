@@ -25,4 +25,25 @@ Public Class IndexTests
         Assert.Equal({"dejavusans-bold.ttf"}, r.Select(Function(x) x.FileName.ToLower))
     End Sub
 
+    <Fact>
+    Public Sub WatcherIndexesAChangedFontThatAReaderHasOpen()
+        ' The watcher waits for a font's writer, not for its readers, and shuts none of them out: the list and
+        ' the index read a new font in a group while the watcher looks at it.
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "watchtest")
+        Directory.CreateDirectory(sDir)
+        Dim sFile As String = Path.Combine(sDir, "DejaVuSans.ttf")
+        File.Copy("/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf", sFile, True)
+        Dim idx As New cFontIndexer(False)
+        Dim done As New Threading.ManualResetEvent(False)
+        AddHandler idx.eRecordCountChange, Sub() done.Set()
+        idx.pFolderList = New List(Of String) From {sDir}
+        Using New FileStream(sFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+            File.SetLastWriteTime(sFile, Now)
+            Assert.True(done.WaitOne(5000))
+        End Using
+        SyncLock idx.pFontIndex
+            Assert.Equal("DejaVu Sans", idx.pFontIndex.mFind(sFile, False, False).FullFamilyName)
+        End SyncLock
+    End Sub
+
 End Class

@@ -159,7 +159,10 @@ Public Class cFontIndexWatcher
       Dim fs As FileStream = Nothing
       While Not lvAns And lvCount <= lvMaxAttempts
          Try
-            fs = System.IO.File.Open(pFileName, FileMode.Open, FileAccess.ReadWrite)
+            ' Shared: a writer that still holds the file keeps it from opening, but it takes the file from no
+            ' reader, such as the index or the font list reading the new font at the same moment, which would
+            ' otherwise fail to open it and store the file as bad font data.
+            fs = System.IO.File.Open(pFileName, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
             lvAns = True
             fs.Close()
          Catch ex As Exception
