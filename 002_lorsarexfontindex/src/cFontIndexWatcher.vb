@@ -159,6 +159,10 @@ Public Class cFontIndexWatcher
       Dim fs As FileStream = Nothing
       While Not lvAns And lvCount <= lvMaxAttempts
          Try
+            ' A file of no bytes is one that its writer has only just made: under Mono a copy makes its file before
+            ' it takes the file for itself, and fails if the file is opened in between. The writes that follow
+            ' raise the events that index it.
+            If New FileInfo(pFileName).Length = 0 Then Return False
             ' Shared: a writer that still holds the file keeps it from opening, but it takes the file from no
             ' reader, such as the index or the font list reading the new font at the same moment, which would
             ' otherwise fail to open it and store the file as bad font data.
