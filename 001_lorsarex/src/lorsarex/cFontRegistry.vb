@@ -13,13 +13,22 @@ Public Class cFontRegistry
     Private _FontIndexer As lorsarex.fontindex.cFontIndexer = Nothing
 
     ''' <summary>
+    ''' Taken by the reads of the fonts keys that run beside one another (a folder's fonts, the
+    ''' installed fonts, the Font Registry Editor). Under Mono every handle opened read-only on a key
+    ''' is one entry, so closing one, on any thread, ends the others: GetValue then gives Nothing.
+    ''' </summary>
+    Friend Shared ReadOnly RegistryReadLock As New Object
+
+    ''' <summary>
     ''' The machine key must be read first because it allocates the arrays that the user read
     ''' appends to.
     ''' </summary>
     Public Sub New()
         Me.Clear()
-        Call mReadRegistry()
-        Call mReadUserRegistry()
+        SyncLock RegistryReadLock
+            Call mReadRegistry()
+            Call mReadUserRegistry()
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -27,8 +36,10 @@ Public Class cFontRegistry
     ''' </summary>
     Public Sub mRefresh(pReadFontNamesFromDatabase As Boolean)
         Me.Clear()
-        Call mReadRegistry()
-        Call mReadUserRegistry()
+        SyncLock RegistryReadLock
+            Call mReadRegistry()
+            Call mReadUserRegistry()
+        End SyncLock
         If pReadFontNamesFromDatabase Then
             Call mReadEmbeddedFontNames()
         End If

@@ -970,17 +970,26 @@ Public Class frmRegistry
 
       '-- connect to the Fonts registry key
       Dim oLM As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
-      Dim oReg As Microsoft.Win32.RegistryKey = oLM.OpenSubKey(pKey)
+      Dim aNames As String(), aFiles As String()
       Dim iCtr As Integer = 0
       Dim iPct As Integer = 0
       Dim iCurCtr As Integer = -1
       Dim oLVI As ListViewItem = Nothing
 
+      ' The values are read at once, under the lock of the other reads of the key, which would
+      ' end this read when they close their key (see cFontRegistry.RegistryReadLock).
+      SyncLock cFontRegistry.RegistryReadLock
+        Dim oReg As Microsoft.Win32.RegistryKey = oLM.OpenSubKey(pKey)
+        aNames = oReg.GetValueNames()
+        aFiles = Array.ConvertAll(aNames, Function(s) CStr(oReg.GetValue(s)))
+        oReg.Close()
+      End SyncLock
+
       '-- loop thru count of values and get each value
-      iCtr = oReg.GetValueNames().Length
+      iCtr = aNames.Length
       '-- start process
 
-      For Each pValue In oReg.GetValueNames
+      For Each pValue In aNames
         iCurCtr += 1
         ' iCurCtr has already moved up from -1, so the first value reports 0%. With 4 values the
         ' bar shows 0, 25, 50 and 75 and never reaches 100 inside the loop. A key with no values
@@ -990,7 +999,7 @@ Public Class frmRegistry
 
         '-- get value file
         eStatus = cRegistryEditorEntry.eRegistryEditorStatus.OK
-        pFile = oReg.GetValue(pValue)
+        pFile = aFiles(iCurCtr)
 
         If pFile.Length > 0 Then
           ' A value holding only a file name, such as "arial.ttf", has no directory part and is
@@ -1029,9 +1038,6 @@ Public Class frmRegistry
 
 
       Next pValue
-
-      '-- clean up
-      oReg.Close()
 
     Catch ex As Exception
 
