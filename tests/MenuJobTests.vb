@@ -10,9 +10,13 @@ Public Class MainWindowFixture
 
     Public ReadOnly Main As frmMain
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "menujobs")
+    Private ReadOnly _PostsBefore As Control
 
     Public Sub New()
         EnsureGlobals()
+        Dim oPosts As New Control
+        oPosts.CreateControl()
+        _PostsBefore = PostsTo(oPosts)
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
         Directory.CreateDirectory(Folder)
         For Each f In {"dejavu/DejaVuSans.ttf", "dejavu/DejaVuSans-Bold.ttf", "dejavu/DejaVuSansMono.ttf",
@@ -34,6 +38,18 @@ Public Class MainWindowFixture
     Private Shared Sub NoFontInCharacterMap()
         GetType(ctlCharMap).GetField("_LogFont", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
     End Sub
+
+    ''' <summary>
+    ''' Mono's WinForms hands each posted call (the end of a BackgroundWorker, such as a folder read) to one control, made
+    ''' on the first thread that made a control. xunit may run a test class on another thread than the classes before it,
+    ''' and nothing pumps that first thread's messages any more: the posts are sent to pControl, made on this thread,
+    ''' whose messages Pump handles, as the program's one thread does. The control they went to before is returned.
+    ''' </summary>
+    Public Shared Function PostsTo(ByVal pControl As Control) As Control
+        Dim f As Reflection.FieldInfo = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        PostsTo = CType(f.GetValue(Nothing), Control)
+        f.SetValue(Nothing, pControl)
+    End Function
 
     ''' <summary>Pumps messages until pDone holds or the time is up.</summary>
     Public Shared Sub Pump(ByVal pDone As Func(Of Boolean), Optional ByVal pMs As Integer = 20000)
@@ -89,6 +105,7 @@ Public Class MainWindowFixture
         ' Closing an unregistered copy shows the licence notice, modal.
         Click(Nothing, Sub(f) f.Close())
         NoFontInCharacterMap()
+        PostsTo(_PostsBefore)
     End Sub
 End Class
 
