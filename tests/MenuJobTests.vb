@@ -47,8 +47,9 @@ Public Class MainWindowFixture
     ''' </summary>
     Public Shared Function PostsTo(ByVal pControl As Control) As Control
         Dim f As Reflection.FieldInfo = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-        PostsTo = CType(f.GetValue(Nothing), Control)
+        Dim oBefore As Control = CType(f.GetValue(Nothing), Control)
         f.SetValue(Nothing, pControl)
+        Return oBefore
     End Function
 
     ''' <summary>Pumps messages until pDone holds or the time is up.</summary>
@@ -225,8 +226,8 @@ Public Class MenuJobTests
         W.Click(W.Main.mnuToolsRegistryEditor,
                 Sub(f)
                     Dim d As frmRegistry = CType(f, frmRegistry)
-                    ' The list is read in the background.
-                    MainWindowFixture.Pump(Function() d.lvRegistry.FindItemWithText(pGhost) IsNot Nothing)
+                    ' The list is read in the background; its progress bar shows until the read ends.
+                    MainWindowFixture.Pump(Function() d.lvRegistry.FindItemWithText(pGhost) IsNot Nothing AndAlso Not d.tsProgress.Visible)
                     For Each i As ListViewItem In d.lvRegistry.Items.Cast(Of ListViewItem).Where(Function(x) x.Text = pGhost).ToList()
                         sStatus = i.SubItems(frmRegistry.eCol.Status).Text
                         i.Selected = True
