@@ -14,9 +14,7 @@ Public Class MainWindowFixture
 
     Public Sub New()
         EnsureGlobals()
-        Dim oPosts As New Control
-        oPosts.CreateControl()
-        _PostsBefore = PostsTo(oPosts)
+        _PostsBefore = PostsTo()
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
         Directory.CreateDirectory(Folder)
         For Each f In {"dejavu/DejaVuSans.ttf", "dejavu/DejaVuSans-Bold.ttf", "dejavu/DejaVuSansMono.ttf",
@@ -28,7 +26,7 @@ Public Class MainWindowFixture
         Main = New frmMain(New cLogger("log_test.txt", True, True, "Test log"), oSplash)
         oSplash.Owner = Main
         Main.Show()
-        Pump(Function() False, 1000)
+        Pump(Function() Main.oStatus.State <> StatusBarState.ReadingInstalledFonts)
     End Sub
 
     ''' <summary>
@@ -42,10 +40,14 @@ Public Class MainWindowFixture
     ''' <summary>
     ''' Mono's WinForms hands each posted call (the end of a BackgroundWorker, such as a folder read) to one control, made
     ''' on the first thread that made a control. xunit may run a test class on another thread than the classes before it,
-    ''' and nothing pumps that first thread's messages any more: the posts are sent to pControl, made on this thread,
-    ''' whose messages Pump handles, as the program's one thread does. The control they went to before is returned.
+    ''' and nothing pumps that first thread's messages any more: the posts are sent to pControl, by default one made on
+    ''' this thread, whose messages Pump handles, as the program's one thread does. The control they went to before is returned.
     ''' </summary>
-    Public Shared Function PostsTo(ByVal pControl As Control) As Control
+    Public Shared Function PostsTo(Optional ByVal pControl As Control = Nothing) As Control
+        If pControl Is Nothing Then
+            pControl = New Control
+            pControl.CreateControl()
+        End If
         Dim f As Reflection.FieldInfo = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
         Dim oBefore As Control = CType(f.GetValue(Nothing), Control)
         f.SetValue(Nothing, pControl)

@@ -8,6 +8,7 @@ Public Class StartupTests
     <Fact>
     Public Sub MainWindowOpensWithTheInstalledFonts()
         EnsureGlobals()
+        Dim oPostsBefore As Control = MainWindowFixture.PostsTo()
         ' modMain ends before this for an expired copy: the main window is only built behind the check.
         Assert.False(oGlobal.IsExpired)
         Dim oSplash As New frmSplash
@@ -30,6 +31,7 @@ Public Class StartupTests
         t.Start()
         oMain.Close()
         t.Stop()
+        MainWindowFixture.PostsTo(oPostsBefore)
     End Sub
 
 End Class
