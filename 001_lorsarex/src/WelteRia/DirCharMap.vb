@@ -159,7 +159,7 @@ Public Class cUnicodeMap
         Get
             Dim s As String = ""
             If _Hex.Length > 0 Then
-                s = ChrW(CLng(_Hex))
+                s = ChrW(Convert.ToInt32(_Hex, 16))
             End If
             Return s
         End Get
