@@ -101,6 +101,7 @@ Namespace WelteRia
 
     Private Declare Function GetWindowDC Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
     Private Declare Function DeleteDC Lib "gdi32" (ByVal hdc As Integer) As Boolean
+    Private Declare Function ReleaseDC Lib "user32" (ByVal hwnd As IntPtr, ByVal hdc As IntPtr) As Integer
     Private Declare Function AddFontResourceEx Lib "gdi32.dll" Alias "AddFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, _
                                                                ByVal pdv As IntPtr) As Integer
     Private Declare Function RemoveFontResourceEx Lib "gdi32.dll" Alias "RemoveFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, _
@@ -572,7 +573,7 @@ Namespace WelteRia
       Dim nFT As FontType
       Dim lFR As Integer
 
-      ' A DC is taken on every call and handed to DeleteDC before returning, so no handle is kept
+      ' A DC is taken on every call and handed to ReleaseDC before returning, so no handle is kept
       ' between calls.
       mnHdc = GetHdc()
 
@@ -590,7 +591,7 @@ Namespace WelteRia
 
       End If
 
-      DeleteDC(mnHdc.ToInt32)
+      ReleaseDC(mnHwnd, mnHdc)
 
       Return lFR
 
@@ -883,7 +884,7 @@ Namespace WelteRia
       List.Item(CInt(pIndex)) = New cFontFamily
     End Function
     Public Sub Sort()
-      Me.InnerList.Sort()
+      Me.InnerList.Sort(New cFontFamily.SortFaceNameAscendingHelper)
     End Sub
 
     ''' <summary>
@@ -957,8 +958,11 @@ Namespace WelteRia
       ' The default is ApplicationData\<ProductName>\Font Groups under the current user's profile.
       sDefPath = Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), Windows.Forms.Application.ProductName)
       sDefPath = Path.Combine(sDefPath, "Font Groups")
-      ' When the default folder already exists, nothing is created and the setting is not changed.
-      If System.IO.Directory.Exists(sDefPath) = True Then Exit Sub
+      ' When the default folder already exists, nothing is created and the setting is pointed at it.
+      If System.IO.Directory.Exists(sDefPath) = True Then
+        pPath = sDefPath
+        Exit Sub
+      End If
       ' The setting is written only after the root and all four group folders are created. If any
       ' step fails, the folders made so far stay on disk, the setting is untouched, and the user
       ' sees a message box with the path and the error.
