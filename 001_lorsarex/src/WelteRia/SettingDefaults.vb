@@ -17,7 +17,7 @@ Public Class SettingDefaults
        New String() {SettingKey.UserInterfaceIcons.ToString, "1"}, _
        New String() {SettingKey.UserName.ToString, "[your name or company name]"}, _
        New String() {SettingKey.MainWindowPlacement.ToString, "0,0,0,0"}, _
-       New String() {7, DEFAULT_TABORDER}, _
+       New String() {SettingKey.TabOrder.ToString, DEFAULT_TABORDER}, _
        New String() {SettingKey.SelectedTab.ToString, "60"}, _
        New String() {SettingKey.ShowFullPath.ToString, "False"}, _
        New String() {SettingKey.installedColNameWidth.ToString, "150"}, _
