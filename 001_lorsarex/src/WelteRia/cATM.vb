@@ -135,6 +135,7 @@ Public Class cATM
             pFontKey = pFontKey.Replace("-", " ")
         End If
         hAtmHKey = hLM.OpenSubKey(msType1FontRegKey)
+        If hAtmHKey Is Nothing Then Return PFB
         pfmarray = CType(hAtmHKey.GetValue(pFontKey), System.Array)
 
         ' See if we have something
@@ -171,6 +172,7 @@ Public Class cATM
             pFontKey = pFontKey.Replace("-", " ")
         End If
         hAtmHKey = hLM.OpenSubKey(msType1FontRegKey)
+        If hAtmHKey Is Nothing Then Return PFM
         pfmarray = CType(hAtmHKey.GetValue(pFontKey), System.Array)
 
         ' See if we have something
