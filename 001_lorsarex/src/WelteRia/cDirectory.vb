@@ -166,7 +166,7 @@ Public Class cDirectory
                     _files.Add(finfo.FullName)
                     RaiseEvent FileChange(finfo.FullName, _files.Count)
                 Next
-            Catch ex
+            Catch ex When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is System.Security.SecurityException
             End Try
         Next
 
@@ -180,7 +180,7 @@ Public Class cDirectory
                     RaiseEvent DirectoryChange(sdinfo.FullName)
                     DirectoryWalk(sdinfo.FullName)
                 Next
-            Catch ex
+            Catch ex When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is System.Security.SecurityException
                 ' dir probably doesn't exist
             End Try
         End If
