@@ -50,6 +50,7 @@ Public Class cEnumFontFolder
     Public Delegate Function EnumFontFamiliesExCallbackDelegate(ByRef lpNLF As ENUMLOGFONT, ByRef lpNTM As NEWTEXTMETRIC, ByVal lpFontType As Integer, ByVal lpParam As Integer) As Integer
 
     Private Declare Function GetWindowDC Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
+    Private Declare Function ReleaseDC Lib "user32" (ByVal hwnd As IntPtr, ByVal hdc As IntPtr) As Integer
     Private Declare Function DeleteDC Lib "gdi32" (ByVal hdc As Integer) As Boolean
     Declare Function EnumFontFamiliesEx Lib "gdi32.dll" Alias "EnumFontFamiliesExA" (ByVal hDC As IntPtr, ByRef lpLogFont As LOGFONT, ByVal lpEnumFontFamProc As EnumFontFamiliesExCallbackDelegate, ByVal LParam As Integer, ByVal dw As Integer) As Integer
 
@@ -78,16 +79,17 @@ Public Class cEnumFontFolder
         Dim sMetricFile As String = FontList.Item(pIndex).sMetricFile
 
         vntReturn = 0
-        ' Types other than TrueType, OpenType and OpenType_Postscript fall through with 0 and
-        ' return False.
+        ' Types other than TrueType, OpenType, OpenType_Postscript and Type1 fall through with 0
+        ' and return False.
         Select Case nFontType
             Case FontType.TrueType, FontType.OpenType
                 vntReturn = RemoveFontResourceEx(sFontFile, FR_PRIVATE, 0)
-            Case FontType.OpenType_Postscript
+            Case FontType.OpenType_Postscript, FontType.Type1
                 ' AddFontResourceEx takes several files joined by "|". The metric file comes first
                 ' here, and removal must pass exactly the string TempInstall loaded, or the
                 ' private copy stays loaded.
                 Dim SpecialOpenTypeLoadFont As String = sMetricFile + "|" + sFontFile
+                If String.IsNullOrEmpty(sMetricFile) Then SpecialOpenTypeLoadFont = sFontFile
                 vntReturn = RemoveFontResourceEx(SpecialOpenTypeLoadFont, FR_PRIVATE, 0)
         End Select
 
@@ -117,8 +119,9 @@ Public Class cEnumFontFolder
                 sFullName = sFullName
                 vntReturn = AddFontResourceEx(sFontFile, FR_PRIVATE, IntPtr.Zero)
                 bInstall_OK = (CInt(vntReturn) > 0)
-            Case FontType.OpenType_Postscript
+            Case FontType.OpenType_Postscript, FontType.Type1
                 Dim SpecialOpenTypeLoadFont As String = sMetricFile + "|" + sFontFile
+                If String.IsNullOrEmpty(sMetricFile) Then SpecialOpenTypeLoadFont = sFontFile
                 vntReturn = AddFontResourceEx(SpecialOpenTypeLoadFont, FR_PRIVATE, 0)
                 bInstall_OK = (CInt(vntReturn) > 0)
 
@@ -543,6 +546,7 @@ Public Class cEnumFontFolder
             If (bFileOK = True) Then
 
                 nItemIndex = mFonts.Add(cFF)     'added 3/3/07
+                mnFontCount = mnFontCount + 1
                 ' The font is loaded privately only long enough for EnumSingleFont to capture its
                 ' log font into the entry for previews, then unloaded at once so no scanned font
                 ' stays loaded after the scan.
@@ -610,7 +614,7 @@ Public Class cEnumFontFolder
         End If
 
         callback = Nothing
-        DeleteDC(CInt(mnHdc))
+        ReleaseDC(mnHwnd, mnHdc)
 
         EnumSingleFont = nEnumCount
 
