@@ -18,6 +18,10 @@ Private Shared Function GetWindowDC(ByVal hwnd As IntPtr) As IntPtr
 Private Shared Function GetDC(ByVal hWnd As IntPtr) As IntPtr
 
     End Function
+    <DllImport("user32", EntryPoint:="ReleaseDC", ExactSpelling:=True, SetLastError:=True)> _
+Private Shared Function ReleaseDC(ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
+
+    End Function
 
     <System.Runtime.InteropServices.DllImport("gdi32", EntryPoint:="CreateDCA", ExactSpelling:=True, SetLastError:=True, CharSet:=CharSet.Ansi)> _
 Public Shared Function CreateDC(<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef lpDriverName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef lpDeviceName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> _
@@ -82,7 +86,7 @@ Public Shared Function CreateDC(<System.Runtime.InteropServices.MarshalAs(System
             Return mbEnumerated
         End Get
         Set(ByVal Value As Boolean)
-            mbEnumerated = False
+            mbEnumerated = Value
         End Set
     End Property
 
@@ -205,6 +209,7 @@ Public Shared Function CreateDC(<System.Runtime.InteropServices.MarshalAs(System
         ' Runs synchronously. Each family callback starts a nested enumeration for that face, so
         ' FontList is complete when this returns.
         nRes = EnumFontFamiliesEx(mnHdc, lpLogFont, cbEnumFontFamiliesExMainDelegate, 0, 0)
+        ReleaseDC(mnHwnd, mnHdc)
         ' Pass two works on the FontList that pass one built, so it has to run after the
         ' enumeration.
         FontEnumPass2()
@@ -222,6 +227,7 @@ Public Shared Function CreateDC(<System.Runtime.InteropServices.MarshalAs(System
 
         cbEnumFontFamiliesExProcCountDelegate = AddressOf EnumFontFamiliesExProcCount
         nRes = EnumFontFamiliesEx(mnHdc, lpLogFont, cbEnumFontFamiliesExProcCountDelegate, 0, 0)
+        ReleaseDC(IntPtr.Zero, mnHdc)
 
         lpLogFont = Nothing
         LogInfo("cEnumFonts.CountFonts() end", True)
@@ -324,7 +330,7 @@ Public Shared Function CreateDC(<System.Runtime.InteropServices.MarshalAs(System
                     If sAdobeName = "unknown" Then
                         sAdobeName = GetFontRegistryEntry(sFaceName, FontType.Type1, moATM)
                     End If
-                    If sAdobeName <> "uknown" Then
+                    If sAdobeName <> "unknown" Then
                         ' mnEnumFontType must be set before the nested call, because
                         ' EnumFontVariations starts its lookup from it.
                         mnEnumFontType = FontType.Type1
