@@ -13,10 +13,10 @@ Namespace WelteRia
     ''' it.
     ''' </summary>
     Public Class cFontManager
-        Private Declare Function AddFontResource Lib "gdi32" Alias "AddFontResourceA" (ByVal lpszFileName As String) As Long
-        Private Declare Function RemoveFontResource Lib "gdi32" Alias "RemoveFontResourceA" (ByVal lpFileName As String) As Long
+        Private Declare Function AddFontResource Lib "gdi32" Alias "AddFontResourceA" (ByVal lpszFileName As String) As Integer
+        Private Declare Function RemoveFontResource Lib "gdi32" Alias "RemoveFontResourceA" (ByVal lpFileName As String) As Integer
         Public Declare Function SendMessage Lib "User32.dll" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
-        Public Declare Function SendMessageTimeout Lib "user32" Alias "SendMessageTimeoutA" (ByVal hwnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr, ByVal fuFlags As Integer, ByVal uTimeout As Integer, ByVal lpdwResult As Integer) As IntPtr
+        Public Declare Function SendMessageTimeout Lib "user32" Alias "SendMessageTimeoutA" (ByVal hwnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr, ByVal fuFlags As Integer, ByVal uTimeout As Integer, ByRef lpdwResult As IntPtr) As IntPtr
         Private Const SMTO_ABORTIFHUNG As Integer = &H2
         Private Const HWND_BROADCAST As Integer = &HFFFF
         Private Const WM_FONTCHANGE As Integer = 29
@@ -92,6 +92,7 @@ Namespace WelteRia
               ("software\microsoft\windows\currentversion\explorer\shell folders")
 
             sFontsFolder = CStr(regShellFolders.GetValue("Fonts"))
+            regShellFolders.Close()
 
             Return sFontsFolder
         End Function
@@ -165,10 +166,10 @@ Namespace WelteRia
                             End If
                         Case Else
                             sKeyValue = regKey.GetValue(sFontKeyName).ToString.ToLower
-                            ' The registry value is matched as a substring, so a shorter file name
-                            ' can match a longer one. For example, "ial.ttf" is found inside
+                            ' The registry value holds a bare file name or a full path, and the
+                            ' whole file name must match. For example, "ial.ttf" does not match
                             ' "arial.ttf".
-                            If sKeyValue.IndexOf(sFontFileNameOnly) > -1 Then
+                            If sKeyValue = sFontFileNameOnly OrElse sKeyValue.EndsWith("\" & sFontFileNameOnly) Then
                                 bReturn = True
                                 Exit For
                             End If
@@ -179,6 +180,7 @@ Namespace WelteRia
                 ' Any exception while reading values is reported as "not installed", which lets
                 ' the install go ahead.
                 bReturn = False
+                regKey.Close()
             End Try
 
             Return bReturn
@@ -303,13 +305,14 @@ Namespace WelteRia
                         regValue = CType(regKey.GetValue(sFontKeyName), System.Array)
                         ' The Type 1 value is joined with commas before the search. The value
                         ' {"T", "abc.pfm", "abc.pfb"} gives "t,abc.pfm,abc.pfb", which contains
-                        ' "abc.pfb". Like the TrueType case, this is a substring match.
+                        ' "abc.pfb" as a whole element. Like the TrueType case, the whole file name must match.
                         sRegistryKeyValue = StringArrayToString(CType(regValue, String()), ",")
                         sRegistryKeyValue = sRegistryKeyValue.ToLower
                 End Select
 
                 'in the Type 1 registry key, the value is: fullfilespec|filenameonly|size
-                If sRegistryKeyValue.IndexOf(sFilenameOnly.ToLower) > -1 Then
+                If ("," & sRegistryKeyValue & ",").IndexOf("," & sFilenameOnly & ",") > -1 _
+                OrElse ("," & sRegistryKeyValue & ",").IndexOf("\" & sFilenameOnly & ",") > -1 Then
                     sFontkeyNameToDelete = sFontKeyName
                     ' Only the first matching value is deleted.
                     Exit For
@@ -385,7 +388,7 @@ Namespace WelteRia
         ''' Returns:  nothing
         ''' -------------------------------------------------------------------------------
         Public Sub BroadcastFontChange()
-            Dim SendMessageTimeoutResult As Integer
+            Dim SendMessageTimeoutResult As IntPtr
             ' HWND_BROADCAST sends WM_FONTCHANGE to every top-level window. SMTO_ABORTIFHUNG with
             ' a 100 ms timeout keeps a hung window from blocking the caller. The result is not
             ' used.
@@ -806,7 +809,7 @@ Namespace WelteRia
                         sIniValue = _FontFile
                 End Select
                 ' The entry name is, for example, "Abc (TrueType)" for .ttf and .ttc and "Abc
-                ' (OpenType)" for .otf. Other extensions leave the entry name empty.
+                ' (OpenType)" for .otf. Other extensions use the font name alone.
                 Select Case System.IO.Path.GetExtension(_FontFile).ToLower
                     Case ".ttf", ".ttc"
                         sIniEntry = _FontName & " (TrueType)"
@@ -814,6 +817,7 @@ Namespace WelteRia
                         sIniEntry = _FontName & " (OpenType)"
                     Case Else
                         'reserved for future development
+                        sIniEntry = _FontName
                 End Select
                 ' A registry failure does not undo AddFontResource, so the font stays loaded for
                 ' the session.
@@ -857,6 +861,7 @@ Namespace WelteRia
             Dim lApiAddResult As Long = Nothing
             Dim lApiRemoveResult As Long = Nothing
             Dim bRemoveFontResource As Boolean = True
+            Dim bBroadcastChanges As Boolean = _BroadcastChanges
             Dim sVerb As String = ""
             Dim sVerb2 As String = ""
             Dim bMoveFonts As Boolean = False 'target option is to move font file
@@ -926,7 +931,7 @@ Namespace WelteRia
             Else
                 oReturn.ResultCode = fmResultCode.Success
                 'no need to broadcast
-                _BroadcastChanges = False
+                bBroadcastChanges = False
             End If
 
             If oReturn.ResultCode = fmResultCode.Success Then
@@ -1083,7 +1088,7 @@ Namespace WelteRia
                 End If
             End If
 
-            If oReturn.ResultCode = fmResultCode.Success And _BroadcastChanges Then
+            If oReturn.ResultCode = fmResultCode.Success And bBroadcastChanges Then
                 BroadcastFontChange()
             End If
 
@@ -1113,6 +1118,7 @@ Namespace WelteRia
             Dim lApiRemoveResult As Long = Nothing
             Dim sResult As String
             Dim bRemoveFontResource As Boolean = True
+            Dim bBroadcastChanges As Boolean = _BroadcastChanges
             Dim sVerb As String = ""
             Dim sVerb2 As String = ""
             Dim bMoveFonts As Boolean = False 'target option is to move font file
@@ -1185,7 +1191,7 @@ Namespace WelteRia
             Else
                 oReturn.ResultCode = fmResultCode.Success
                 'no need to broadcast
-                _BroadcastChanges = False
+                bBroadcastChanges = False
             End If
 
             If oReturn.ResultCode = fmResultCode.Success Then
@@ -1336,7 +1342,7 @@ Namespace WelteRia
                 End If
             End If
 
-            If oReturn.ResultCode = fmResultCode.Success And _BroadcastChanges Then
+            If oReturn.ResultCode = fmResultCode.Success And bBroadcastChanges Then
                 BroadcastFontChange()
             End If
 
