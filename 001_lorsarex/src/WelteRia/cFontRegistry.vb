@@ -228,7 +228,7 @@ Public Class cFontRegistry
         End If
     End Sub
 
-    Public Function Contains(ByVal pItem As cFontFamily) As Boolean
+    Public Function Contains(ByVal pItem As cFontRegistryEntry) As Boolean
         Return List.Contains(pItem)
     End Function
 
