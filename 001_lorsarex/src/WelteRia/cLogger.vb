@@ -82,9 +82,8 @@ Public Class cLogger
         Dim sTemplate As String
         If _Enabled = False Or IsNothing(_sw) Then Exit Sub
         sTemplate = "{0}|{1}|{2}|{3}"
-        ' "hh" is a 12-hour clock with no AM/PM marker, so morning and afternoon entries show the
-        ' same time.
-        Dim sDate As String = Now.ToString("hh:mm:ss")
+        ' "HH" is a 24-hour clock, so morning and afternoon entries show different times.
+        Dim sDate As String = Now.ToString("HH:mm:ss")
         Dim nTicks As Long = 0
         Dim nStartTicks As Long = 0
         Dim sTicks As String = ""

@@ -110,8 +110,8 @@ Public Class cLogger
         Dim sStr As String = ""
 
 
-        ' hh is a 12-hour hour with no AM/PM marker.
-        sDattim = Now.ToString("hh:mm:ss")
+        ' HH is a 24-hour hour, so morning and afternoon lines differ.
+        sDattim = Now.ToString("HH:mm:ss")
 
         ' The first line measures its delta from the start ticks; every later line measures from
         ' the line before it.
