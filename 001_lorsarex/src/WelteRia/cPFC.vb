@@ -56,6 +56,9 @@ Public Class cPFC
     Protected Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                If _oPFC IsNot Nothing Then
+                    _oPFC.Dispose()
+                End If
             End If
         End If
         ' The flag is set on every call, so a second Dispose does nothing.
