@@ -144,7 +144,7 @@ Public MustInherit Class cPrintBase
             Return _HostForm
         End Get
         Set(ByVal Value As frmPrint)
-            _HostForm = My.Forms.frmPrint
+            _HostForm = Value
         End Set
     End Property
 
@@ -335,6 +335,7 @@ Public MustInherit Class cPrintBase
     Protected Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                myDoc.Dispose()
             End If
         End If
         Me.disposedValue = True
