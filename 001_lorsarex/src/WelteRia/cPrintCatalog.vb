@@ -51,6 +51,7 @@ Public Class cPrintCatalog : Inherits cPrintBase
         pCurrentPage = 0
         myDoc.OriginAtMargins = True
 
+        If Not _PDL Is Nothing Then _PDL.Dispose()
         _PDL = New cSampleSheetPDL
         _PDL.HostForm = pHostForm
         With pPageOptions
