@@ -393,11 +393,11 @@ Public Class cPrintKeyboard
         aKeys5(8).nKeyWidth = 1.4
         aKeys5(1).nKeyCode = Keys.LControlKey
         aKeys5(2).nKeyCode = Keys.LWin
-        aKeys5(3).nKeyCode = Keys.Alt
+        aKeys5(3).nKeyCode = Keys.LMenu
         aKeys5(4).nKeyCode = Keys.Space
-        aKeys5(5).nKeyCode = Keys.Alt
+        aKeys5(5).nKeyCode = Keys.RMenu
         aKeys5(6).nKeyCode = Keys.RWin
-        aKeys5(7).nKeyCode = Keys.Menu
+        aKeys5(7).nKeyCode = Keys.Apps
         aKeys5(8).nKeyCode = Keys.ControlKey
 
     End Sub
@@ -761,6 +761,8 @@ Public Class cPrintKeyboard
         pDisplayFont = Nothing
         pSmallFont.Dispose()
         pSmallFont = Nothing
+        pWingdings.Dispose()
+        pWingdings = Nothing
         If Not IsNothing(nFontHandle) Then
             nFontHandle = Nothing
         End If
@@ -798,7 +800,7 @@ Public Class cPrintKeyboard
                 Case KeyState.Normal
                     DrawRoundedRect(g, r, 6, nKeyBorder)
                 Case KeyState.Pressed
-                    DrawRoundedRect(g, r, 6, New Pen(Color.Black, 1))
+                    DrawRoundedRect(g, r, 6, Pens.Black)
             End Select
         End If
 
@@ -947,6 +949,7 @@ Public Class cPrintKeyboard
         ' The fill comes from the closed path, and the outline is drawn piece by piece in
         ' HighQuality afterwards. On return the mode is left at HighQuality.
         g.FillPath(pFillBrush, path)
+        path.Dispose()
         g.SmoothingMode = SmoothingMode.HighQuality
 
         ' top left
@@ -985,7 +988,7 @@ Public Class cPrintKeyboard
         hDC = pG.GetHdc()
 
         ' Set font size
-        _EnumLogFont.elfLogFont.lfHeight = pHeight * _nDpiY / 72
+        _EnumLogFont.elfLogFont.lfHeight = pHeight * _nDpiY / 100
         _EnumLogFont.elfLogFont.lfWidth = 0
         ' It will not print witched     at 100% in IIS???????
         If _EnumLogFont.elfFullName = "Witched" And _EnumLogFont.elfLogFont.lfCharSet = 2 Then
