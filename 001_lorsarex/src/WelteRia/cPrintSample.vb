@@ -82,6 +82,7 @@ Public Class cPrintSample : Inherits cPrintBase
         ' instead.
         If Not _PrintSelection.HasSelection Then Exit Sub
 
+        If Not oPDL Is Nothing Then oPDL.Dispose()
         oPDL = New cSampleSheetPDL
         _CurrentFont = pFontsToPrint.Item(_FontIndex)
 
@@ -196,6 +197,8 @@ Public Class cPrintSample : Inherits cPrintBase
         Draw_x = x
         Draw_y = y - g.MeasureString(mPageText, dummyFont).Height / 2
         g.DrawString(mPageText, dummyFont, Brushes.Black, Draw_x, Draw_y, mDrawStringFormat)
+        mDrawStringFormat.Dispose()
+        dummyFont.Dispose()
 
     End Sub
 
