@@ -261,7 +261,7 @@ Public Class cSampleSheetElement
             Return _PenColor
         End Get
         Set(ByVal value As Drawing.Color)
-            value = _PenColor
+            _PenColor = value
         End Set
     End Property
     Public Property PenWidth() As Integer
@@ -269,7 +269,7 @@ Public Class cSampleSheetElement
             Return _PenWidth
         End Get
         Set(ByVal value As Integer)
-            _PenWidth = 1
+            _PenWidth = value
         End Set
     End Property
     Public Property FillColor() As Drawing.Color
@@ -277,7 +277,7 @@ Public Class cSampleSheetElement
             Return _FillColor
         End Get
         Set(ByVal value As Drawing.Color)
-            value = _FillColor
+            _FillColor = value
         End Set
     End Property
     Public Property RelativeToKey() As String
