@@ -95,7 +95,7 @@ Public Class cSampleSheetFontElement
             Return _PenColor
         End Get
         Set(ByVal value As Drawing.Color)
-            value = _PenColor
+            _PenColor = value
         End Set
     End Property
     Public Property oFontFamily() As cFontFamily
@@ -182,6 +182,7 @@ Public Class cSampleSheetFontElement
         End Get
         Set(ByVal value As Drawing.Font)
             ' An assigned Font becomes owned by this element, and Dispose will dispose it.
+            If Not IsNothing(_Font) AndAlso Not _Font Is value Then _Font.Dispose()
             _Font = value
         End Set
     End Property
