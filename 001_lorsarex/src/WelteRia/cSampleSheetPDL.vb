@@ -508,6 +508,7 @@ Namespace WelteRia
 
                     oSolid = New Drawing.SolidBrush(el.PenColor)
                     If Not bSuccess Then
+                        oSolid.Dispose()
                         oSolid = New Drawing.SolidBrush(Color.Red)
                     End If
 
@@ -553,15 +554,25 @@ Namespace WelteRia
                     Catch ex As System.Exception
                     End Try
                     If _PageOptions.DrawTextBounds Then
-                        g.DrawLine(New Pen(Color.Red, 1), el.x1 + nPageOffsetX, el.y1 + nPageOffsetY, el.x2 + nPageOffsetX, el.y1 + nPageOffsetY)
+                        Using oBoundsPen As New Pen(Color.Red, 1)
+                            g.DrawLine(oBoundsPen, el.x1 + nPageOffsetX, el.y1 + nPageOffsetY, el.x2 + nPageOffsetX, el.y1 + nPageOffsetY)
+                        End Using
                     End If
                     If _PageOptions.DrawTextBounds Then
-                        g.DrawRectangle(New Pen(Color.Green), New Rectangle(oRect.X, oRect.Y, oRect.Width, oRect.Height))
+                        Using oBoundsPen As New Pen(Color.Green)
+                            g.DrawRectangle(oBoundsPen, New Rectangle(oRect.X, oRect.Y, oRect.Width, oRect.Height))
+                        End Using
+                    End If
+                    oSolid.Dispose()
+                    oSF.Dispose()
+                    If el.FontKey.IndexOf("FontSample") > -1 Then
+                        oFont.Dispose()
                     End If
 
                 Case cSampleSheetElement.EnumType.Line
                     Dim oLinePen As New Pen(el.PenColor, el.PenWidth)
                     g.DrawLine(oLinePen, el.x1 + nPageOffsetX, el.y1 + nPageOffsetY, el.x2 + nPageOffsetX, el.y2 + nPageOffsetY)
+                    oLinePen.Dispose()
 
                 Case cSampleSheetElement.EnumType.Rect
                     Dim oRectPen As New Pen(el.PenColor, el.PenWidth)
@@ -573,6 +584,7 @@ Namespace WelteRia
                         oFill.Dispose()
                     End If
                     g.DrawRectangle(oRectPen, lRect)
+                    oRectPen.Dispose()
 
                 Case cSampleSheetElement.EnumType.Keyboard
 
@@ -977,6 +989,7 @@ Namespace WelteRia
                                     oTextBlockHeight = g.MeasureString(oElement.Text, oFont, New Drawing.SizeF(oElement.Width, 1000), New StringFormat(StringFormatFlags.LineLimit))
                                     nTextHeight = oTextBlockHeight.Height
                                     nSectionHeight += nTextHeight
+                                    oFont.Dispose()
                                     oFont = Nothing
                                 Case cSampleSheetElement.EnumType.Keyboard
                                     ' oControlRect is assigned only here. The keyboard placement
@@ -1186,7 +1199,6 @@ Namespace WelteRia
                 oBreakElement.Dispose()
                 oBreakElement = Nothing
             End If
-            oFontElement.Dispose()
             oFontElement = Nothing
             oInfoFont.Dispose()
             oInfoFont = Nothing
@@ -1554,7 +1566,6 @@ Namespace WelteRia
                 oBreakElement.Dispose()
                 oBreakElement = Nothing
             End If
-            oFontElement.Dispose()
             oFontElement = Nothing
             oInfoFont.Dispose()
             oInfoFont = Nothing
@@ -1610,6 +1621,7 @@ Namespace WelteRia
                 ' With no resolver, external DTDs and entities referenced by the template are not
                 ' fetched.
                 lReader.XmlResolver = Nothing
+                Try
 
 
                 Do While lReader.Read
@@ -1833,21 +1845,20 @@ Namespace WelteRia
                                             sElementText = mCharacterMap.CharacterSetToString(_PageOptions.CharacterSet) & " Character Set"
                                     End Select
                                     If PageOptions.PrintedOutputType = PrintedOutputType.SampleSheet Then
-                                        ' Only an @ after the first character triggers this. Text
-                                        ' that starts with an unmatched macro is left for render
-                                        ' time.
-                                        If sElementText.IndexOf("@") > 0 Then
+                                        ' Any @ in the text, including at the first character,
+                                        ' triggers this.
+                                        If sElementText.IndexOf("@") > -1 Then
                                             sElementText = BuildFontInformationStringFromMacro(sElementText)
                                         End If
                                     End If
                                     ' The whole text is replaced by the one character between
-                                    ' "@chr(" and the first ")". With "@chr(65)", "65" is looked
+                                    ' "@chr(" and the first ")" after it. With "@chr(65)", "65" is looked
                                     ' up in the font's character map, and the result is empty text
                                     ' when the font has no glyph for it. Any text around the macro
                                     ' is dropped.
                                     If sElementText.IndexOf("@chr(") > -1 Then
                                         Dim nIndex As Integer = sElementText.IndexOf("@chr(")
-                                        Dim nIndexEnd As Integer = sElementText.IndexOf(")")
+                                        Dim nIndexEnd As Integer = sElementText.IndexOf(")", nIndex)
                                         If nIndex > -1 And nIndexEnd > -1 Then
                                             nIndex += "@chr(".Length
                                             sElementText = sElementText.Substring(nIndex, nIndexEnd - nIndex)
@@ -1902,7 +1913,9 @@ Namespace WelteRia
                         End Select
                     End If
                 Loop
-                lReader.Close()
+                Finally
+                    lReader.Close()
+                End Try
             End If
         End Sub
 
