@@ -118,6 +118,9 @@ Public Class cTypeOneInfo
         Set(ByVal Value As String)
             Dim ReturnVal As Boolean = True
             Me._PFMFile = Value
+            Me._PFBFile = ""
+            Me._MetricFileSizeBytes = 0
+            Me._FontFileSizeBytes = 0
             If Not System.IO.File.Exists(Value) Then
                 Me.Reset()
             Else
@@ -154,7 +157,7 @@ Public Class cTypeOneInfo
                     ss = ByteArrayToString(b)
                     ' A header whose declared size differs from the real file length marks the
                     ' font invalid and clears the names.
-                    If Me.CheckFile() = False Then
+                    If ReturnVal = False OrElse Me.CheckFile() = False Then
                         Me.Reset()
                     Else
                         ' dfDevice and dfFace are byte offsets from the start of the file. Each
