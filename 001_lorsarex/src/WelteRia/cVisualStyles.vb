@@ -29,7 +29,8 @@ Public Class cVisualStyles
 
     Private Function GetVisualStyleTabColor() As System.Drawing.Color
         Dim ve As System.Windows.Forms.VisualStyles.VisualStyleElement = System.Windows.Forms.VisualStyles.VisualStyleElement.Tab.Body.Normal
-        Dim vr As System.Windows.Forms.VisualStyles.VisualStyleRenderer = New System.Windows.Forms.VisualStyles.VisualStyleRenderer(ve)
+        Dim vr As System.Windows.Forms.VisualStyles.VisualStyleRenderer = Nothing
+        If Me.vsEnabled Then vr = New System.Windows.Forms.VisualStyles.VisualStyleRenderer(ve)
         ' The colour returned is always ControlLightLight.
         Return System.Drawing.SystemColors.ControlLightLight
     End Function
