@@ -269,7 +269,7 @@ Public Class ctlCharMap
             r1 = SelectClipRgn(hDC, r3)
 
             ' The shadow is drawn first, offset 3 px, so the main character paints over it.
-            If _DrawDropShadow Then
+            If _DrawDropShadow And pSampleText.Length > 0 Then
                 ' RGB builds the 0x00BBGGRR COLORREF that GDI expects, which is not the same as
                 ' Color.ToArgb.
                 ret = SetTextColor(hDC, RGB(Color.Silver.R, Color.Silver.G, Color.Silver.B))
@@ -484,6 +484,7 @@ Public Class ctlCharMap
 
             ' _SelPos is -1 until a cell is selected, which is outside the 0-255 maps. A code
             ' above 255 is outside them too.
+            If _SelPos < 0 Or _SelPos > 255 Then Return sCharacter
             If _LogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
                 'What?  This is a symbol font, value must be 2.  Ignore false translations
                 sCharacter = _CpAnsi(_SelPos).sCharacter
@@ -553,6 +554,7 @@ Public Class ctlCharMap
         Dim targetCell As cCell = GetClickedCell(pLoc)
 
         If IsNothing(targetCell) Then
+            g.Dispose()
             Exit Sub
         Else
             _SelPos = targetCell._ANSI
@@ -560,7 +562,8 @@ Public Class ctlCharMap
                 CurCell.Repaint(g)
             End If
             targetCell.Repaint(g)
-            RaiseEvent ePanelDoubleClick(CurCell._ANSI)
+            g.Dispose()
+            RaiseEvent ePanelDoubleClick(targetCell._ANSI)
 
         End If
 
@@ -577,6 +580,7 @@ Public Class ctlCharMap
         Dim targetCell As cCell = GetClickedCell(pLoc)
 
         If IsNothing(targetCell) Then
+            g.Dispose()
             Exit Sub
         Else
             _SelPos = targetCell._ANSI
@@ -584,6 +588,7 @@ Public Class ctlCharMap
                 CurCell.Repaint(g)
             End If
             targetCell.Repaint(g)
+            g.Dispose()
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 RaiseEvent ePanelRightClick(targetCell._ANSI, e.Location)
             End If
