@@ -65,7 +65,8 @@ Public Class ctlCharSurface
    Private Declare Unicode Function TextOut Lib "gdi32" Alias "TextOutW" (ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal lpString As String, ByVal nCount As Integer) As Integer
 
 
-   Private Declare Unicode Function GetGlyphIndicesW Lib "gdi32.dll" (ByVal hdc As IntPtr, ByVal s As String, ByVal c As Integer, ByRef pgi As Integer) As Integer
+   Private Declare Unicode Function GetGlyphIndicesW Lib "gdi32.dll" (ByVal hdc As IntPtr, ByVal s As String, ByVal c As Integer, ByRef pgi As Integer, ByVal fl As Integer) As Integer
+   Private Const GGI_MARK_NONEXISTING_GLYPHS As Integer = &H1
 
    Public Const TEXT_TRANSPARENT = 1
    Public Const TEXT_OPAQUE = 2
@@ -159,7 +160,9 @@ Public Class ctlCharSurface
                Dim lH As Int32 = CType(g.MeasureString(sTxt, moFont).Height, Int32)
                Dim lX As Int32 = CType(Me.Size.Width / 2 - (lW / 2), Int32)
                Dim lY As Int32 = CType(Me.Size.Height / 2 - (lH / 2), Int32)
-               e.Graphics.DrawString(sTxt, moFont, New SolidBrush(Color.Black), lX, lY)
+               Using oTextBrush As New SolidBrush(mnTextColor)
+                  e.Graphics.DrawString(sTxt, moFont, oTextBrush, lX, lY)
+               End Using
             End If
          End If
       End If
@@ -297,7 +300,9 @@ Public Class ctlCharSurface
          ' With no GDI+ font yet, the size is only stored. pGdiFont applies it later, and the
          ' Win32 path reads it on every paint.
          If moFont Is Nothing Then Exit Property
+         Dim oOldFont As Font = moFont
          moFont = New Font(moFont.FontFamily, mnFontSize, moFont.Style, GraphicsUnit.Point)
+         oOldFont.Dispose()
          Me.Refresh()
       End Set
    End Property
@@ -340,7 +345,9 @@ Public Class ctlCharSurface
          If Value Is Nothing Then Exit Property
          ' Only family and style are taken from the given font. The size always comes from
          ' pFontSize.
+         Dim oOldFont As Font = moFont
          moFont = New Font(Value.FontFamily, mnFontSize, Value.Style, GraphicsUnit.Point)
+         If oOldFont IsNot Nothing Then oOldFont.Dispose()
       End Set
    End Property
 
@@ -447,12 +454,14 @@ Public Class ctlCharSurface
 
    End Sub
    ''' <summary>
-   ''' Treats a glyph index of 0 as a character the font has no glyph for.
+   ''' Treats a glyph index of 0, or the &HFFFF mark that GDI gives for a missing glyph, as a
+   ''' character the font has no glyph for.
    ''' </summary>
    Private Function HasGlyph(ByVal phDC As IntPtr, ByVal pString As String) As Boolean
       Dim llGlyph(0) As Int32
-      GetGlyphIndicesW(phDC, pString, pString.Length, llGlyph(0))
-      Return CBool(llGlyph(0) > 0)
+      GetGlyphIndicesW(phDC, pString, pString.Length, llGlyph(0), GGI_MARK_NONEXISTING_GLYPHS)
+      Dim nGlyph As Int32 = llGlyph(0) And &HFFFF
+      Return CBool(nGlyph > 0 And nGlyph <> &HFFFF)
    End Function
    Private Sub DrawTextOnControl(ByVal pG As Graphics, ByVal pRect As Rectangle)
       If IsNothing(moEnumLogFont) Then Exit Sub
@@ -508,10 +517,10 @@ Public Class ctlCharSurface
          ' RGB packs the colour as the COLORREF that GDI expects, which is not the layout ToArgb
          ' gives.
          bytret = SetTextColor(hDC, RGB(Color.Silver.R, Color.Silver.G, Color.Silver.B))
-         bytret = TextOut(hDC, lX + 3, lY + 3, sTxt, 1)
+         bytret = TextOut(hDC, lX + 3, lY + 3, sTxt, sTxt.Length)
       End If
       bytret = SetTextColor(hDC, RGB(mnTextColor.R, mnTextColor.G, mnTextColor.B))
-      bytret = TextOut(hDC, lX, lY, sTxt, 1)
+      bytret = TextOut(hDC, lX, lY, sTxt, sTxt.Length)
 
       bytret = SelectObject(hDC, cOldFont)
       bytret = DeleteObject(cF)
