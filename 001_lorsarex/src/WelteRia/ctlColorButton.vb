@@ -152,11 +152,14 @@ Handles Me.Paint
 
         G.DrawRectangle(Pens.Silver, innerR)
         G.FillRectangle(oSolidBrush, innerR)
+        oSolidBrush.Dispose()
 
         If _ButtonState = ButtonState.Hover Then
             ' While hovered, a divider is drawn 13 px from the right between the swatch and the
             ' arrow.
-            G.DrawLine(New Pen(_HoverBorderColor), r.Right - 13, 1, r.Right - 13, r.Bottom)
+            Using oPen As New Pen(_HoverBorderColor)
+                G.DrawLine(oPen, r.Right - 13, 1, r.Right - 13, r.Bottom)
+            End Using
         End If
 
         If Not IsNothing(_ArrowImage) Then
