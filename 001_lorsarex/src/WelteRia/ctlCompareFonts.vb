@@ -194,6 +194,7 @@ Public Class ctlCompareFonts
             _ItemHeight = CInt(_FontSize * pG.DpiY / 72!)
             _ItemHeight = CInt(_ItemHeight + _InfoFontSize * pG.DpiY / 72!)
             _ItemHeight += 6
+            pG.Dispose()
 
             Refresh()
         End Set
@@ -253,6 +254,7 @@ Public Class ctlCompareFonts
             sFontFile = _FontFamilyCollection.Item(nFontIndex).sFontFile
             nFontType = _FontFamilyCollection.Item(nFontIndex).nFontType
         Catch ex As Exception
+            mF1.Dispose()
             Exit Sub
         End Try
 
