@@ -151,6 +151,7 @@ Partial Public Class ctlFontFiles
 
         'find out if the file already exists
         Dim sNewFont As String = System.IO.Path.Combine(_CurrentPath, sNewFile)
+        If sOldFontFile.Length > 0 Then sNewFont = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(sOldFontFile), sNewFile)
         ' This check is not guarded by sErrorMessage, so an existing-file message replaces any
         ' earlier validation message.
         If IO.File.Exists(sNewFont) = True Then
@@ -165,7 +166,7 @@ Partial Public Class ctlFontFiles
 
             'first change the font name
             If sOldFontFile.Length > 0 Then
-                sNewFont = System.IO.Path.Combine(_CurrentPath, sNewFile)
+                sNewFont = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(sOldFontFile), sNewFile)
                 Try
                     ' RenameFile takes only the new name, not a path, so the file stays in its own
                     ' folder.
