@@ -16,8 +16,7 @@ Partial Public Class ctlFontFiles
         ' --- Local Declarations ----------------------------------------------------------------------
         Dim ShowFullPaths As Boolean
         ' Appends one row for FontList entry pFontIndex and stores the row's position back into
-        ' the family. The row has no pitch-and-family subitem, so its file columns sit one place
-        ' left of rows built by LoadFontsToListView.
+        ' the family. The row has the same columns as rows built by LoadFontsToListView.
         Dim lFonts As cFontFamily
         Dim i As Integer
         ' --- Initialize ------------------------------------------------------------------------------
@@ -29,6 +28,7 @@ Partial Public Class ctlFontFiles
         Dim lLVI As New ListViewItem
         i += 1
         lLVI.Text = lFonts.sFullName
+        lLVI.SubItems.Add(lFonts.sPitchAndFamily)
         If ShowFullPaths = True Then
             lLVI.SubItems.Add(lFonts.sFontFile.ToLower)
         Else
@@ -325,6 +325,7 @@ Partial Public Class ctlFontFiles
                 Case lSelected = 0
                     ' Here lListViewIdxClosest holds the row's Tag, an index into FontList, not a
                     ' ListView position.
+                    If lvFonts.SelectedItems.Count = 0 Then Exit Sub
                     lListViewIdxClosest = CType(lvFonts.SelectedItems.Item(0).Tag, Integer)
                     lFamily = _EnumFontFolder.FontList.Item(lListViewIdxClosest)
                     lFontFile = lFamily.sFontFile
