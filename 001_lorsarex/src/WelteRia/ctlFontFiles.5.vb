@@ -489,10 +489,14 @@ Partial Public Class ctlFontFiles
 
             Try
                 ' The folder goes to the Recycle Bin with the shell's own progress and confirm
-                ' dialogs. A cancel in those dialogs does not throw.
+                ' dialogs. A cancel in those dialogs throws, so the node is kept and no error shows.
                 My.Computer.FileSystem.DeleteDirectory(sPath, FileIO.UIOption.AllDialogs, _
-                FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
+                FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
 
+            Catch oCancel As OperationCanceledException
+                oForm.oStatus.RestoreState()
+                oForm.Cursor = Cursors.Default
+                Exit Sub
             Catch oExcept As Exception
                 sExceptMsg = oExcept.Message
                 sExceptStackTrace = oExcept.StackTrace
@@ -754,6 +758,7 @@ Partial Public Class ctlFontFiles
                     lnkBadpath.Text = sMsg
                     ' The link area starts at the word "Options" and covers its 7 characters, so
                     ' only that word can be clicked.
+                    lnkBadpath.Links.Clear()
                     lnkBadpath.Links.Add(sMsg.IndexOf("Options"), "Options".Length)
                 End If
         End Select
