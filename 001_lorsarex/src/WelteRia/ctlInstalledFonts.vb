@@ -989,6 +989,7 @@ Public Class ctlInstalledFonts
         li = Nothing
 
         Dim oRet As DialogResult = frmDlg.ShowDialog()
+        frmDlg.Dispose()
 
         ' After a successful move, the counts are taken again from the list instead of being
         ' adjusted.
