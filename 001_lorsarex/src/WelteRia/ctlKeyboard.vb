@@ -303,6 +303,8 @@ Public Class ctlKeyboard
             bmp = New Bitmap(bmpWidth, bmpHeight)
             g2 = Graphics.FromImage(bmp)
             g2.DrawImage(bmpFull, New Rectangle(0, 0, controlRect.Width, controlRect.Height), controlRect, GraphicsUnit.Pixel)
+            g2.Dispose()
+            bmpFull.Dispose()
             Return bmp
 
         End Get
@@ -349,6 +351,10 @@ Public Class ctlKeyboard
             Return _ColorScheme
         End Get
         Set(ByVal Value As ColorScheme)
+            Dim oKeyFill As SolidBrush = nKeyFill
+            Dim oKeyBorder As Pen = nKeyBorder
+            Dim oBackFill As SolidBrush = nBackFill
+            Dim oBackBorder As Pen = nBackBorder
             Select Case Value
                 Case ColorScheme.Blue
                     nKeyFill = New SolidBrush(Color.FromArgb(131, 169, 199))
@@ -384,6 +390,12 @@ Public Class ctlKeyboard
                     bUseGradient = True
 
             End Select
+            If oKeyFill IsNot nKeyFill Then
+                oKeyFill.Dispose()
+                oKeyBorder.Dispose()
+                oBackFill.Dispose()
+                oBackBorder.Dispose()
+            End If
             Invalidate()
 
             _ColorScheme = Value
@@ -718,6 +730,8 @@ Public Class ctlKeyboard
         fTiny = Nothing
         fLabel.Dispose()
         fLabel = Nothing
+        fWing.Dispose()
+        fWing = Nothing
 
         If Not IsNothing(nFontHandle) Then
 
@@ -856,13 +870,13 @@ Public Class ctlKeyboard
         aKeys5(7).nKeyWidth = 1.1
         aKeys5(8).nKeyWidth = 1.4
 
-        aKeys5(1).nKeyCode = Keys.LControlKey
+        aKeys5(1).nKeyCode = Keys.ControlKey
         aKeys5(2).nKeyCode = Keys.LWin
-        aKeys5(3).nKeyCode = Keys.Alt
+        aKeys5(3).nKeyCode = Keys.Menu
         aKeys5(4).nKeyCode = Keys.Space
-        aKeys5(5).nKeyCode = Keys.Alt
+        aKeys5(5).nKeyCode = Keys.Menu
         aKeys5(6).nKeyCode = Keys.RWin
-        aKeys5(7).nKeyCode = Keys.Menu
+        aKeys5(7).nKeyCode = Keys.Apps
         aKeys5(8).nKeyCode = Keys.ControlKey
 
 
@@ -895,7 +909,7 @@ Public Class ctlKeyboard
                     DrawRoundedRect(g, kRect, 6, nKeyBorder)
                 Case KeyState.Pressed
                     ' A pressed key gets a 1 px black outline in place of the scheme's border pen.
-                    DrawRoundedRect(g, kRect, 6, New Pen(Color.Black, 1))
+                    DrawRoundedRect(g, kRect, 6, Pens.Black)
             End Select
 
         End If
@@ -1027,7 +1041,7 @@ Public Class ctlKeyboard
 
     ''' <summary>
     ''' Returns the first match in row order, or Nothing. Index 0 is skipped. Both Shift keys share
-    ''' Keys.ShiftKey and both Alt keys share Keys.Alt, so only the left one of each is ever found.
+    ''' Keys.ShiftKey and both Alt keys share Keys.Menu, so only the left one of each is ever found.
     ''' </summary>
     Private Function FindKey(ByVal pKeycode As Keys) As cKey
         Dim i As Integer
