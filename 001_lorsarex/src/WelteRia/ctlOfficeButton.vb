@@ -90,34 +90,43 @@ Public Class ctlOfficeButton
         Select Case _ButtonState
             Case ButtonState.Pressed
                 pn = New Pen(_BorderPressed)
-                g.FillRectangle(New SolidBrush(_NormalBackColor), r)
+                Using sb As New SolidBrush(_NormalBackColor)
+                    g.FillRectangle(sb, r)
+                End Using
                 g.DrawRectangle(pn, r)
+                pn.Dispose()
             Case ButtonState.Normal
                 ' Fill the rectangle
-                g.FillRectangle(New SolidBrush(_NormalBackColor), br)
+                Using sb As New SolidBrush(_NormalBackColor)
+                    g.FillRectangle(sb, br)
+                End Using
 
                 If Me._DrawNormalBorder Then
                     ' Draws the border around the button
                     pn = New Pen(_NormalBorderColor)
                     g.DrawRectangle(pn, r)
+                    pn.Dispose()
                 End If
             Case ButtonState.Hover
                 pn = New Pen(_HoverBorderColor)
-                g.FillRectangle(New SolidBrush(_HoverBackColor), r)
+                Using sb As New SolidBrush(_HoverBackColor)
+                    g.FillRectangle(sb, r)
+                End Using
                 g.DrawRectangle(pn, r)
+                pn.Dispose()
         End Select
 
         ' Print the text always in the center of the button
         If Me.Text.Length > 0 Then
 
             ' Font style and format
-            Dim f As New Font(Me.Font, Me.Font.Style)
-            Dim sf As New StringFormat()
-            sf.Alignment = StringAlignment.Center
-            sf.LineAlignment = StringAlignment.Center
+            Using f As New Font(Me.Font, Me.Font.Style), sf As New StringFormat(), tb As New SolidBrush(Me.ForeColor)
+                sf.Alignment = StringAlignment.Center
+                sf.LineAlignment = StringAlignment.Center
 
-            ' Display the text
-            g.DrawString(Me.Text, f, New SolidBrush(Me.ForeColor), br.Width / 2, br.Height / 2, sf)
+                ' Display the text
+                g.DrawString(Me.Text, f, tb, br.Width / 2, br.Height / 2, sf)
+            End Using
         End If
     End Sub
 #End Region
@@ -132,8 +141,10 @@ Public Class ctlOfficeButton
 #Region " MouseLeave Event "
     Private Sub ctlOfficeButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         ' Restores the state pushed by the last assignment. After MouseEnter that is the state
-        ' from before hovering.
-        pButtonState = pPreviousButtonState
+        ' from before hovering. Hover and Pressed do not apply once the pointer is outside.
+        Dim prev As ButtonState = pPreviousButtonState
+        If prev = ButtonState.Hover OrElse prev = ButtonState.Pressed Then prev = ButtonState.Normal
+        pButtonState = prev
         Me.Invalidate()
     End Sub
 
