@@ -24,8 +24,8 @@ Public Class ctlPrintPreviewNav
 
       ' Starts on page 1, so first and previous show their disabled images while next and last
       ' show their enabled ones.
-      cmdFirst.Image = modUtility.GetEmbeddedBitmap("WelteRia.nav-first-disabled.png")
-      cmdPrev.Image = modUtility.GetEmbeddedBitmap("WelteRia.nav-prev-disabled.png")
+      pFirstEnabled = False
+      pPrevEnabled = False
       cmdNext.Image = modUtility.GetEmbeddedBitmap("WelteRia.nav-next.png")
       cmdLast.Image = modUtility.GetEmbeddedBitmap("WelteRia.nav-last.png")
    End Sub
@@ -36,7 +36,7 @@ Public Class ctlPrintPreviewNav
       End Get
       Set(value As Integer)
          _VisiblePages = value
-         cboLayout.SelectedText = value
+         cboLayout.Text = value.ToString()
       End Set
    End Property
 
@@ -185,7 +185,10 @@ Public Class ctlPrintPreviewNav
 
       If bEnter Then
          If txtPage.Text.Trim.Length > 0 Then
-            iNewPageNumber = txtPage.Text.Trim
+            If Not Integer.TryParse(txtPage.Text.Trim, iNewPageNumber) Then
+               iNewPageNumber = _CurrentPage
+               txtPage.Text = iNewPageNumber
+            End If
             ' Typing "0" shows and goes to page 1.
             If iNewPageNumber < 1 Then
                iNewPageNumber = 1
