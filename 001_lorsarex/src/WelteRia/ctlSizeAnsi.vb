@@ -77,11 +77,13 @@ Public Class ctlSizeAnsi
     ''' ScrollChanged.
     ''' </summary>
     Private Sub tbPointSize_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbFontSize.Scroll
+        _PointSize = tbFontSize.Value
         lblFontSizeValue.Text = tbFontSize.Value
         RaiseEvent ScrollChanged(tbFontSize.Value, tbANSI.Value, cmdForeColor.pSelectedColor, cmdBackColor.pSelectedColor, chkDropShadow.Checked)
     End Sub
 
     Private Sub tbANSI_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbANSI.Scroll
+        _CharVal = tbANSI.Value
         lblAnsiValue.Text = tbANSI.Value
         RaiseEvent ScrollChanged(tbFontSize.Value, tbANSI.Value, cmdForeColor.pSelectedColor, cmdBackColor.pSelectedColor, chkDropShadow.Checked)
     End Sub
