@@ -71,7 +71,7 @@ Partial Class ctlSizeText
         Me.lblFontSizeValue.Name = "lblFontSizeValue"
         Me.lblFontSizeValue.Size = New System.Drawing.Size(32, 13)
         Me.lblFontSizeValue.TabIndex = 4
-        Me.lblFontSizeValue.Text = "12"
+        Me.lblFontSizeValue.Text = "8"
         Me.lblFontSizeValue.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtSampleText
