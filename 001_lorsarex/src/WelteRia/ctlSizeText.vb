@@ -44,13 +44,16 @@ Public Class ctlSizeText
     Private _SampleText As String
     Public Property pSampleText() As String
         Get
-            Return _SampleText
+            If _SampleText Is Nothing Then
+                Return Nothing
+            End If
+            Return _SampleText.Replace("&&", "&")
         End Get
         Set(ByVal value As String)
-            ' Assigning the box raises TextChanged when the text differs, which replaces this
-            ' value with the escaped form.
-            _SampleText = value
+            ' The box holds the plain text; the stored value always holds the escaped form,
+            ' whether or not TextChanged is raised.
             Me.txtSampleText.Text = value
+            _SampleText = Me.txtSampleText.Text.Replace("&", "&&")
         End Set
     End Property
 
