@@ -180,7 +180,7 @@ Public Class ctlTextSurface
         bIsNothing = IsNothing(moEnumLogFont.elfFullName)
         If Not bIsNothing Then
             If mbUseWin32 Then
-                DrawTextOnControl(e.Graphics, e.ClipRectangle)
+                DrawTextOnControl(e.Graphics, Me.ClientRectangle)
             Else
                 ' The GDI+ path needs pGdiFont to have been set first; without it only the corner
                 ' caption can appear.
@@ -195,7 +195,9 @@ Public Class ctlTextSurface
                     ' = 150.
                     Dim x As Integer = Me.Size.Width / 2 - w / 2
                     Dim y As Integer = Me.Size.Height / 2 - h / 2
-                    e.Graphics.DrawString(s, moFont, New SolidBrush(Color.Black), x, y)
+                    Using oTextBrush As New SolidBrush(mnTextColor)
+                        e.Graphics.DrawString(s, moFont, oTextBrush, x, y)
+                    End Using
 
                 End If
             End If
@@ -289,7 +291,9 @@ Public Class ctlTextSurface
             If moFont Is Nothing Then Exit Property
 
             ' Retain the current GDI font, but adjust its point size
+            Dim oOldFont As Font = moFont
             moFont = New Font(moFont.FontFamily, mnFontSize, moFont.Style, GraphicsUnit.Point)
+            oOldFont.Dispose()
             Refresh()
         End Set
     End Property
@@ -321,7 +325,9 @@ Public Class ctlTextSurface
             If value Is Nothing Then Exit Property
 
             ' The incoming font's own size is ignored and the current pFontSize is used instead.
+            Dim oOldFont As Font = moFont
             moFont = New Font(value.FontFamily, mnFontSize, value.Style, GraphicsUnit.Point)
+            If Not oOldFont Is Nothing Then oOldFont.Dispose()
 
         End Set
     End Property
@@ -449,9 +455,9 @@ Public Class ctlTextSurface
 
         nDpiY = (pG.DpiY)
         hDC = pG.GetHdc()
-        ' Converts points to pixels: 12 points at 96 dpi gives 16. A zero lfWidth lets GDI choose
-        ' the width that matches the height.
-        moEnumLogFont.elfLogFont.lfHeight = mnFontSize * nDpiY / 72 ' points to pixels
+        ' Converts points to pixels: 12 points at 96 dpi gives 16, stored negative so GDI matches
+        ' the character height. A zero lfWidth lets GDI choose the width that matches the height.
+        moEnumLogFont.elfLogFont.lfHeight = -(mnFontSize * nDpiY / 72) ' points to pixels
         moEnumLogFont.elfLogFont.lfWidth = 0
 
         ' Only for the font with this full name, and only when its charset is 2, is the charset
@@ -471,8 +477,8 @@ Public Class ctlTextSurface
         hOldFont = SelectObject(hDC, nFont)
 
         nLenText = msSampleText.Length
-        ' pRect is this paint's clip rectangle, so the wrap width follows the area being
-        ' repainted. With a margin of 5, text starts 7 pixels in and the right edge comes 14
+        ' pRect is the control's client rectangle, so the wrap width follows the control's
+        ' width. With a margin of 5, text starts 7 pixels in and the right edge comes 14
         ' pixels in.
         r.Left = pRect.Left + (2 + mnMargin)
         r.Top = 0
