@@ -137,6 +137,7 @@ Public Class frmAbout
         Dim y As Integer = CInt(tabMain.Bottom + ((cmdOK.Top - tabMain.Bottom) / 2))
 
         gr.DrawLine(pen, 0, y, Me.Width, y)
+        pen.Dispose()
 
     End Sub
 
