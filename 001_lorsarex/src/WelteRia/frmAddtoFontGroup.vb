@@ -17,6 +17,9 @@ Public Class frmAddtoFontGroup
         InProgress = 2
         Done = 3
     End Enum
+    <DllImport("user32.dll")> _
+    Private Shared Function ReleaseDC(ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
+    End Function
     ''' <summary>
     ''' This holds cFontFamily objects, which the list rows reach by index through their Tag.
     ''' </summary>
@@ -722,6 +725,7 @@ Public Class frmAddtoFontGroup
         oLogger = Nothing
         msiManager = Nothing
         fmResult = Nothing
+        ReleaseDC(Me._HostForm.Handle, hDC)
     End Sub
     Private Function CheckForExistingFiles() As DialogResult
         Dim newFile As String = ""

@@ -19,6 +19,7 @@ Public Class frmAddtoFontGroup
         InProgress = 2
         Done = 3
     End Enum
+    Private Declare Function ReleaseDC Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
 #Region "Property: pFonts"
     ''' <summary>
     ''' Holds cFontFamily items. lvFonts Tags index into this list, so it must not be reordered or
@@ -876,6 +877,7 @@ Public Class frmAddtoFontGroup
         Logger = Nothing
         _FontManager = Nothing
         Result = Nothing
+        ReleaseDC(Me.pHostForm.Handle, hdc)
 
     End Sub
 
