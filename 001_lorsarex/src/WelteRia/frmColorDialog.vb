@@ -140,13 +140,14 @@ Public Class frmColorDialog
         If pBackColor <> Color.Transparent Then BackColor = pBackColor
 
         ' Set values
+        StartPosition = FormStartPosition.Manual
         CenterToScreen()
         ' Location of a top-level form is in screen coordinates, so x and y must be given in
         ' screen terms.
         Me.Location = New System.Drawing.Point(x, y)
         _DefaultColor = pDefaultColor
         _SelectedColor = pSelectedColor
-        _NormalBackColor = pBackColor
+        _NormalBackColor = BackColor
 
         ' Build the palette
         BuildPalette()
@@ -251,7 +252,9 @@ Public Class frmColorDialog
         mgraphics.DrawRectangle(Pens.Silver, mRect)
         ' The fill is drawn after the outline and is one pixel smaller, so only the right and
         ' bottom edges of the silver outline stay visible.
-        mgraphics.FillRectangle(New SolidBrush(_DefaultColor), mRect)
+        Using mBrush As New SolidBrush(_DefaultColor)
+            mgraphics.FillRectangle(mBrush, mRect)
+        End Using
     End Sub
 
     Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -267,6 +270,8 @@ Public Class frmColorDialog
         ' Opening the system colour chooser deactivates this window, so without this check the
         ' popup would close itself while the chooser is still open.
         If _ShowingMoreColors Then Exit Sub
+        ' A choice already made and reported is left as it is.
+        If Me.DialogResult <> Windows.Forms.DialogResult.None Then Exit Sub
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         RaiseEvent PopupWindowClosed()
@@ -298,6 +303,7 @@ Public Class frmColorDialog
         mGraphics.DrawLine(mPen, mRect.Left, mRect.Bottom, mRect.Right, mRect.Bottom)
         mGraphics.DrawLine(mPen, mRect.Right, mRect.Top, mRect.Right, mRect.Bottom)
         mGraphics.DrawLine(mPen, mRect.Left + nWidth - 1, mRect.Top, mRect.Right, mRect.Top)
+        mPen.Dispose()
     End Sub
 
     Sub OnMouseDownPanel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -388,12 +394,18 @@ Public Class frmColorDialog
         ' Only Hover gets the highlight fill. Pressed panels differ from normal ones by the border
         ' colour alone.
         If mPanel.pButtonState = ctlOfficeButton.ButtonState.Hover Then
-            mGraphics.FillRectangle(New SolidBrush(_HoverBackColor), _
-                New Rectangle(mPanel.Left - 2, mPanel.Top - 2, 14, 14))
+            Using mBrush As New SolidBrush(_HoverBackColor)
+                mGraphics.FillRectangle(mBrush, _
+                    New Rectangle(mPanel.Left - 2, mPanel.Top - 2, 14, 14))
+            End Using
         Else
-            mGraphics.FillRectangle(New SolidBrush(_NormalBackColor), _
-                New Rectangle(mPanel.Left - 2, mPanel.Top - 2, 14, 14))
+            Using mBrush As New SolidBrush(_NormalBackColor)
+                mGraphics.FillRectangle(mBrush, _
+                    New Rectangle(mPanel.Left - 2, mPanel.Top - 2, 14, 14))
+            End Using
         End If
+        mPen.Dispose()
+        mGraphics.Dispose()
     End Sub
 
     Public Sub BuildPalette()
