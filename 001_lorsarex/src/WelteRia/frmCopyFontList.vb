@@ -217,7 +217,7 @@ Public Class frmCopyFontList
                     ' for example a font with no resource file. Each pass compares one character,
                     ' so it only trims single-character delimiters.
                     If strFields.Length > 0 Then
-                        While strFields.Substring(strFields.Length - 1, 1) = DelimChar
+                        While strFields.Length > 0 AndAlso strFields.Substring(strFields.Length - 1, 1) = DelimChar
                             strFields = strFields.Substring(0, strFields.Length - 1)
                         End While
                     End If
@@ -265,7 +265,9 @@ Public Class frmCopyFontList
                 Case Me.rdoOther.Checked
                     ' Only the code of the first character is stored. txtDelim is limited to one
                     ' character.
-                    .SetValue(SettingKey.cflDelimiter, Asc(Me.txtDelim.Text))
+                    If Me.txtDelim.Text.Length > 0 Then
+                        .SetValue(SettingKey.cflDelimiter, Asc(Me.txtDelim.Text))
+                    End If
             End Select
 
             .SetValue(SettingKey.cflFullPath, Me.chkFullPath.Checked)
