@@ -117,7 +117,7 @@ Public Class frmException
             Dim Pen As New Pen(SystemColors.ButtonShadow)
             ' Draws a separator line along the panel's top edge at y = 1.
             .DrawLine(Pen, 0, 1, Me.pnlBottom.Width, 1) 'Panel
-            Pen = Nothing
+            Pen.Dispose()
         End With
     End Sub
     Private Sub lnkCopy_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCopy.LinkClicked
