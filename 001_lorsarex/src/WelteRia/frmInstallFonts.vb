@@ -729,6 +729,7 @@ Public Class frmInstallFonts
 
         End Get
         Set(ByVal Value As ScreenMode)
+            Me._ScreenMode = Value
             Select Case Value
                 Case ScreenMode.Idle
                     Me.Cursor = Cursors.Default
