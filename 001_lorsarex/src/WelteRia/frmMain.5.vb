@@ -150,6 +150,7 @@ Partial Public Class frmMain
         des = Nothing
 
         Me.ctlFontFiles.InstallCurrentFont()
+        ctlFontGroups.InstallCurrentFont()
 
         If nDialogResult = DialogResult.Cancel Then
             ' The active-list value is used directly as an index into moFontSelectionArray, so

@@ -347,6 +347,7 @@ Partial Public Class frmMain
 
         '  -- discover whether we originally moved the current font and tell it to react --
         ctlFontFiles.InstallCurrentFont()
+        ctlFontGroups.InstallCurrentFont()
 
         '  -- select the closest unselected font --
 
@@ -577,6 +578,7 @@ Partial Public Class frmMain
 
         '  -- discover whether we originally moved the current font and tell it to react --
         ctlFontFiles.InstallCurrentFont()
+        ctlFontGroups.InstallCurrentFont()
 
         '  -- select the closest unselected font --
 
