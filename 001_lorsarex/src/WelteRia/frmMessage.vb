@@ -30,6 +30,7 @@ Public Class frmMessage
         br = New Drawing.Drawing2D.LinearGradientBrush(rect, foreColor, backColor, Drawing.Drawing2D.LinearGradientMode.Horizontal)
         br.WrapMode = Drawing2D.WrapMode.TileFlipX
         e.Graphics.FillRectangle(br, New Rectangle(0, 0, Me.Width, height))
+        br.Dispose()
 
         Dim w As Double = Me.Width - 70
         ' The wrapped text starts at x 62, under the title. Its width is the form width minus 70,
