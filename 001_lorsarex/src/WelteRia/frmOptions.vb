@@ -44,7 +44,7 @@ Public Class frmOptions
         ' The selected index is matched against ePages by position, so ePages must keep the order
         ' in which InitializeComponent adds the tab pages (UI, files, catalogs, sample sheets,
         ' paragraphs, text).
-        Select Case Me.tabOptions.SelectedIndex
+        Select Case Me.tabOptions.SelectedIndex + If(Me.tabOptions.TabPages.Contains(Me.tabUI), 0, 2)
             Case ePages.Fontfiles : HelpPage = cHelpPages.sRefOptionsFontfiles
             Case ePages.UserInterface : HelpPage = cHelpPages.sRefOptionsUserInterface
             Case ePages.FontCatalogs : HelpPage = cHelpPages.sRefOptionsFontCatalogs
@@ -274,8 +274,8 @@ Public Class frmOptions
         Me.ctlSampleSheets.txtFooterRight.Text = tempSettings.GetString(SettingKey.SampleSheetRightFooter)
 
         'Beispieltexte
-        Me.CtlSampleParagraphs.txtParagraph1.Text = tempSettings.GetString(SettingKey.SampleParagraph1)
-        Me.CtlSampleParagraphs.txtParagraph2.Text = tempSettings.GetString(SettingKey.SampleParagraph2)
+        Me.CtlSampleParagraphs.txtParagraph1.Text = tempSettings.GetString(SettingKey.SampleParagraph1).Replace("@cr", vbCrLf)
+        Me.CtlSampleParagraphs.txtParagraph2.Text = tempSettings.GetString(SettingKey.SampleParagraph2).Replace("@cr", vbCrLf)
 
         'Schriftkatalog
         With Me.ctlFontCatalog
