@@ -19,6 +19,7 @@ Public Class frmPrint
 
     Private _FontsToPrint As New cFontFamilyCollection
     Private _ActiveFontList As FontListSelection = FontListSelection.InstalledFonts
+    Private _MapCharacterSet As Integer = -1
 
     Public Sub New()
         MyBase.New()
@@ -152,6 +153,7 @@ Public Class frmPrint
 
     Private Sub frmPrint_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         Debug.Print("frmPrint_FormClosing()")
+        RemoveType1Fonts()
         SaveSettings()
         ' The preview document is the same object as the current catalog's or sample's Document.
         ' It is disposed before its owner.
@@ -223,9 +225,6 @@ Public Class frmPrint
         dlg = Nothing
     End Sub
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        ' Cancel is also the form's CancelButton, so Esc comes through here and unloads the
-        ' private Type 1 fonts.
-        RemoveType1Fonts()
         Debug.Print("frmPrint - cmdCancel_Click()")
         DialogResult = DialogResult.Cancel
     End Sub
@@ -413,6 +412,9 @@ Public Class frmPrint
             p_hFRet = SelectObject(h, p_hFontPrev)
             p_hFRet = DeleteObject(p_hFont)
         Next
+        g.ReleaseHdc(h)
+        g.Dispose()
+        _MapCharacterSet = CInt(cs)
     End Sub
 
     Private Sub LoadFonts()
@@ -517,9 +519,9 @@ Public Class frmPrint
             oCurrentCatalog.pPrintGrid = chkPrintGrid.Checked
             oCurrentCatalog.pPrintTextBounds = chkPrintTextBounds.Checked
             oCurrentCatalog.Style = CType(cboStyle.SelectedItem, cFontSheet)
-            ' A new document is compared with the chosen set. The character maps are rebuilt first
-            ' because the page drawing reads them.
-            If oCurrentCatalog.pPageOptions.CharacterSet <> icharset Then
+            ' A new document and the built maps are compared with the chosen set. The character maps
+            ' are rebuilt first because the page drawing reads them.
+            If oCurrentCatalog.pPageOptions.CharacterSet <> icharset Or _MapCharacterSet <> CInt(icharset) Then
                 BuildCharacterMapForFonts()
                 oCurrentCatalog.pPageOptions.CharacterSet = icharset
             End If
@@ -554,7 +556,7 @@ Public Class frmPrint
                 oCurrentSample.pFontsToPrint = pFontsToPrint
                 oCurrentSample.pPrintGrid = chkPrintGrid.Checked
                 oCurrentSample.pPrintTextBounds = chkPrintTextBounds.Checked
-                If oCurrentSample.pPageOptions.CharacterSet <> icharset Then
+                If oCurrentSample.pPageOptions.CharacterSet <> icharset Or _MapCharacterSet <> CInt(icharset) Then
                     BuildCharacterMapForFonts()
                     oCurrentSample.pCharacterSet = icharset
                 End If
