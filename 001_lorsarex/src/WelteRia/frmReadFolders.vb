@@ -143,6 +143,9 @@ Public Class frmReadFolders
 
         GradientToRect = New Rectangle(0, Me.Height - BlueBarHeight, Me.Width, BlueBarHeight)
         g.FillRectangle(BlueBarBrush, GradientToRect)
+        BlueBarBrush.Dispose()
+        LighterBlueBrush.Dispose()
+        LinearBlueGradientBrush.Dispose()
     End Sub
     Private Sub DrawGradient(ByVal color1 As Color, ByVal color2 As Color, ByVal mode As Drawing2D.LinearGradientMode)
         ' Get the bounds for the gradient
