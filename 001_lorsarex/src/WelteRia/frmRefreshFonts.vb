@@ -84,6 +84,7 @@ Public Class frmRefreshFonts
 					cmdCancel.Visible = True
 					ProgressBar.Visible = False
 					Height = 152
+					_BlueBarHeight = 84
 
 			End Select
 			' Replaces the AppStarting cursor set by the designer once a mode is chosen.
