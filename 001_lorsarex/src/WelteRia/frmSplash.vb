@@ -54,7 +54,7 @@ Public Class frmSplash
 
     Public Sub StartFade(ByVal pDirection As FadeDirection)
 
-        If Not oGlobal.Settings.GetBool(SettingKey.OptionFormFadeIn) Then
+        If Not oGlobal.Settings.GetBool(If(pDirection = FadeDirection.FadeOut, SettingKey.OptionFormFadeOut, SettingKey.OptionFormFadeIn)) Then
             Me.Opacity = 100
             ' Lets the form paint at once, because no fade will run to show it.
             System.Windows.Forms.Application.DoEvents()
@@ -110,6 +110,10 @@ Public Class frmSplash
         ' draw status stripe
         Dim r As Rectangle = New Rectangle(0, Me.Height - nHeight, Me.Width, nHeight)
         g.FillRectangle(b1, r)
+
+        myGradientBrush.Dispose()
+        b1.Dispose()
+        b2.Dispose()
 
     End Sub
 
