@@ -127,8 +127,8 @@ Module modGeneric
         tempUninstalled = False
         tempCount = pLV.CheckedItems.Count
         For Each tempLi In pLV.Items
+            tempUninstalled = False
             If tempLi.Checked Or (tempLi.Selected And (tempCount = 0)) Then
-                tempUninstalled = False
                 tempID = CInt(tempLi.Tag)
                 tempFF = pFFC.Item(tempID)
                 Select Case tempFF.nInstallStatus.NumericValue
@@ -178,8 +178,8 @@ Module modGeneric
         tempTrueType = False
         tempCount = pLV.CheckedItems.Count
         For Each tempLi In pLV.Items
+            tempTrueType = False
             If tempLi.Checked Or (tempLi.Selected And (tempCount = 0)) Then
-                tempTrueType = False
 
                 tempID = CInt(tempLi.Tag)
                 tempFF = pFFC.Item(tempID)
