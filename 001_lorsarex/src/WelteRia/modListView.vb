@@ -34,7 +34,7 @@ Module modListView
             Next
             If IsNothing(ChosenItem) Then
                 'search forwards from here to find an Unchecked item
-                For z As Integer = FirstItemChecked.Index To pLV.Items.Count - 1
+                For z As Integer = FirstItemChecked.Index + 1 To pLV.Items.Count - 1
                     FirstItemUnchecked = pLV.Items(z)
                     If (Not FirstItemUnchecked.Selected) Or (Not FirstItemUnchecked.Checked) Then
                         ChosenItem = FirstItemUnchecked
