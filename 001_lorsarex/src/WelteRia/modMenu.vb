@@ -106,8 +106,12 @@ Module modMenu
 
         ' Both tab controls are detached from their old lists first, so the ImageIndex values set
         ' below always refer to the lists built in this call.
+        Dim oldFonts As ImageList = pForm.tabFonts.ImageList
+        Dim oldMain As ImageList = pForm.tabMain.ImageList
         pForm.tabFonts.ImageList = Nothing
         pForm.tabMain.ImageList = Nothing
+        If oldFonts IsNot Nothing Then oldFonts.Dispose()
+        If oldMain IsNot Nothing AndAlso oldMain IsNot oldFonts Then oldMain.Dispose()
 
         ' Os Fonts Tabs
         ilist.TransparentColor = Color.Transparent
@@ -450,6 +454,7 @@ Module modMenu
         Else
             pForm.mnuFilePrint.Enabled = True
             pForm.mnuFilePrinterSetup.Enabled = True
+            pForm.mnuFilePrintAllFontsInFolder.Enabled = True
             pForm.tsbPrintNew.Enabled = True
             pForm.tsbPrintAllFontsInFolderDD.Enabled = True
             pForm.tsbPrintDD.Enabled = True
