@@ -117,6 +117,13 @@ Module modMenuActions
                 sMsg &= "Runtime error: " & ex.Message
                 MsgBox(sMsg, MsgBoxStyle.Exclamation, oGlobal.appName)
                 fFileSuccess = False
+            Finally
+                If oFile IsNot Nothing Then
+                    Try
+                        oFile.Close()
+                    Catch
+                    End Try
+                End If
             End Try
 
             If fFileSuccess Then
