@@ -59,7 +59,7 @@ Module modSystem
                         Case 2
                             IsXpSp3OrBetter = True
                         Case Else
-                            IsXpSp3OrBetter = True
+                            IsXpSp3OrBetter = False
                     End Select
                 Case 6
                     IsXpSp3OrBetter = True
