@@ -137,6 +137,7 @@ Module modUtility
         hKey = baseKey.OpenSubKey("software\microsoft\windows\currentversion\explorer\shell folders")
 
         lFolder = hKey.GetValue("Fonts")
+        hKey.Close()
         lFolder = modUtility.TrimTrailingSlash(lFolder)
 
         Return lFolder

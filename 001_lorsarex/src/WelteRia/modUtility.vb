@@ -68,6 +68,7 @@ Module modUtility
             cTaskDialog.MessageBox(oGlobal.appName, sTitle, sMsg, "", "", "", eTaskDialogButtons.OK, eSysIcons.Information, eSysIcons.Information)
         End Try
 
+        oProcess.Dispose()
         oProcess = Nothing
     End Sub
     ''' <summary>
@@ -128,6 +129,7 @@ Module modUtility
         oRegKey = Registry.CurrentUser
         oFontsKey = oRegKey.OpenSubKey("software\microsoft\windows\currentversion\explorer\shell folders")
         GetFontsFolder = oFontsKey.GetValue("Fonts")
+        oFontsKey.Close()
     End Function
     ''' <summary>
     ''' Keeps the text before the first null, as in a null-terminated API buffer: "abc" &amp;
@@ -402,7 +404,7 @@ Module modUtility
                     End If
                 Case Else
                     TempAns = TempAns & "%" &
-                              Format(Hex(Asc(Mid(StringToEncode, CurChr, 1))), "00")
+                              Hex(Asc(Mid(StringToEncode, CurChr, 1))).PadLeft(2, "0"c)
             End Select
 
             CurChr = CurChr + 1
@@ -564,7 +566,7 @@ Module modUtility
             oForm = New frmNewVersion(pParentForm, oNewVer)
             oForm.ShowDialog()
             oForm = Nothing
-        Else
+        ElseIf Not IsNothing(oNewVer) Then
             sTitle = "You have the latest version."
             sMsg = "The latest version is {0} and you are using version {1}."
             sMsg = String.Format(sMsg, oNewVer.VersionString, oGlobal.appVersionString)
