@@ -24,8 +24,7 @@ Public Class CustomGroupBox
 		Me.Font = SystemFonts.IconTitleFont
 
 		' The inner frame is inset 5 px at the sides and 15 px at the top to clear the caption. At
-		' 200x200 it is 190x180 at (5,15). It is computed once here, so it does not follow later
-		' resizes.
+		' 200x200 it is 190x180 at (5,15). OnResize computes it again.
 		innerRectangle.X = Me.ClientRectangle.X + 5
 		innerRectangle.Y = Me.ClientRectangle.Y + 15
 		innerRectangle.Width = Me.ClientRectangle.Width - 10
@@ -35,6 +34,17 @@ Public Class CustomGroupBox
 		' The panel sits 5 px further inside the inner frame: (10,20), size 180x170.
 		panel.Location = New Point(innerRectangle.X + 5, innerRectangle.Y + 5)
 		panel.Size = New Size(innerRectangle.Width - 10, innerRectangle.Height - 10)
+	End Sub
+
+	Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
+		MyBase.OnResize(e)
+		innerRectangle.X = Me.ClientRectangle.X + 5
+		innerRectangle.Y = Me.ClientRectangle.Y + 15
+		innerRectangle.Width = Me.ClientRectangle.Width - 10
+		innerRectangle.Height = Me.ClientRectangle.Height - 20
+		panel.Location = New Point(innerRectangle.X + 5, innerRectangle.Y + 5)
+		panel.Size = New Size(innerRectangle.Width - 10, innerRectangle.Height - 10)
+		Me.Invalidate()
 	End Sub
 
 	Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

@@ -18,8 +18,8 @@ Public Class CustomGroupBox
         Me.Text = "CustomGroupBox"
         Me.Font = SystemFonts.IconTitleFont
 
-        ' These bounds are computed only here, from the 200x200 size set above: inner rectangle
-        ' (5,15,190,180), panel at (10,20) sized 180x170.
+        ' These bounds are first computed here, from the 200x200 size set above: inner rectangle
+        ' (5,15,190,180), panel at (10,20) sized 180x170. OnResize recomputes them.
         innerRectangle.X = Me.ClientRectangle.X + 5
         innerRectangle.Y = Me.ClientRectangle.Y + 15
         innerRectangle.Width = Me.ClientRectangle.Width - 10
@@ -27,6 +27,17 @@ Public Class CustomGroupBox
         panel.FlowDirection = FlowDirection.TopDown
         panel.Location = New Point(innerRectangle.X + 5, innerRectangle.Y + 5)
         panel.Size = New Size(innerRectangle.Width - 10, innerRectangle.Height - 10)
+    End Sub
+
+    Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
+        MyBase.OnResize(e)
+        innerRectangle.X = Me.ClientRectangle.X + 5
+        innerRectangle.Y = Me.ClientRectangle.Y + 15
+        innerRectangle.Width = Me.ClientRectangle.Width - 10
+        innerRectangle.Height = Me.ClientRectangle.Height - 20
+        panel.Location = New Point(innerRectangle.X + 5, innerRectangle.Y + 5)
+        panel.Size = New Size(innerRectangle.Width - 10, innerRectangle.Height - 10)
+        Me.Invalidate()
     End Sub
 
 
