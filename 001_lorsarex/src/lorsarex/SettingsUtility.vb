@@ -11,8 +11,10 @@ Module SettingsUtility
     Public Sub SaveWindowLocation(pForm As System.Windows.Forms.Form, pSettingKey As SettingKey, pStateSettingKey As System.Nullable(Of SettingKey))
         Dim sValue As String = ""
         Dim iValue As Integer = 0
-        sValue = String.Format("{0},{1},{2},{3}", pForm.DesktopBounds.X, pForm.DesktopBounds.Y,
-                               pForm.DesktopBounds.Width, pForm.DesktopBounds.Height)
+        Dim rBounds As Rectangle = pForm.DesktopBounds
+        If pForm.WindowState = FormWindowState.Minimized Then rBounds = pForm.RestoreBounds
+        sValue = String.Format("{0},{1},{2},{3}", rBounds.X, rBounds.Y,
+                               rBounds.Width, rBounds.Height)
         oGlobal.Settings.SetValue(pSettingKey, sValue)
         If pStateSettingKey.HasValue Then
             iValue = CInt(pForm.WindowState)
@@ -59,7 +61,8 @@ Module SettingsUtility
 
             If (formState = FormWindowState.Normal) OrElse (formState = FormWindowState.Minimized) Then
                 '	See if the window location would place it on the visible screens
-                If ((myWindowBounds.Left < myDesktopBounds.Left) Or (myWindowBounds.Top < myDesktopBounds.Top)) Then
+                If ((myWindowBounds.Left < myDesktopBounds.Left) Or (myWindowBounds.Top < myDesktopBounds.Top) Or
+                    (myWindowBounds.Left >= myDesktopBounds.Right) Or (myWindowBounds.Top >= myDesktopBounds.Bottom)) Then
                     myWindowBounds = New Rectangle(0, 0, myWindowBounds.Width, myWindowBounds.Height)
                 End If
 
