@@ -77,7 +77,10 @@ Module modWebServices
 
             ' The first matching flag in this order wins, so a LAN connection that also reports a
             ' proxy is recorded as LAN. Only the offline flag turns the result to False.
-            If (connectionFlags And InetConnState.lan) = InetConnState.lan Then
+            If (connectionFlags And InetConnState.offline) = InetConnState.offline Then
+                ConnectionStateString = "Offline."
+                success = False
+            ElseIf (connectionFlags And InetConnState.lan) = InetConnState.lan Then
                 ConnectionStateString = "LAN."
             ElseIf (connectionFlags And InetConnState.modem) = InetConnState.modem Then
                 ConnectionStateString = "Modem."
@@ -87,9 +90,6 @@ Module modWebServices
                 ConnectionStateString = "Proxy"
             ElseIf (connectionFlags And InetConnState.ras) = InetConnState.ras Then
                 ConnectionStateString = "RAS."
-            ElseIf (connectionFlags And InetConnState.offline) = InetConnState.offline Then
-                ConnectionStateString = "Offline."
-                success = False
             End If
         Else
             success = False
