@@ -49,7 +49,7 @@ Module [string]
                     End If
 
                 Case Else
-                    TempAns = TempAns & "%" & Format(Hex(Asc(Mid(StringToEncode, CountBack, 1))), "00")
+                    TempAns = TempAns & "%" & Hex(Asc(Mid(StringToEncode, CountBack, 1))).PadLeft(2, "0"c)
 
             End Select
         Next CountBack
