@@ -748,6 +748,7 @@ int TextOutW(void *hdc, int x, int y, char *s, int n) {
     return 1;
 }
 int DeleteDC(int hdc) { return 1; }
+int ReleaseDC(void *hwnd, void *hdc) { return 1; }
 
 intptr_t GetWindowDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }
 intptr_t GetDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }

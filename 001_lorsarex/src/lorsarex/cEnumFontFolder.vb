@@ -28,6 +28,7 @@ Public Class cEnumFontFolder
     Private mnHdc As IntPtr
     Private mnHwnd As IntPtr
     Private mbEnumerated As Boolean = False
+    Private mbMatchNameOnly As Boolean = False
     Private _CurrentFont As cFontFamily
     Private WithEvents _ProgressForm As frmRefreshFonts
     Dim _Dir As cDirectory = Nothing
@@ -63,6 +64,10 @@ Public Class cEnumFontFolder
     <DllImport("gdi32", EntryPoint:="DeleteDC", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
     Private Shared Function DeleteDC( _
     ByVal hdc As Integer) As Boolean
+    End Function
+    <DllImport("user32", EntryPoint:="ReleaseDC", ExactSpelling:=True, SetLastError:=True)> _
+    Private Shared Function ReleaseDC( _
+    ByVal hwnd As System.IntPtr, ByVal hdc As System.IntPtr) As Integer
     End Function
     '--------------------------------------------------------------------------------------
     <DllImport("gdi32.dll", EntryPoint:="EnumFontFamiliesExA", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True, CallingConvention:=CallingConvention.StdCall)> _
@@ -374,8 +379,9 @@ Public Class cEnumFontFolder
 
     End Sub
     ''' <summary>
-    ''' Any exception is caught here and the method ends with mFonts partly filled. For that reason
-    ''' RunWorkerCompleted never receives an error from this method.
+    ''' Any exception is caught here: the logger and cancel handler are restored and the method ends
+    ''' with mFonts partly filled. For that reason RunWorkerCompleted never receives an error from
+    ''' this method.
     ''' </summary>
     Public Sub ReadFonts()
 
@@ -470,7 +476,7 @@ Public Class cEnumFontFolder
             ' When a row list is supplied, rows are paired with files by position. _FileList must
             ' therefore be the list that the pFontIndexRowList setter built, in the same order and
             ' of the same length, not the result of a folder scan.
-            Dim bUseFontIndexer As Boolean = (Not _FontIndexRowList Is Nothing)
+            Dim bUseFontIndexer As Boolean = (Not _FontIndexRowList Is Nothing) And _DataSource = eDataSource.FontIndexRowList
 
             If Not _ProgressForm Is Nothing Then
                 _ProgressForm.mSetProgressAnimationSpeetd(0)
@@ -681,6 +687,12 @@ Public Class cEnumFontFolder
             oType1FontRegistry = Nothing
         Catch ex As Exception
             Dim Temp As String = ""
+            If Not IsNothing(_Logger) Then
+                _Logger.Enabled = True
+            End If
+            If Not IsNothing(_ProgressForm) Then
+                RemoveHandler _ProgressForm.eCancelClicked, AddressOf eCancelRead
+            End If
         End Try
     End Sub
     Private Sub oBwReadFonts_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
@@ -741,11 +753,13 @@ Public Class cEnumFontFolder
 
         If Not mbEnumerated Then
             tEnumLogFont.lfFaceName = ""
+            mbMatchNameOnly = True
             lngReturnValue = EnumFontFamiliesEx(mnHdc, tEnumLogFont, nCallBack, nFontType, 0)
+            mbMatchNameOnly = False
         End If
 
         nCallBack = Nothing
-        DeleteDC(mnHdc)
+        ReleaseDC(mnHwnd, mnHdc)
         Return lngReturnValue
 
     End Function
@@ -788,6 +802,9 @@ Public Class cEnumFontFolder
         ' Verify Font type
         If (lpFontType = eFontType.Raster) Or (lpFontType = eFontType.Unknown) Then
             'skip it
+            Return 1
+        End If
+        If mbMatchNameOnly AndAlso Not (String.Equals(TmpStr2, _CurrentFont.pFullName, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(TmpStr1, _CurrentFont.sFaceName, StringComparison.OrdinalIgnoreCase)) Then
             Return 1
         End If
 
@@ -841,7 +858,7 @@ Public Class cEnumFontFolder
     End Property
     Public ReadOnly Property pFontCount() As Integer
         Get
-            pFontCount = mnFontCount
+            pFontCount = mFonts.Count
         End Get
 
     End Property
