@@ -94,7 +94,7 @@ Public Class cEnumFonts
             Return mbEnumerated
         End Get
         Set(value As Boolean)
-            mbEnumerated = False
+            mbEnumerated = value
         End Set
     End Property
     Public Shared Property pEnumFonttype As eFontType
@@ -298,11 +298,14 @@ Public Class cEnumFonts
         End If
         oBW.Dispose()
 
+        ReleaseDC(mnHwnd, mnHdc)
+        mnHdc = IntPtr.Zero
+
         RaiseEvent FontEnumerationFinished()
 
     End Sub
     ''' <summary>
-    ''' Runs synchronously on the caller's thread with the screen DC, which then stays in mnHdc. The
+    ''' Runs synchronously on the caller's thread with the screen DC, which is released at the end. The
     ''' count is not reset here, so a second call without ClearFonts adds to the first.
     ''' </summary>
     Public Sub CountFonts()
@@ -318,6 +321,9 @@ Public Class cEnumFonts
         _sCurrentFaceName = ""
         cbEnumFontFamiliesExProcCountDelegate = AddressOf Me.EnumFontFamiliesExProcCount
         intRet = EnumFontFamiliesEx(mnHdc, LogFont, cbEnumFontFamiliesExProcCountDelegate, 0, 0)
+
+        ReleaseDC(IntPtr.Zero, mnHdc)
+        mnHdc = IntPtr.Zero
 
         LogFont = Nothing
 
@@ -945,6 +951,7 @@ Public Class cEnumFonts
         Return lHdc
 
     End Function
+    Private Declare Function ReleaseDC Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
     ''' <summary>
     ''' Checked by both passes and again per style, so a charset missing from this list keeps the
     ''' font out of the count and the list alike.
@@ -999,7 +1006,7 @@ Public Class cEnumFonts
         FontIsFarEast = FontIsFarEast Or InStr("Meiryo, @Malgun Gothic, @Meiryo, @Meiryo Bold, @Meiryo Italic, @Meiryo Bold Italic".ToLower, FaceName) > 0
         FontIsFarEast = FontIsFarEast Or Left(pFaceName, 1) = "@"
 
-        Return False
+        Return FontIsFarEast
 
 
     End Function
