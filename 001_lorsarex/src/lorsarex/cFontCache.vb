@@ -62,8 +62,8 @@ Public Class cFontCache
             _DataFile = ""
             _dv = Nothing
         End Try
-        ' The old file is removed before the table is built and read. A refresh therefore starts
-        ' from an empty table, which is saved only when WriteData runs.
+        ' The old file is removed before the table is built, and a refresh does not read it. A
+        ' refresh therefore starts from an empty table, which is saved only when WriteData runs.
         If CBool(pRefreshFontCache) Then
             DeleteFontCache()
         End If
@@ -71,7 +71,7 @@ Public Class cFontCache
             ' The schema must exist before ReadData, because the XML is read into the typed
             ' "fontcache" table rather than having its columns inferred.
             CreateStructure()
-            If ReadData() Then
+            If CBool(pRefreshFontCache) OrElse ReadData() Then
                 _dv = New DataView()
                 _dv = _dt.DefaultView
                 ' Find in FindFont searches on the sort column, so this sort must stay on "path".
