@@ -37,12 +37,10 @@ Namespace lorsarex
         End Property
 
         ''' <summary>
-        ''' Needs items that implement IComparable. cFontFamily does not, so this throws
-        ''' InvalidOperationException once two items must be compared; use an overload that takes a
-        ''' comparer.
+        ''' Sorts by face name, ignoring case, as cFontFamily does not implement IComparable.
         ''' </summary>
         Public Sub Sort()
-            InnerList.Sort()
+            InnerList.Sort(New cFontFamily.SortFaceNameAscendingHelper)
         End Sub
         Public Sub Sort(ByVal cmp As IComparer)
             InnerList.Sort(cmp)
@@ -123,7 +121,7 @@ Namespace lorsarex
 
         Public Function ClearEntryByIndex(ByVal pIndex As Object) As Boolean
             List(CInt(pIndex)) = New cFontFamily
-
+            Return True
         End Function
         ''' <summary>
         ''' The scan does not stop at a hit, so when several entries match, only the last one is
@@ -262,7 +260,7 @@ Namespace lorsarex
                     Exit Sub
                 End If
 
-                sFont = oFamily.pFullName
+                sFont = oPFC.Families(iIndex).Name
                 RaiseEvent eReportProgress(2, iIndex + 1, iCount, sFont, "")
 
                 ' Hashtable.Add throws ArgumentException if two families in oPFC share a name.
