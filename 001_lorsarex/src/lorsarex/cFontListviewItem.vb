@@ -95,18 +95,17 @@ Public Class cFontListviewItem
             _FileNameSize = CInt(pFontFamily.lFontFileSize)
             _ResourceFileName = pFontFamily.sMetricFile
             _ResourceFileNameSize = CInt(pFontFamily.lMetricFileSize)
-            ' If pFontIndexRow is Nothing, the read on the next assignment throws. Vendor, hidden,
-            ' system, type, weight, italic, outline and all detail-view values then stay at their
-            ' defaults.
-            If pFontFamily.pFontIndexRow Is Nothing Then Debugger.Break()
-            If pFontFamily.pFontIndexRow.Vendor Is Nothing Then Debugger.Break() ' CURRENTLY TEST DUE TO APPRARENT PROGRAM INTERNAL ISSUES. IF HERE, NEED TO TEST FOR NOTHING
-            _Vendor = pFontFamily.pFontIndexRow.Vendor
             _IsHidden = pFontFamily.pIsHidden
             _IsSystem = pFontFamily.pIsSystem
             _FontType = pFontFamily.nFontType           'True Type, PostScript, OpenType...
             _FontWeight = pFontFamily.nFontWeight
             _FontItalic = pFontFamily.bFontItalic
             _FontOutlineType = pFontFamily.nOutlineType
+            ' If pFontIndexRow is Nothing, the read on the next assignment throws. Vendor and all
+            ' detail-view values then stay at their defaults.
+            If pFontFamily.pFontIndexRow Is Nothing AndAlso Debugger.IsAttached Then Debugger.Break()
+            If pFontFamily.pFontIndexRow IsNot Nothing AndAlso pFontFamily.pFontIndexRow.Vendor Is Nothing AndAlso Debugger.IsAttached Then Debugger.Break() ' CURRENTLY TEST DUE TO APPRARENT PROGRAM INTERNAL ISSUES. IF HERE, NEED TO TEST FOR NOTHING
+            _Vendor = pFontFamily.pFontIndexRow.Vendor
 
 
             _Vendor = pFontFamily.pFontIndexRow.Vendor
