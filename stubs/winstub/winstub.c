@@ -418,8 +418,8 @@ int RemoveFontResourceExA(const char *file, int fl, void *pdv) {
     return ok;
 }
 
-long AddFontResourceA(const char *file) { return AddFontResourceExA(file, 0, NULL); }
-long RemoveFontResourceA(const char *file) { return RemoveFontResourceExA(file, 0, NULL); }
+int AddFontResourceA(const char *file) { return AddFontResourceExA(file, 0, NULL); }
+int RemoveFontResourceA(const char *file) { return RemoveFontResourceExA(file, 0, NULL); }
 
 /* ---------- fonts, device contexts and the font selected into each */
 
@@ -797,7 +797,7 @@ int DrawTextW(void *hdc, char *text, int n, RECT *rc, unsigned fmt) {
 /* ---------- windows and messages: no window of this host answers, so a message gets 0 */
 
 intptr_t SendMessage(void *hwnd, int msg, intptr_t wparam, void *lparam) { return 0; }
-intptr_t SendMessageTimeoutA(void *hwnd, int msg, void *wparam, void *lparam, int flags, int timeout, int result) { return 1; }
+intptr_t SendMessageTimeoutA(void *hwnd, int msg, void *wparam, void *lparam, int flags, int timeout, intptr_t *result) { return 1; }
 
 /* US layout: the character a virtual key gives, shifted when the Shift entry (16) is down. */
 int ToAsciiEx(int vk, int scan, const uint8_t *state, uint8_t *out, int flags, int hkl) {

@@ -24,10 +24,10 @@ Public Class cFontManager
   Private _UninstallFontViaAPI As Boolean = True
 
   'API Declarations
-  Private Declare Function AddFontResource Lib "gdi32" Alias "AddFontResourceA" (ByVal lpszFileName As String) As Long
-  Private Declare Function RemoveFontResource Lib "gdi32" Alias "RemoveFontResourceA" (ByVal lpFileName As String) As Long
+  Private Declare Function AddFontResource Lib "gdi32" Alias "AddFontResourceA" (ByVal lpszFileName As String) As Integer
+  Private Declare Function RemoveFontResource Lib "gdi32" Alias "RemoveFontResourceA" (ByVal lpFileName As String) As Integer
   Declare Function SendMessage Lib "User32.dll" Alias "SendMessageA" (hWnd As IntPtr, Msg As Integer, wParam As IntPtr, lParam As IntPtr) As IntPtr
-  Declare Function SendMessageTimeout Lib "user32" Alias "SendMessageTimeoutA" (ByVal hwnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr, ByVal fuFlags As Integer, ByVal uTimeout As Integer, ByVal lpdwResult As Integer) As IntPtr
+  Declare Function SendMessageTimeout Lib "user32" Alias "SendMessageTimeoutA" (ByVal hwnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr, ByVal fuFlags As Integer, ByVal uTimeout As Integer, ByRef lpdwResult As IntPtr) As IntPtr
   Const SMTO_ABORTIFHUNG As Integer = &H2
   Const HWND_BROADCAST As Integer = &HFFFF
   Const WM_FONTCHANGE As Integer = &H1D
@@ -320,7 +320,7 @@ Public Class cFontManager
 
       End Select
 
-      If AddFontRegistryEntry(sRegKey, sRegKeyValue) Then
+      If sRegKey.Length > 0 AndAlso AddFontRegistryEntry(sRegKey, sRegKeyValue) Then
         oReturn.ResultCode = fmResultCode.Success
         _IniEntry = sRegKey
         _IniValue = sRegKeyValue
@@ -359,6 +359,7 @@ Public Class cFontManager
     Dim sOperationCompletedText As String = ""
     Dim bDeleteTarget As Boolean = False
     Dim bDeleteSource As Boolean = False
+    Dim bBroadcastChanges As Boolean = _BroadcastChanges
 
     Select Case _UninstallTargetOption
       Case FontUninstallTargetOption.nCopyOnly
@@ -422,10 +423,9 @@ Public Class cFontManager
       End If
     Else
       oReturn.ResultCode = fmResultCode.Success
-      ' This clears the instance-wide broadcast flag, not a local copy. After a copy-only or
-      ' move-only call, later calls on this instance do not broadcast until pBroadcastFontChanges
-      ' is set again.
-      _BroadcastChanges = False
+      ' This clears a local copy of the broadcast flag. A copy-only or move-only call does not
+      ' broadcast, and later calls on this instance still follow pBroadcastFontChanges.
+      bBroadcastChanges = False
     End If
 
     ' Remove font file
@@ -565,7 +565,7 @@ Public Class cFontManager
     If bRemoveFontFromSystem Then
 
       If oReturn.ResultCode = fmResultCode.Success Then
-        ' Only the file name is passed. The first registry value whose data contains that name,
+        ' Only the file name is passed. The first registry value whose data names that file,
         ' compared without case, is deleted.
         bRemoveFontRegistryEntrySuccess = RemoveFontRegistryEntry(Path.GetFileName(_FontFile), _Fonttype)
         If Not bRemoveFontRegistryEntrySuccess Then
@@ -592,7 +592,7 @@ Public Class cFontManager
     End If
 
     ' Broadcast change
-    If oReturn.ResultCode = fmResultCode.Success And _BroadcastChanges Then
+    If oReturn.ResultCode = fmResultCode.Success And bBroadcastChanges Then
       BroadcastFontChange()
     End If
 
@@ -620,6 +620,7 @@ Public Class cFontManager
     Dim sOperationText As String = ""
     Dim sOperationCompletedText As String = ""
     Dim bDeleteTarget As Boolean = False
+    Dim bBroadcastChanges As Boolean = _BroadcastChanges
 
     Select Case _UninstallTargetOption
       Case FontUninstallTargetOption.nCopyOnly
@@ -682,7 +683,7 @@ Public Class cFontManager
       End If
     Else
       oReturn.ResultCode = fmResultCode.Success
-      _BroadcastChanges = False
+      bBroadcastChanges = False
     End If
 
 
@@ -695,7 +696,7 @@ Public Class cFontManager
 
         ' Remove read-only flag if present
         If bDeleteTarget Then
-          If File.GetAttributes(_MetricFile) And FileAttributes.ReadOnly = FileAttributes.ReadOnly Then
+          If (File.GetAttributes(_MetricFile) And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
             Try
               File.SetAttributes(_MetricFile, FileAttributes.Normal)
               _Logger.WriteLine("File.SetAttributes(" & _MetricFile & ") success", False)
@@ -709,7 +710,7 @@ Public Class cFontManager
         End If
 
         If bDeleteTarget Then
-          If File.GetAttributes(_FontFile) And FileAttributes.ReadOnly = FileAttributes.ReadOnly Then
+          If (File.GetAttributes(_FontFile) And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
             Try
               File.SetAttributes(_FontFile, FileAttributes.Normal)
               _Logger.WriteLine("File.SetAttributes(" & _FontFile & ") success", False)
@@ -724,7 +725,7 @@ Public Class cFontManager
 
 
         If File.Exists(sMetricFileTarget) Then
-          If File.GetAttributes(sMetricFileTarget) And FileAttributes.ReadOnly = FileAttributes.ReadOnly Then
+          If (File.GetAttributes(sMetricFileTarget) And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
             Try
               File.SetAttributes(sMetricFileTarget, FileAttributes.Normal)
               _Logger.WriteLine("File.SetAttributes(" & sMetricFileTarget & ") success", False)
@@ -739,7 +740,7 @@ Public Class cFontManager
 
 
         If File.Exists(sFontFileTarget) Then
-          If File.GetAttributes(sFontFileTarget) And FileAttributes.ReadOnly = FileAttributes.ReadOnly Then
+          If (File.GetAttributes(sFontFileTarget) And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
             Try
               File.SetAttributes(sFontFileTarget, FileAttributes.Normal)
               _Logger.WriteLine("File.SetAttributes(" & sFontFileTarget & ") success", False)
@@ -833,7 +834,7 @@ Public Class cFontManager
     End If
 
     ' Broadcast change
-    If oReturn.ResultCode = fmResultCode.Success And _BroadcastChanges Then
+    If oReturn.ResultCode = fmResultCode.Success And bBroadcastChanges Then
       BroadcastFontChange()
     End If
 
@@ -849,7 +850,7 @@ Public Class cFontManager
 
   Public Sub BroadcastFontChange()
     Dim lSendMessage As Integer
-    Dim lpdwResults As Integer
+    Dim lpdwResults As IntPtr
     Dim lHwndBroadcast As New IntPtr(HWND_BROADCAST)
     ' The message goes to every top-level window. SMTO_ABORTIFHUNG with a 100 ms timeout keeps a
     ' hung window from stalling the install.
@@ -1042,11 +1043,11 @@ Public Class cFontManager
             End If
           Case Else
             Dim nIndex As Integer
-            ' For TrueType, the file name only has to appear somewhere in the value data, so a
-            ' full-path entry matches too. Any exception in the loop makes the result False.
+            ' For TrueType, the file name at the end of the value data must equal the font's file
+            ' name, so a full-path entry matches too. Any exception in the loop makes the result False.
             Dim sTemp As String = oRegKey.GetValue(sKey).ToString.ToLower
             nIndex = sTemp.IndexOf(sFontFilename)
-            If nIndex > -1 Then
+            If nIndex > -1 AndAlso Path.GetFileName(sTemp) = sFontFilename Then
               bIsFontInstalled = True
               Exit For
             End If
@@ -1059,6 +1060,8 @@ Public Class cFontManager
       End If
     Catch ex As Exception
       bIsFontInstalled = False
+      _Logger.WriteLine(ex.Message, False)
+      oRegKey.Close()
     End Try
 
     Return bIsFontInstalled
@@ -1082,6 +1085,18 @@ Public Class cFontManager
     Next
 
     Return lIndex
+  End Function
+
+  Private Function DataNamesFile(ByVal pData As String, ByVal pFileName As String) As Boolean
+    If Path.GetFileName(pData) = pFileName Then
+      Return True
+    End If
+    For Each sPart As String In pData.Split(","c)
+      If Path.GetFileName(sPart.Trim) = pFileName Then
+        Return True
+      End If
+    Next
+    Return False
   End Function
 
   ''' <summary>
@@ -1154,14 +1169,13 @@ Public Class cFontManager
           sValue = oRegKey.GetValue(sValueName).ToString.ToLower
         Case eFontType.Type1
           aValue = CType(oRegKey.GetValue(sValueName), Array)
-          ' The Type 1 multi-string is joined with commas, so a substring search covers both file
-          ' names.
+          ' The Type 1 multi-string is joined with commas, so each file name in it is checked.
           sValue = StringArrayToString(aValue, ",")
           sValue = sValue.ToLower
       End Select
 
       ' The search stops at the first matching value, so at most one entry is deleted per call.
-      If sValue.IndexOf(sFontFile.ToLower) > -1 Then
+      If DataNamesFile(sValue, sFontFile.ToLower) Then
         sFontEntryName = sValueName
         Exit For
       End If
