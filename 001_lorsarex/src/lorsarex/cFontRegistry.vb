@@ -197,7 +197,7 @@ Public Class cFontRegistry
         pFilename = pFilename.ToLower
         pFilename = IO.Path.GetFileName(pFilename)
         For Each loCF In Me
-            If pFilename = IO.Path.GetFileName(loCF.pValue) Then
+            If pFilename = IO.Path.GetFileName(loCF.pValue).ToLower Then
                 loCF.pIsMatched = True
                 Exit For
             End If
@@ -325,17 +325,17 @@ Public Class cFontRegistry
                         lasTryFonts(0) = pFontFullName + " (OpenType)"
                         lasTryFonts(1) = pFontFullName + " (TrueType)"
                         lasTryFonts(2) = pFontFullName + " (True Type)"
-                        lasTryFonts(3) = pFontFullName + " (TrueType)"
+                        lasTryFonts(3) = pFontFullName
                     End If
 
                 End If
 
-                ' Tried in order; the first key found wins. The found array index is used directly
-                ' as the list index.
+                ' Tried in order; the first key found wins. The found array index is converted
+                ' to the list index by skipping values that got no list entry.
                 For Each lsFont In lasTryFonts
                     liIndex = Array.IndexOf(aKeysLower, lsFont.ToLower)
-                    If liIndex > -1 Then
-                        loOut = Me(liIndex)
+                    If liIndex > -1 AndAlso Len(aValues(liIndex)) > 0 Then
+                        loOut = Me(mListIndex(liIndex))
                         Exit For
                     End If
                 Next
@@ -345,6 +345,16 @@ Public Class cFontRegistry
         End If
 
         Return loOut
+    End Function
+
+    Private Function mListIndex(piArrayIndex As Integer) As Integer
+        Dim liOut As Integer = 0
+        For liI As Integer = 0 To piArrayIndex - 1
+            If Len(aValues(liI)) > 0 Then
+                liOut += 1
+            End If
+        Next
+        Return liOut
     End Function
 
     ''' <summary>
@@ -454,6 +464,9 @@ Public Class cFontRegistryType1
         lsFullName = Replace(lsFullName, "-", " ")
         lsFaceName = Replace(lsFaceName, "-", " ")
 
+        If aKeysLower Is Nothing Then
+            Return lsOut
+        End If
         liIndex = Array.IndexOf(aKeysLower, lsFullName)
         If liIndex = -1 Then
             liIndex = Array.IndexOf(aKeysLower, lsFaceName)
