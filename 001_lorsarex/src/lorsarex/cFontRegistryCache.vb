@@ -98,13 +98,14 @@ Public Class cFontRegistryCache
                     tSearchList(0) = pFontFullName & " (OpenType)"
                     tSearchList(1) = pFontFullName & " (TrueType)"
                     tSearchList(2) = pFontFullName & " (True Type)"
-                    tSearchList(3) = pFontFullName & " (TrueType)"
+                    tSearchList(3) = pFontFullName
                 End If
         End Select
 
         For Each temp In tSearchList
             ' Keys were lower-cased in RefreshCache, so the candidate is lower-cased too. A match
             ' with an empty value keeps the search going, and the first non-empty value wins.
+            If aKeys Is Nothing Then Exit For
             tPosition = Array.IndexOf(aKeys, temp.ToLower)
             If tPosition > -1 Then
                 ret = aValues(tPosition)
