@@ -675,7 +675,7 @@ Public Class cGlobal
 
     Public ReadOnly Property appNameVersion() As String
         Get
-            Return _appName
+            Return _appNameVersion
         End Get
     End Property
 
