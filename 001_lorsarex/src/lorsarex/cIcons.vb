@@ -309,7 +309,7 @@ Public Class cIcons
                     Case eSize.s32
                         Select Case pIconStyle
                             Case eIconStyle.Windows10 : xRet = My.Resources.filemove32_10
-                            Case Else : xRet = My.Resources.filemove16_7
+                            Case Else : xRet = My.Resources.filemove32_7
                         End Select
                     Case eSize.s48
                         Select Case pIconStyle
