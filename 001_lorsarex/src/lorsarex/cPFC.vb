@@ -64,6 +64,9 @@ Public Class cPFC
         If Not Me.disposedValue Then
             If disposing Then
                 ' dispose managed state (managed objects).
+                If _oPFC IsNot Nothing Then
+                    _oPFC.Dispose()
+                End If
             End If
         End If
         ' Set on every call, so any cleanup inside the If runs at most once.
