@@ -96,7 +96,7 @@ Public MustInherit Class cPrintBase
             Return _HostForm
         End Get
         Set(ByVal value As frmPrint)
-            _HostForm = My.Forms.frmPrint
+            _HostForm = value
         End Set
     End Property
 
@@ -375,9 +375,10 @@ Public MustInherit Class cPrintBase
 
     ' IDisposable
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
-        ' Nothing is released here; the flag only records that Dispose ran.
+        ' The owned PrintDocument is released here; the flag records that Dispose ran.
         If Not Me.disposedValue Then
             If disposing Then
+                myDoc.Dispose()
             End If
         End If
         Me.disposedValue = True
