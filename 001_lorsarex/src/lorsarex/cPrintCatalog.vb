@@ -48,6 +48,7 @@ Namespace lorsarex
             ' does not depend on the printer's hard margins.
             myDoc.OriginAtMargins = True
 
+            If _PDL IsNot Nothing Then _PDL.Dispose()
             _PDL = New cSampleSheetPDL
             _PDL.HostForm = pHostForm
 
