@@ -422,11 +422,11 @@ Public Class cPrintKeyboard
         aKeys5(8).nKeyWidth = 1.4
         aKeys5(1).nKeyCode = Keys.LControlKey
         aKeys5(2).nKeyCode = Keys.LWin
-        aKeys5(3).nKeyCode = Keys.Alt
+        aKeys5(3).nKeyCode = Keys.LMenu
         aKeys5(4).nKeyCode = Keys.Space
-        aKeys5(5).nKeyCode = Keys.Alt
+        aKeys5(5).nKeyCode = Keys.RMenu
         aKeys5(6).nKeyCode = Keys.RWin
-        aKeys5(7).nKeyCode = Keys.Menu
+        aKeys5(7).nKeyCode = Keys.Apps
         aKeys5(8).nKeyCode = Keys.ControlKey
     End Sub
 
@@ -789,6 +789,8 @@ Public Class cPrintKeyboard
         xSmallFont = Nothing
         xSmallestFont.Dispose()
         xSmallestFont = Nothing
+        xWingdings.Dispose()
+        xWingdings = Nothing
         If Not IsNothing(nFontHandle) Then nFontHandle = 0
     End Sub
 
@@ -822,7 +824,9 @@ Public Class cPrintKeyboard
                 Case eKeyState.Normal
                     DrawRoundedRect(g, lKey, 6, nKeyBorder)
                 Case eKeyState.Pressed
-                    DrawRoundedRect(g, lKey, 6, New Pen(Color.Black, 1))
+                    Using oPressedPen As New Pen(Color.Black, 1)
+                        DrawRoundedRect(g, lKey, 6, oPressedPen)
+                    End Using
             End Select
         End If
 
@@ -962,6 +966,7 @@ Public Class cPrintKeyboard
 
         ' Fill path with a solid color
         g.FillPath(pFillBrush, oPath)
+        oPath.Dispose()
 
         Dim bDrawOutline As Boolean = True
 
@@ -999,9 +1004,9 @@ Public Class cPrintKeyboard
         ' come before ReleaseHdc at the end.
         Dim hDC As IntPtr = pG.GetHdc
 
-        ' pHeight is treated as a point size and scaled to printer pixels. For example, a 27 high
-        ' display font at 600 dpi gives an lfHeight of 27 * 600 / 72 = 225.
-        _EnumLogFont.elfLogFont.lfHeight = pHeight * _nDpiY / 72
+        ' pHeight is in hundredths of an inch, as the rectangle below, and scaled to printer
+        ' pixels. For example, a 27 high display font at 600 dpi gives an lfHeight of 27 * 600 / 100 = 162.
+        _EnumLogFont.elfLogFont.lfHeight = pHeight * _nDpiY / 100
         _EnumLogFont.elfLogFont.lfWidth = 0
         If _EnumLogFont.elfFullName = "Witched" And _EnumLogFont.elfLogFont.lfCharSet = 2 Then _EnumLogFont.elfLogFont.lfCharSet = 1
         hFont = CreateFontIndirect(_EnumLogFont)
