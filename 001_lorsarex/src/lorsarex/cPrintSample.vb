@@ -91,6 +91,7 @@ Namespace lorsarex
 
             If Not _PrintSelection.HasSelection() Then Exit Sub
 
+            If Not oPDL Is Nothing Then oPDL.Dispose()
             oPDL = New cSampleSheetPDL
 
             ' _FontIndex must be below pFontsToPrint.Count. PrintPage ends the job when it reaches
@@ -187,6 +188,8 @@ Namespace lorsarex
             WMTop = WMHeight - g.MeasureString(s, f).Height / 2
 
             g.DrawString(s, f, Brushes.Black, WMLeft, WMTop, wmstringformat)
+            wmstringformat.Dispose()
+            f.Dispose()
 
         End Sub
         Private Sub DrawPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
