@@ -266,7 +266,7 @@ Public Class cSampleSheetElement
             Return Me._PenWidth
         End Get
         Set(ByVal value As Integer)
-            _PenWidth = 1
+            _PenWidth = value
         End Set
     End Property
     Public Property FillColor() As System.Drawing.Color
