@@ -151,8 +151,8 @@ Public Class cSampleSheetFontElement
             If Me._FontBold And Me._FontItalic Then
                 oFontStyle = FontStyle.Bold Or FontStyle.Italic
             End If
-            If Me._FontBold Then oFontStyle = System.Drawing.FontStyle.Bold
-            If Me._FontItalic Then oFontStyle = System.Drawing.FontStyle.Italic
+            If Me._FontBold Then oFontStyle = oFontStyle Or System.Drawing.FontStyle.Bold
+            If Me._FontItalic Then oFontStyle = oFontStyle Or System.Drawing.FontStyle.Italic
             If Me._FontUnderline Then oFontStyle = oFontStyle Or FontStyle.Underline
 
 
@@ -172,6 +172,7 @@ EndGetFont2:
         End Get
         Set(ByVal value As Font)
             ' An assigned Font becomes the cached one, and Dispose of this object will dispose it.
+            If Not IsNothing(Me._Font) AndAlso Not Me._Font Is value Then Me._Font.Dispose()
             Me._Font = value
         End Set
 
