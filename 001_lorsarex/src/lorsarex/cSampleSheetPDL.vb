@@ -411,9 +411,10 @@ Public Class cSampleSheetPDL
                 End Select
                 r.X = r.X + nXOffset
                 r.Y = r.Y + nYOffset
-                brush = New SolidBrush(el.PenColor)
                 If Not bFontFound Then
                     brush = New SolidBrush(Color.Red)
+                Else
+                    brush = New SolidBrush(el.PenColor)
                 End If
                 ' Catalog macros are resolved at draw time, so each font on the page gets its own
                 ' values. Any other text with an "@" goes through
@@ -444,9 +445,17 @@ Public Class cSampleSheetPDL
                 Catch ex As Exception
                 End Try
                 If _PageOptions.DrawTextBounds Then
-                    g.DrawLine(New Pen(Color.Red, 1), el.x1 + nXOffset, el.y1 + nYOffset, el.x2 + nXOffset, el.y1 + nYOffset)
+                    Using boundsPen As New Pen(Color.Red, 1)
+                        g.DrawLine(boundsPen, el.x1 + nXOffset, el.y1 + nYOffset, el.x2 + nXOffset, el.y1 + nYOffset)
+                    End Using
                 End If
-                If _PageOptions.DrawTextBounds Then g.DrawRectangle(New Pen(Color.Green), New Rectangle(CInt(r.X), CInt(r.Y), CInt(r.Width), CInt(r.Height)))
+                If _PageOptions.DrawTextBounds Then
+                    Using boundsPen As New Pen(Color.Green)
+                        g.DrawRectangle(boundsPen, New Rectangle(CInt(r.X), CInt(r.Y), CInt(r.Width), CInt(r.Height)))
+                    End Using
+                End If
+                brush.Dispose()
+                brush = Nothing
 
             Case cSampleSheetElement.EnumType.Line
                 pen = New Pen(el.PenColor, el.PenWidth)
@@ -1016,10 +1025,8 @@ Public Class cSampleSheetPDL
             End If
         Next
         If elBreak IsNot Nothing Then
-            elBreak.Dispose()
             elBreak = Nothing
         End If
-        cfsamp.Dispose()
         cfsamp = Nothing
         fInfoFont.Dispose()
         fInfoFont = Nothing
@@ -1315,8 +1322,8 @@ Public Class cSampleSheetPDL
                                                 el.x1 = _relEl.x1 + el.OffSetX
                                                 el.x2 = nX + dblAbsHeight + el.OffSetX
                                             Else
-                                                el.x1 = el.x1
-                                                el.x2 = el.x2
+                                                el.x1 = _relEl.x1
+                                                el.x2 = nX + dblAbsHeight
                                             End If
                                             If el.OffSetY > 0 Then
                                                 el.y1 = _relEl.y1 + nCalcPointSize + el.OffSetY
@@ -1356,10 +1363,8 @@ Public Class cSampleSheetPDL
         Next
 
         If elBreak IsNot Nothing Then
-            elBreak.Dispose()
             elBreak = Nothing
         End If
-        cfsamp.Dispose()
         cfsamp = Nothing
         fInfoFont.Dispose()
         fInfoFont = Nothing
@@ -1398,6 +1403,7 @@ Public Class cSampleSheetPDL
             reader = New XmlTextReader(_FileName)
             ' With no resolver, DTDs and external entities named in the file are not fetched.
             reader.XmlResolver = Nothing
+            Try
             While reader.Read()
                 sKey = ""
                 If reader.NodeType = XmlNodeType.Element Then
@@ -1536,21 +1542,21 @@ Public Class cSampleSheetPDL
                                     Case "@charset" : sText = mCharacterMap.CharacterSetToString(_PageOptions.CharacterSet) & " Character Set"
                                 End Select
                                 If Me.PageOptions.PrintedOutputType = ePrintedOutputType.SampleSheet Then
-                                    ' Only text with an "@" after its first character is expanded
-                                    ' here. Text that starts with a macro is matched in
-                                    ' RenderElement instead.
-                                    If sText.IndexOf("@") > 0 Then
+                                    ' Any text with an "@", including at its first character, is
+                                    ' expanded here. Whole-text font-index macros are left as they
+                                    ' are and matched in RenderElement.
+                                    If sText.IndexOf("@") > -1 Then
                                         sText = BuildFontInformationStringFromMacro(sText)
 
                                     End If
                                 End If
-                                ' Only the first @chr( is used, and it ends at the first ")" in
-                                ' the text. The whole text becomes that single glyph, or empty
+                                ' Only the first @chr( is used, and it ends at the first ")" after
+                                ' it. The whole text becomes that single glyph, or empty
                                 ' when the font has no glyph for the key between the parentheses.
                                 If sText.IndexOf("@chr(") > -1 Then
                                     Dim nStart As Integer, nEnd As Integer
                                     nStart = sText.IndexOf("@chr(")
-                                    nEnd = sText.IndexOf(")")
+                                    nEnd = sText.IndexOf(")", nStart)
                                     If nStart > -1 And nEnd > -1 Then
                                         nStart = nStart + "@chr(".Length
                                         sText = sText.Substring(nStart, nEnd - nStart)
@@ -1599,7 +1605,9 @@ Public Class cSampleSheetPDL
                     End Select
                 End If
             End While
-            reader.Close()
+            Finally
+                reader.Close()
+            End Try
         End If
     End Sub
     ''' <summary>
