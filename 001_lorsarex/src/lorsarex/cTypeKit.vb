@@ -220,7 +220,7 @@ Public Class cTypeKit
             Return False
         End If
         Try
-            tFileStream = New IO.FileStream(tPath, IO.FileMode.Open)
+            tFileStream = New IO.FileStream(tPath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
 
             'This is no longer the root element but actually a single typeKitSync element.
             tXML = New System.Xml.Serialization.XmlSerializer(GetType(typekitSyncState))
@@ -309,6 +309,9 @@ Public Class cTypeKit
             Catch ex As Exception
 
             End Try
+        Next
+        For Each tProc As Process In tPids
+            tProc.Dispose()
         Next
     End Sub
 
@@ -460,7 +463,7 @@ Public Class cTypeKitFont
     'but will allow a font to show up even if it's from two separate ID entries that
     ' are identical.
     Public Overrides Function GetHashCode() As Integer
-        Return Me._url
+        Return Me._id.GetHashCode()
     End Function
 
     ''' <summary>
