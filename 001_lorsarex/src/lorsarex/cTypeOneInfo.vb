@@ -63,6 +63,9 @@ Public Class cTypeOneInfo
         Set(ByVal value As String)
             Dim valid As Boolean = True
             _PFMFile = value
+            _PFBFile = ""
+            _MetricFileSizeBytes = 0
+            _FontFileSizeBytes = 0
             If Not System.IO.File.Exists(value) Then
                 Reset()
                 Exit Property
