@@ -23,6 +23,7 @@ Public Class cVendorList
             'Strip any tabs.
             tLine = tLine.Replace(vbTab, "")
 
+            If tLine.IndexOf(",") < 0 Then Continue For
             indexOfComma = tLine.IndexOf(",")
             key = tLine.Substring(0, indexOfComma)
             key = RTrim(key)
