@@ -19,9 +19,9 @@ Public Class cVisualStyles
     Private _TabBackColor As System.Drawing.Color
     Public Property TabBackColor As System.Drawing.Color
         Get
-            ' Color.Empty means the value is unset, so the first Get reads the theme and caches
-            ' the colour. Assigning Color.Empty makes the next Get read the theme again.
-            If _TabBackColor = Color.Empty Then _TabBackColor = GetVisualStyleTabColor()
+            ' Color.Empty means the value is unset, so the first Get with visual styles on reads the
+            ' theme and caches the colour. Assigning Color.Empty makes the next Get read the theme again.
+            If _TabBackColor = Color.Empty AndAlso Me.vsEnabled Then _TabBackColor = GetVisualStyleTabColor()
             Return _TabBackColor
         End Get
         Set(ByVal value As Color)
