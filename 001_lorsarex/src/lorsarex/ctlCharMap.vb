@@ -356,9 +356,9 @@ ByVal nCount As Int32) As Int32
         ' lfHeight asks GDI for that cell height.
         _LogFont.elfLogFont.lfHeight = _PointSize * yDPI / 72
 
-        ' lfWidth 0 lets GDI pick the width from the height. The lines below write quality and
-        ' character set into the shared _LogFont. Every later test of lfCharSet in this class,
-        ' such as the ones in Repaint and pSelectedCharString, reads the value set here.
+        ' lfWidth 0 lets GDI pick the width from the height. The lines below write quality into
+        ' the shared _LogFont. The character set is changed only while the font is created and is
+        ' put back afterwards, so later tests of lfCharSet in this class read the font's own value.
         _LogFont.elfLogFont.lfWidth = 0
 
         '' NONANTIALIASED_QUALITY = 3
@@ -368,6 +368,7 @@ ByVal nCount As Int32) As Int32
 
         '' ANSI_CHARSET = 0
         '' SYMBOL_CHARSET = 2
+        Dim bSavedCharSet As Byte = _LogFont.elfLogFont.lfCharSet
         _LogFont.elfLogFont.lfCharSet = 1
 
         ' With TA_CENTER, the x passed to TextOut is the glyph's horizontal center. With TA_TOP, y
@@ -380,6 +381,7 @@ ByVal nCount As Int32) As Int32
 
         iFontHandle = 0
         iFontHandle = CreateFontIndirect(_LogFont)
+        _LogFont.elfLogFont.lfCharSet = bSavedCharSet
         iOldFontHandle = SelectObject(hdc, iFontHandle)
 
 
@@ -401,9 +403,8 @@ ByVal nCount As Int32) As Int32
           ' VB's RGB packs red into the low byte, which is the COLORREF layout SetTextColor
           ' expects.
           iHR = SetTextColor(hdc, RGB(Color.Silver.R, Color.Silver.G, Color.Silver.B))
-          ' The shadow goes first so the main glyph is drawn over it. It draws only the first
-          ' character of the text.
-          iHR = TextOut(hdc, x + 3, y + 3, pSampleText, 1)
+          ' The shadow goes first so the main glyph is drawn over it.
+          iHR = TextOut(hdc, x + 3, y + 3, pSampleText, pSampleText.Length)
         End If
         If _Index = _SelPos Then
           iHR = SetTextColor(hdc, RGB(SystemColors.HighlightText.R, SystemColors.HighlightText.G, SystemColors.HighlightText.B))
@@ -769,9 +770,13 @@ ByVal nCount As Int32) As Int32
         ' With no selection, reading this property selects the first visible cell.
         If _SelPos = -1 Then _SelPos = aCells(0, 0)._Index
         If _LogFont.elfLogFont.lfCharSet = 2 Then
-          strCh = _CpAnsi(_SelPos).sCharacter
+          If _SelPos <= UBound(_CpAnsi) Then
+            strCh = _CpAnsi(_SelPos).sCharacter
+          End If
         Else
-          strCh = _CP(_SelPos).sCharacter
+          If _SelPos <= UBound(_CP) Then
+            strCh = _CP(_SelPos).sCharacter
+          End If
         End If
         Return strCh
       End Get
@@ -833,7 +838,7 @@ ByVal nCount As Int32) As Int32
       Dim oCurrentCell As cCell = GetCurrentCell()
       Dim oClickedCell As cCell = GetClickedCell(mp)
 
-      If IsNothing(oClickedCell) Then Exit Sub
+      If IsNothing(oClickedCell) Then g.Dispose() : Exit Sub
       _SelPos = oClickedCell._Index
 
       If Not IsNothing(oCurrentCell) Then
@@ -842,6 +847,7 @@ ByVal nCount As Int32) As Int32
       End If
       oClickedCell.Repaint(g)
 
+      g.Dispose()
       RaiseEvent ePanelClick(oClickedCell._Index)
     End Sub
 
@@ -852,7 +858,7 @@ ByVal nCount As Int32) As Int32
       Dim oCurrentCell As cCell = GetCurrentCell()
       Dim oClickedCell As cCell = GetClickedCell(mp)
 
-      If IsNothing(oClickedCell) Then Exit Sub
+      If IsNothing(oClickedCell) Then g.Dispose() : Exit Sub
       _SelPos = oClickedCell._Index
 
       If Not IsNothing(oCurrentCell) Then
@@ -861,7 +867,8 @@ ByVal nCount As Int32) As Int32
       End If
       oClickedCell.Repaint(g)
 
-      RaiseEvent ePanelDoubleClick(oCurrentCell._Index)
+      g.Dispose()
+      RaiseEvent ePanelDoubleClick(oClickedCell._Index)
 
     End Sub
 
@@ -876,6 +883,7 @@ ByVal nCount As Int32) As Int32
       Dim oClickedCell As cCell = GetClickedCell(mp)
 
       If IsNothing(oClickedCell) Then
+        g.Dispose()
         Exit Sub
       End If
 
@@ -896,6 +904,7 @@ ByVal nCount As Int32) As Int32
         Case MouseButtons.Right
           RaiseEvent ePanelRightClick(oClickedCell._Index, mp)
       End Select
+      g.Dispose()
     End Sub
 
     Private Sub pnlChart_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnlChart.MouseMove
@@ -1106,12 +1115,13 @@ ByVal nCount As Int32) As Int32
     End Function
 
     Private Sub BuildCellArray()
-      ' New cells start with _Index 0, an empty rect and cCell's default value font size. A size
-      ' set earlier through pCharacterValueSize is not reapplied here.
+      ' New cells start with _Index 0 and an empty rect. The value font size set through
+      ' pCharacterValueSize is applied to each new cell.
       ReDim aCells(_Rows - 1, _Cols - 1)
       For iREnum As Int32 = 0 To _Rows - 1
         For iCEnum = 0 To _Cols - 1
           aCells(iREnum, iCEnum) = New cCell
+          aCells(iREnum, iCEnum).CharacterValueFontSize() = _CharacterValueFontSize
 
         Next
       Next
