@@ -36,6 +36,9 @@ Public Class ctlCharMapNav
         'fill the character set combo
         mCharacterMap.LoadCharacterSetsToListbox(Me.cboCharacterSet)
 
+        'apply any index recorded before the combo was filled
+        Me.pCharacterSetIndex = _CharacterSetIndex
+
     End Sub
 
     ''' <summary>
