@@ -486,8 +486,8 @@ Public Class ctlCharSurface
             If mbUseWin32 Then
                 DrawTextOnControl(e.Graphics, lpRectangle)
             Else
-                ' This path draws Chr(mnCharVal) in black with no shadow, ignoring the text color
-                ' and the loaded map.
+                ' This path draws Chr(mnCharVal) in the text color with no shadow, ignoring the
+                ' loaded map.
                 If moFont IsNot Nothing Then
                     Dim lsChar As String
                     Dim ln4, lnT, lnL, lnH As Integer
@@ -500,12 +500,14 @@ Public Class ctlCharSurface
                     ln4 = CInt(Me.Size.Width / 2 - lnL / 2)
                     lnT = CInt(Me.Size.Height / 2 - lnH / 2)
 
-                    e.Graphics.DrawString(lsChar, moFont, New SolidBrush(Color.Black), ln4, lnT)
+                    Using oTextBrush As New SolidBrush(mnTextColor)
+                        e.Graphics.DrawString(lsChar, moFont, oTextBrush, ln4, lnT)
+                    End Using
                 End If
             End If
         End If
 
-        If lbAlTv Then
+        If lbAlTv AndAlso pCharVal <= UBound(_CP) Then
             ' Draw the keys
             If IsNothing(_KeyFont) Then
                 ' The key font is sized in pixels, not points, and is cached until
@@ -555,7 +557,7 @@ Public Class ctlCharSurface
             lpReducer = Nothing
         End If
 
-        If mnBackColor = SystemColors.Highlight Then
+        If mnBackColor.ToArgb = SystemColors.Highlight.ToArgb Then
             lpShadowR = Nothing
             ' White inset frame marks the highlighted (selected) state.
             e.Graphics.DrawLine(Pens.White, 1, 0, Me.Width - 2, 0)
@@ -595,10 +597,11 @@ Public Class ctlCharSurface
         tm = SetBkMode(hDC, TEXT_TRANSPARENT)
         hFnt = CreateFontIndirect(moEnumLogFont)
         hOldFont = SelectObject(hDC, hFnt)
+        ' An index past the map draws an empty string instead of throwing, so the cleanup below
+        ' always runs.
         If moEnumLogFont.elfLogFont.lfCharSet = 2 Then ' symbol
-            lsChar = _CpAnsi(pCharVal).sCharacter
+            If pCharVal <= UBound(_CpAnsi) Then lsChar = _CpAnsi(pCharVal).sCharacter
         Else
-            ' An index past the map draws an empty string instead of throwing.
             If pCharVal <= UBound(_CP) Then
                 lsChar = _CP(pCharVal).sCharacter
             Else
