@@ -145,12 +145,17 @@ Public Class ctlColorButton
 
         Dim sb As New SolidBrush(_SelectedColor)
         g.FillRectangle(sb, rColorRect)
+        sb.Dispose()
 
         'fix the dangling left side of the arrow box
         If pButtonState = ButtonState.Hover Then
-            g.DrawLine(New Pen(pHoverBorderColor), Rect.Right - ARROWBOXWIDTH + 2, 1, Rect.Right - ARROWBOXWIDTH + 2, Rect.Bottom - 2)
+            Using pn As New Pen(pHoverBorderColor)
+                g.DrawLine(pn, Rect.Right - ARROWBOXWIDTH + 2, 1, Rect.Right - ARROWBOXWIDTH + 2, Rect.Bottom - 2)
+            End Using
         Else
-            g.DrawLine(New Pen(pNormalBorderColor), Rect.Right - ARROWBOXWIDTH + 2, 1, Rect.Right - ARROWBOXWIDTH + 2, Rect.Bottom - 2)
+            Using pn As New Pen(pNormalBorderColor)
+                g.DrawLine(pn, Rect.Right - ARROWBOXWIDTH + 2, 1, Rect.Right - ARROWBOXWIDTH + 2, Rect.Bottom - 2)
+            End Using
         End If
 
         If Not IsNothing(_ArrowImage) Then
