@@ -196,6 +196,7 @@ Public Class ctlCompareFonts
             _ItemHeight += 6
             pG.Dispose()
 
+            RecreateHandle()
             Refresh()
         End Set
     End Property

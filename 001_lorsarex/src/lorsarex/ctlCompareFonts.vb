@@ -193,7 +193,9 @@ Public Class ctlCompareFonts
             _ItemHeight = Value * e.DpiY / 72.0!
             _ItemHeight = _ItemHeight + _InfoFontSize * e.DpiY / 72.0!
             _ItemHeight = _ItemHeight + 6
+            e.Dispose()
 
+            RecreateHandle()
             Refresh()
         End Set
     End Property
