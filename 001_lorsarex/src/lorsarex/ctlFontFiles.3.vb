@@ -198,7 +198,6 @@ Partial Public Class ctlFontFiles
    Public Sub ReadFontFolder()
       Dim sPath As String = Nothing
       Dim bIsFileSystem As Boolean = False
-      If LastSelectedNode.Path Is Nothing Then Exit Sub
 
       ' Reading Path on the node can throw; in that case nothing is read.
       Try
@@ -207,7 +206,7 @@ Partial Public Class ctlFontFiles
          Exit Sub
       End Try
 
-      sPath = LastSelectedNode.Path
+      If sPath Is Nothing Then Exit Sub
       bIsFileSystem = NodeIsFileSystem(LastSelectedNode)
       ' Non-file-system nodes are never read from here.
       If bIsFileSystem Then ReadFontFolder(sPath)
@@ -403,7 +402,7 @@ Partial Public Class ctlFontFiles
          sContent = "The new file name needs to have a " & sNewExt & " extension."
       End If
 
-      sNewPath = Path.Combine(_CurrentPath, sNewName)
+      sNewPath = Path.Combine(If(sOldPath.Length > 0, Path.GetDirectoryName(sOldPath), _CurrentPath), sNewName)
 
       If File.Exists(sNewPath) Then
          sCaption = "File already exists."
@@ -418,7 +417,7 @@ Partial Public Class ctlFontFiles
 
          If sOldPath.Length > 0 Then
 
-            sNewPath = Path.Combine(_CurrentPath, sNewName)
+            sNewPath = Path.Combine(Path.GetDirectoryName(sOldPath), sNewName)
             Try
                ' RenameFile takes only a new name, not a path; passing a path raises
                ' ArgumentException. The file stays in its folder.
@@ -444,6 +443,12 @@ Partial Public Class ctlFontFiles
                sCaption = "Error renaming the font metric file!"
                sContent = "There was an error renaming the metric file." & vbCrLf & vbCrLf & "from " & sOldMetricFile & vbCrLf & "to " & sNewMetricFile
                bHasError = True
+               If sOldPath.Length > 0 Then
+                  Try
+                     My.Computer.FileSystem.RenameFile(sNewPath, Path.GetFileName(sOldPath))
+                  Catch exUndo As Exception
+                  End Try
+               End If
                sStack = ex.StackTrace
                sErrorDetail = ex.Message
             End Try
@@ -838,7 +843,7 @@ Partial Public Class ctlFontFiles
       ' so we can select it after the read fonts event
       sNewPath = e.Node.Path
       ' Example: Path "C:\Fonts\Old", Text "Old" and Label "New" give "C:\Fonts\New".
-      sNewPath = sNewPath.Replace(e.Node.Text, e.Label)
+      If Not String.IsNullOrEmpty(e.Label) AndAlso Not IsNothing(Path.GetDirectoryName(sNewPath)) Then sNewPath = Path.Combine(Path.GetDirectoryName(sNewPath), e.Label)
 
       _RenamedOrNewNodePath = sNewPath
 
