@@ -19,7 +19,7 @@ Partial Public Class ctlFontFiles
             Exit Sub
         Else
             Select Case _SelectedFont.nFontType
-                Case eFontType.OpenType, eFontType.TrueType
+                Case eFontType.OpenType, eFontType.TrueType, eFontType.TrueTypeFontCollection
                     sFontFullname = _SelectedFont.pFullName
                     nTotFonts = AddFontResourceEx(sFontFile, 16, IntPtr.Zero)
                     bRet = (nTotFonts > 0)
@@ -381,8 +381,9 @@ Partial Public Class ctlFontFiles
 
         Select Case True
             Case nTotalSelections = 0
-                ' With nothing counted as selected, the highlighted row is used. At least one row
-                ' must be highlighted, because SelectedItems(0) throws on an empty collection.
+                ' With nothing counted as selected, the highlighted row is used; with none, there is
+                ' nothing to delete.
+                If ctlFLV.lv.SelectedItems.Count = 0 Then Exit Sub
                 nListItem = GetFontFamilyListIndex(ctlFLV.lv.SelectedItems(0))
                 f = _EnumFontFolder.pFontList(nListItem)
                 sFile = f.pFontFile
