@@ -257,13 +257,27 @@ Partial Public Class ctlFontFiles
         If IsNothing(_RightClickNode) Then
 
         Else
+            Dim nPrevAction As eFolderAction = _FolderAction
             Try
                 _FolderAction = eFolderAction.NewFolder
                 ' The action is recorded before the node is created, so it already reads NewFolder
                 ' while the new node's label is edited.
                 _NewFolderNode = lvTree.CreateNewFolder(True)
             Catch ex As Exception
-
+                _FolderAction = nPrevAction
+                _NewFolderNode = Nothing
+                sTitle = "Error creating folder."
+                sTechnical = "Printer's Apprentice could not create a new folder in: " & vbNewLine & vbNewLine & _
+                            _RightClickNode.Path & "."
+                If _Mode = eFontListSelection.FontGroups Then
+                    sTitle = sTitle.Replace("folder", "font group")
+                    sTechnical = sTechnical.Replace("a new folder", "a new font group")
+                End If
+                oForm = New frmException(sTitle, _
+                                         sTechnical, "ctlFontFiles.mnuFolderNewFolder_Click()", _
+                                         ex.Message, ex.StackTrace)
+                oForm.ShowDialog()
+                oForm = Nothing
             End Try
         End If
     End Sub
@@ -447,7 +461,11 @@ Partial Public Class ctlFontFiles
                 ' to the Recycle Bin rather than being removed for good.
                 My.Computer.FileSystem.DeleteDirectory(sFolder, FileIO.UIOption.AllDialogs, _
                                                        FileIO.RecycleOption.SendToRecycleBin, _
-                                                       FileIO.UICancelOption.DoNothing)
+                                                       FileIO.UICancelOption.ThrowException)
+            Catch ex As OperationCanceledException
+                oFrm.oStatus.RestoreState()
+                oFrm.Cursor = Cursors.Default
+                Exit Sub
             Catch ex As Exception
                 sMsg = ex.Message
                 sTechTrace = ex.StackTrace
@@ -699,6 +717,7 @@ Partial Public Class ctlFontFiles
 
         '   Show the Add To form
         nDlgResult = oDlg.ShowDialog()
+        oDlg.Dispose()
 
         If nDlgResult = Windows.Forms.DialogResult.OK Then
             ' After a copy or move the list may have shrunk. An empty list means no fonts are
