@@ -1171,9 +1171,10 @@ Public Class ctlFontListview
 
     Public Class GridLineCellDecoration
         Inherits CellBorderDecoration
+        Private Shared ReadOnly _GridPen As Pen = New Pen(Color.FromArgb(255, 224, 236, 239), 1)
         Public Sub New()
             ' Use a light gray pen
-            Me.BorderPen = New Pen(Color.FromArgb(255, 224, 236, 239), 1)
+            Me.BorderPen = _GridPen
         End Sub
 
         Protected Overrides Function CalculateBounds() As System.Drawing.Rectangle
