@@ -6,7 +6,7 @@
  *   what fontconfig lists, and, as Windows loads every registered font when a session starts, the
  *   font files that the registry's Fonts key names by their full path (Mono's registry, read from
  *   MONO_REGISTRY_PATH); a Type 1 font that a TrueType or OpenType twin stands for is left out, as
- *   Windows lists only the registered format. Add/RemoveFontResource(Ex)A add and take away font
+ *   Windows lists only the registered format. Add/RemoveFontResource(Ex)A and ...ExW add and take away font
  *   files for this process, any loaded one, with paths compared without case as Windows does.
  *   GetGlyphIndicesW and GetFontUnicodeRanges read the selected font's character map.
  * - Text drawn on a DC that Graphics.GetHdc handed out (Mono's is libgdiplus's own Graphics) goes
@@ -419,6 +419,8 @@ int RemoveFontResourceExA(const char *file, int fl, void *pdv) {
 }
 
 int AddFontResourceA(const char *file) { return AddFontResourceExA(file, 0, NULL); }
+int AddFontResourceExW(const char *file, int fl, void *pdv) { return AddFontResourceExA(file, fl, pdv); }
+int RemoveFontResourceExW(const char *file, int fl, void *pdv) { return RemoveFontResourceExA(file, fl, pdv); }
 int RemoveFontResourceA(const char *file) { return RemoveFontResourceExA(file, 0, NULL); }
 
 /* ---------- fonts, device contexts and the font selected into each */

@@ -58,16 +58,16 @@ Partial Public Class ctlFontFiles
     ''' value is the number of fonts added, and zero means the call failed. pdv is reserved and must
     ''' be IntPtr.Zero.
     ''' </summary>
-    Private Declare Ansi Function AddFontResourceEx Lib "gdi32.dll" Alias _
-        "AddFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, _
+    Private Declare Unicode Function AddFontResourceEx Lib "gdi32.dll" Alias _
+        "AddFontResourceExW" (ByVal lpFileName As String, ByVal fl As Integer, _
         ByVal pdv As IntPtr) As Integer
     ''' <summary>
     ''' Removal only succeeds when lpFileName and fl match what was given to AddFontResourceEx. A
     ''' font added with FR_PRIVATE must therefore be removed with FR_PRIVATE too. A nonzero return
     ''' means success.
     ''' </summary>
-    Private Declare Ansi Function RemoveFontResourceEx Lib "gdi32.dll" Alias _
-        "RemoveFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, _
+    Private Declare Unicode Function RemoveFontResourceEx Lib "gdi32.dll" Alias _
+        "RemoveFontResourceExW" (ByVal lpFileName As String, ByVal fl As Integer, _
         ByVal pdv As IntPtr) As Integer
 #End Region
 #End Region

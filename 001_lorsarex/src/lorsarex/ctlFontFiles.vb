@@ -122,12 +122,12 @@ Partial Public Class ctlFontFiles
     ''' outside that code page cannot reach the file. The return value is the number of fonts added,
     ''' and zero means failure. pdv is reserved and must be IntPtr.Zero.
     ''' </summary>
-    Private Declare Ansi Function AddFontResourceEx Lib "gdi32.dll" Alias "AddFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, ByVal pdv As IntPtr) As Integer
+    Private Declare Unicode Function AddFontResourceEx Lib "gdi32.dll" Alias "AddFontResourceExW" (ByVal lpFileName As String, ByVal fl As Integer, ByVal pdv As IntPtr) As Integer
     ''' <summary>
     ''' The file name and flags must match the ones given to AddFontResourceEx for the same file. A
     ''' zero result means nothing was removed.
     ''' </summary>
-    Private Declare Ansi Function RemoveFontResourceEx Lib "gdi32.dll" Alias "RemoveFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, ByVal pdv As IntPtr) As Integer
+    Private Declare Unicode Function RemoveFontResourceEx Lib "gdi32.dll" Alias "RemoveFontResourceExW" (ByVal lpFileName As String, ByVal fl As Integer, ByVal pdv As IntPtr) As Integer
 
 End Class
 End Namespace

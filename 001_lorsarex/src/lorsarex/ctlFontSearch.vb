@@ -47,14 +47,14 @@ Public Class ctlFontSearch
     Private Const FR_PRIVATE As Integer = &H10
 
     ' Adds a font resource from a file located anywhere on the file system
-    Private Declare Ansi Function AddFontResourceEx Lib "gdi32.dll" Alias "AddFontResourceExA" ( _
+    Private Declare Unicode Function AddFontResourceEx Lib "gdi32.dll" Alias "AddFontResourceExW" ( _
       ByVal lpFileName As String, _
       ByVal fl As Integer, _
       ByVal pdv As IntPtr _
     ) As Integer
 
     ' Removes a font resource
-    Private Declare Ansi Function RemoveFontResourceEx Lib "gdi32.dll" Alias "RemoveFontResourceExA" ( _
+    Private Declare Unicode Function RemoveFontResourceEx Lib "gdi32.dll" Alias "RemoveFontResourceExW" ( _
       ByVal lpFileName As String, _
       ByVal fl As Integer, _
       ByVal pdv As IntPtr _
@@ -288,6 +288,7 @@ Public Class ctlFontSearch
         ' Each search starts a new log, which is closed in
         ' _EnumFontFolder_FontEnumerationFinished.
         _Logger = New cLogger("log_search.txt", True, True, "Got search results...")
+        _FontsFound = pFiles.Count
         ctlFLV.pAddMode = ctlFontListview.eAddMode.Batch
         ctlFLV.mClearItems()
 
@@ -400,7 +401,9 @@ Public Class ctlFontSearch
         ' methods.
         bIsMassSelecting = (Control.ModifierKeys = Keys.Shift) Or _IsMassSelecting
 
-        _SelectionCount += IIf(bSelected, 1, -1)
+        If _LvSelectionMode = eLvSelectionMode.Classic Then
+            _SelectionCount += IIf(bSelected, 1, -1)
+        End If
 
         If bSelected Then
             ' Only single, deliberate selections move _LastSelectedIndex, so SetFont previews the
@@ -430,12 +433,12 @@ Public Class ctlFontSearch
         _Logger.WriteLine("LoadFontsToListView() end", False)
 
         _FontCount = ctlFLV.lv.Items.Count
-        _SelectionCount = ctlFLV.lv.SelectedItems.Count
+        _SelectionCount = ctlFLV.pSelectionCount
 
         ' Restores the default cursor after the wait cursor set when the search button was
         ' clicked.
         oForm.Cursor = Cursors.Default
-        ' _FontsFound is set only by the row-list results handler, so the label shows that count
+        ' _FontsFound is set by each results handler, so the label shows the number found
         ' rather than the number of rows loaded.
         lblResults.Text = String.Format("Search Results ({0:N0})", _FontsFound)
         lblResults.ForeColor = Color.Black
@@ -1052,6 +1055,7 @@ Public Class ctlFontSearch
         _ParentForm.ctlTabCompareFonts.SuspendLayout()
         _ParentForm.ctlTabCompareSelected.SuspendLayout()
         oRc = frm.ShowDialog()
+        frm.Dispose()
 
         If oRc = Windows.Forms.DialogResult.OK Then
             ' Rerunning the search reloads the list, so moved fonts drop out and the counts are
