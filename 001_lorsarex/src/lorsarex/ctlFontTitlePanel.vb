@@ -70,6 +70,7 @@ Public Class ctlFontTitlePanel
             ' mAdjustLayout is not called in this branch, so lnkStatus is moved to the icon column
             ' by hand.
             If IsNothing(value) = True Then   ' Nothing selected
+                Me._FontFamily = Nothing
                 Me.lblFontName.Text = "No font is selected"
                 Me.lnkStatus.Text = ""
                 Me.lblPath.Text = ""
@@ -276,8 +277,8 @@ Public Class ctlFontTitlePanel
                         mActionHasLink = False
 
 
-                    ' If neither pIsLocalMachine nor pIsCurrentUser is set, no case runs and
-                    ' mActionText stays empty, which hides lnkAction.
+                    ' If neither pIsLocalMachine nor pIsCurrentUser is set, mActionText stays
+                    ' empty, which hides lnkAction.
                     Case cFontInstallStatus.StatusValue.SameNameInstalled
                         Select Case True
                             Case True = Me._FontFamily.pIsLocalMachine
@@ -307,6 +308,11 @@ Public Class ctlFontTitlePanel
                                 mActionTip = "Open Windows Control Panel to manage this font."
                                 mActionHasLink = True
                                 DrawScaledIcon(mWinLogo16, mWinLogo256, Me.imgInstalled, 16)
+
+                            Case Else
+                                mStatus = "A font with the same font name is installed."
+                                Me.lnkStatus.Text = mStatus
+                                Me.imgInstalled.Visible = False
                         End Select
 
                 End Select
