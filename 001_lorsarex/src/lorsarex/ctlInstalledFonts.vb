@@ -905,6 +905,7 @@ Public Class ctlInstalledFonts
 
         'Show move to folder it has a close button.
         Dim dr As DialogResult = frmT.ShowDialog()
+        frmT.Dispose()
         ' Select Case True takes the first case that is True. A confirmed move refreshes the
         ' counts and the views, and a cancelled copy does nothing. Every other outcome, including
         ' a confirmed copy or a cancelled move, only refreshes the views.
