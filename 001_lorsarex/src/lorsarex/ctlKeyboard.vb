@@ -111,6 +111,9 @@ Partial Public Class ctlKeyboard
             ' Draw the bitmap onto a separate bitmap (which excludes whitespace, and is specifically sized)
             grph.DrawImage(bmp, New Rectangle(0, 0, ctlBounds.Width, ctlBounds.Height), ctlBounds, GraphicsUnit.Pixel)
 
+            grph.Dispose()
+            bmp.Dispose()
+
             ' Return this new, trimmed bitmap
             Return src
         End Get
@@ -207,6 +210,7 @@ Partial Public Class ctlKeyboard
         Set(ByVal value As eKeyboardColorScheme)
             Select Case value
                 Case eKeyboardColorScheme.Blue
+                    DisposeSchemeTools()
                     nKeyFill = New SolidBrush(Color.FromArgb(131, 169, 199))
                     nKeyBorder = New Pen(Color.FromArgb(5, 40, 68))
                     nBackFill = New SolidBrush(Color.White)
@@ -215,6 +219,7 @@ Partial Public Class ctlKeyboard
                     nBackEndColor = Color.FromArgb(49, 97, 135)
                     bUseGradient = -1
                 Case eKeyboardColorScheme.BlackWhite
+                    DisposeSchemeTools()
                     nKeyFill = New SolidBrush(Color.White)
                     nKeyBorder = New Pen(Color.Black)
                     nBackFill = New SolidBrush(Color.White)
@@ -223,6 +228,7 @@ Partial Public Class ctlKeyboard
                     nBackEndColor = Color.WhiteSmoke
                     bUseGradient = -1
                 Case eKeyboardColorScheme.OfficeBeige
+                    DisposeSchemeTools()
                     nKeyFill = New SolidBrush(Color.GhostWhite)
                     nKeyBorder = New Pen(Color.DarkGray)
                     nBackFill = New SolidBrush(Color.Cornsilk)
@@ -231,6 +237,7 @@ Partial Public Class ctlKeyboard
                     nBackEndColor = Color.LightGray
                     bUseGradient = -1
                 Case eKeyboardColorScheme.WorkstationBlack
+                    DisposeSchemeTools()
                     nKeyFill = New SolidBrush(Color.FromArgb(225, 225, 225))
                     nKeyBorder = New Pen(Color.DimGray)
                     nBackFill = New SolidBrush(Color.LightGray)
@@ -245,6 +252,12 @@ Partial Public Class ctlKeyboard
             _ColorScheme = value
         End Set
     End Property
+    Private Sub DisposeSchemeTools()
+        nKeyFill.Dispose()
+        nKeyBorder.Dispose()
+        nBackFill.Dispose()
+        nBackBorder.Dispose()
+    End Sub
     Public Sub New()
         InitializeComponent()
         ' The field initializers have already set _HKL and _UpperCase before this call, and
@@ -483,6 +496,9 @@ Partial Public Class ctlKeyboard
             nLabelFont.Dispose()
             nLabelFont = Nothing
 
+            nWingDings.Dispose()
+            nWingDings = Nothing
+
             nDisplayFont.Dispose()
             nDisplayFont = Nothing
 
@@ -679,13 +695,13 @@ Partial Public Class ctlKeyboard
         aKeys5(6).nKeyWidth = 1.1
         aKeys5(7).nKeyWidth = 1.1
         aKeys5(8).nKeyWidth = 1.4
-        aKeys5(1).nKeyCode = Keys.LControlKey
+        aKeys5(1).nKeyCode = Keys.ControlKey
         aKeys5(2).nKeyCode = Keys.LWin
-        aKeys5(3).nKeyCode = Keys.Alt
+        aKeys5(3).nKeyCode = Keys.Menu
         aKeys5(4).nKeyCode = Keys.Space
-        aKeys5(5).nKeyCode = Keys.Alt
+        aKeys5(5).nKeyCode = Keys.Menu
         aKeys5(6).nKeyCode = Keys.RWin
-        aKeys5(7).nKeyCode = Keys.Menu
+        aKeys5(7).nKeyCode = Keys.Apps
         aKeys5(8).nKeyCode = Keys.ControlKey
 
     End Sub
@@ -815,7 +831,7 @@ Partial Public Class ctlKeyboard
                 Case eKeyState.Pressed
                     ' Only the Normal and Pressed states draw a border. Pressed uses a black
                     ' 1-pixel pen instead of the scheme's key border.
-                    DrawRoundedRect(g, nKeyRect, 6, New Pen(Color.Black, 1))
+                    DrawRoundedRect(g, nKeyRect, 6, Pens.Black)
             End Select
         End If
 
