@@ -107,7 +107,11 @@ Public Class ctlOfficeButton
     Private Sub ctlOfficeButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         ' Example: from Normal, entering pushes Normal and shows Hover; leaving pops Normal,
         ' pushes Hover and shows Normal again.
-        pButtonState = pPreviousButtonState
+        ' After a press the top entry is the Hover pushed by mouse down; the entry below it is
+        ' the state from before entering.
+        Dim previous As ButtonState = pPreviousButtonState
+        If previous = ButtonState.Hover Then previous = pPreviousButtonState
+        pButtonState = previous
 
         Me.Invalidate()
     End Sub
