@@ -152,7 +152,7 @@ Public Class ctlOptionsTabColors
         Dim lWidth As Integer = 1
         Dim lColor As Color = SystemColors.ButtonShadow
 
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, lColor, lWidth, ButtonBorderStyle.Solid, lColor, lWidth, ButtonBorderStyle.Solid, lColor, lWidth, ButtonBorderStyle.Solid, lColor, lWidth, ButtonBorderStyle.Solid)
+        ControlPaint.DrawBorder(e.Graphics, Me.Panel1.ClientRectangle, lColor, lWidth, ButtonBorderStyle.Solid, lColor, lWidth, ButtonBorderStyle.Solid, lColor, lWidth, ButtonBorderStyle.Solid, lColor, lWidth, ButtonBorderStyle.Solid)
     End Sub
 
     ''' <summary>
