@@ -84,6 +84,7 @@ Public Class ctlOptionsTabFontfiles
 
         oFontIndexer = New lorsarex.fontindex.frmIndex(oGlobal.pFontIndexer, oGlobal.pFontIndexOptions)
         oFontIndexer.ShowDialog()
+        oFontIndexer.Dispose()
         oFontIndexer = Nothing
 
     End Sub
