@@ -205,7 +205,7 @@ Partial Class ctlOptionsTabInventory
         Me.cboFontSize.Location = New System.Drawing.Point(153, 17)
         Me.cboFontSize.Name = "cboFontSize"
         Me.cboFontSize.Size = New System.Drawing.Size(76, 21)
-        Me.cboFontSize.TabIndex = 0
+        Me.cboFontSize.TabIndex = 2
         '
         'cboInfoFontSize
         '
@@ -216,7 +216,7 @@ Partial Class ctlOptionsTabInventory
         Me.cboInfoFontSize.Location = New System.Drawing.Point(153, 44)
         Me.cboInfoFontSize.Name = "cboInfoFontSize"
         Me.cboInfoFontSize.Size = New System.Drawing.Size(76, 21)
-        Me.cboInfoFontSize.TabIndex = 2
+        Me.cboInfoFontSize.TabIndex = 6
         '
         'grpSampleText
         '
