@@ -139,6 +139,8 @@ Public Class ctlOptionsTabInventory
             ' Get font name
             Me.txtCatalogInformationFont.Text = oFontDialog.Font.Name
         End If
+        If oTmp IsNot Nothing Then oTmp.Dispose()
+        oFontDialog.Dispose()
         oFontDialog = Nothing
     End Sub
 End Class
