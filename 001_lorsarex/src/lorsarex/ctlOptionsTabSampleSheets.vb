@@ -121,6 +121,8 @@ Public Class ctlOptionsTabSampleSheets
             ' Only the font name is kept, so any size or style picked in the dialog is discarded.
             txtSamplePageInformationFont.Text = objFontDialog.Font.Name
         End If
+        objFontDialog.Dispose()
+        If objFont IsNot Nothing Then objFont.Dispose()
         objFontDialog = Nothing
     End Sub
 
