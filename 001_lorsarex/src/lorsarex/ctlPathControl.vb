@@ -194,10 +194,12 @@ Public Class ctlPathControl
         Const pBorderWidth = 1
 
         txtPath.Left = pGapAroundControls
-        ' Child positions use the width before it is fitted to the panel. A 192-pixel control with
-        ' a 36-pixel button puts the button at 155 and makes the box 149 wide.
+        ' Child positions use the width before it is fitted to the panel; their anchors then follow
+        ' it. A 192-pixel control with a 36-pixel button puts the button at 155 and makes the box
+        ' 149 wide.
         cmdOK.Left = (Me.Width) - (cmdOK.Width + pBorderWidth)
         txtPath.Width = (Me.Width) - (cmdOK.Width + (pGapAroundControls * 2) + pBorderWidth)
+        txtPath.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
 
         If Not _Panel Is Nothing Then
             Me.Width = _Panel.Width - 1
