@@ -751,6 +751,9 @@ int TextOutW(void *hdc, int x, int y, char *s, int n) {
 }
 int DeleteDC(int hdc) { return 1; }
 int ReleaseDC(void *hwnd, void *hdc) { return 1; }
+/* Mono's Bitmap.GetHicon hands out a libgdiplus copy of the bitmap as the icon; this frees it. */
+int GdipDisposeImage(void *image);
+int DestroyIcon(void *hicon) { return hicon && GdipDisposeImage(hicon) == 0; }
 
 intptr_t GetWindowDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }
 intptr_t GetDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }

@@ -55,13 +55,29 @@ Public Class ctlPrintPreview
         RaiseEvent RefreshPreview()
     End Sub
 
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
+
+    Private _CursorHandle As IntPtr = IntPtr.Zero
+
     Public Sub LoadCustomCursor()
         'create the bitmap to be used as the cursor
-        Dim mb As New Bitmap(My.Resources.magnifyingglass)
+        Dim hIcon As IntPtr
+        Using mb As New Bitmap(My.Resources.magnifyingglass)
+            hIcon = mb.GetHicon()
+        End Using
         'create the new cursor
-        Dim myNewCursor As New Cursor(mb.GetHicon())
+        Dim myNewCursor As New Cursor(hIcon)
         'assign the new cursor to the default cursor
         ppMain.Cursor = myNewCursor
+        If _CursorHandle <> IntPtr.Zero Then DestroyIcon(_CursorHandle)
+        _CursorHandle = hIcon
+    End Sub
+
+    Private Sub ctlPrintPreview_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If _CursorHandle <> IntPtr.Zero Then
+            DestroyIcon(_CursorHandle)
+            _CursorHandle = IntPtr.Zero
+        End If
     End Sub
 
     Private Sub ppMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles ppMain.Resize
