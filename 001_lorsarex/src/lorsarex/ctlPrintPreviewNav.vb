@@ -44,7 +44,7 @@ Public Class ctlPrintPreviewNav
         End Get
         Set(ByVal value As Integer)
             _VisiblePages = value
-            Me.cboLayout.SelectedText = value
+            Me.cboLayout.Text = value
         End Set
     End Property
 
@@ -178,7 +178,10 @@ Public Class ctlPrintPreviewNav
 
         If bEnter = True Then
             If txtPage.Text.Trim.Length > 0 Then
-                iPage = CInt(txtPage.Text.Trim)
+                If Not Integer.TryParse(txtPage.Text.Trim, iPage) Then
+                    iPage = _CurrentPage
+                    txtPage.Text = iPage
+                End If
                 ' A typed value below 1, such as "0", is raised to 1.
                 If iPage < 1 Then
                     iPage = 1
