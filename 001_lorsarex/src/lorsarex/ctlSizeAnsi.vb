@@ -31,6 +31,8 @@ Public Class ctlSizeAnsi
         End Try
 
         mCharacterMap.LoadCharacterSetsToListbox(Me.cboCharacterSet)
+        ' An index stored before the list was filled is applied now.
+        Me.pCharacterSetIndex = _CharacterSetIndex
 
         lblAnsiValue.Top = lblANSI.Top
         lblFontSizeValue.Top = lblFontSize.Top
@@ -144,11 +146,13 @@ Public Class ctlSizeAnsi
     End Property
 
     Private Sub tbPointSize_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbFontSize.Scroll
+        _PointSize = tbFontSize.Value
         lblFontSizeValue.Text = tbFontSize.Value & " points"
         RaiseEvent ScrollChanged(tbFontSize.Value, tbANSI.Value, cmdForeColor.pSelectedColor, cmdBackColor.pSelectedColor)
     End Sub
 
     Private Sub tbANSI_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbANSI.Scroll
+        _CharVal = tbANSI.Value
         RaiseEvent ScrollChanged(tbFontSize.Value, tbANSI.Value, cmdForeColor.pSelectedColor, cmdBackColor.pSelectedColor)
     End Sub
 
