@@ -82,12 +82,12 @@ Public Class ctlSizeText
 
     Public Property pSampleText() As String
         Get
-            Return _SampleText
+            Return txtSampleText.Text
         End Get
         Set(ByVal Value As String)
-            _SampleText = Value
+            _SampleText = Value.Replace("&", "&&")
             ' This raises TextChanged, which replaces _SampleText with the escaped copy. The
-            ' getter then returns "A&&B" after setting "A&B".
+            ' getter returns the raw box text, so it returns "A&B" after setting "A&B".
             txtSampleText.Text = Value
         End Set
     End Property
