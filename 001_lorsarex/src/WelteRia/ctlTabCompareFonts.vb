@@ -381,9 +381,12 @@ Public Class ctlTabCompareFonts
 
         End If
 
-        ' The text is converted to Integer implicitly, which only succeeds on numeric text.
-        ' KeyPress limits typed keys to digits and backspace.
-        _PointSize = cboFontSize.Text
+        ' KeyPress limits typed keys to digits and backspace; pasted text that is no number is skipped.
+        Dim vSize As Integer
+        If Not Integer.TryParse(cboFontSize.Text.Trim, vSize) Then
+            Exit Sub
+        End If
+        _PointSize = vSize
         lstFonts.pFontSize = cboFontSize.Text
 
         mRefreshFontDisplay()

@@ -159,7 +159,7 @@ Public Class ctlTabCompareFonts
             Return _IsDirty
         End Get
         Set(ByVal value As Boolean)
-            _IsDirty = True
+            _IsDirty = value
         End Set
     End Property
     Public Event eControlLoading(ByVal pMessage As String)
@@ -350,7 +350,11 @@ Public Class ctlTabCompareFonts
         If cboFontSize.Text.Trim.Length = 0 Then
             Exit Sub
         End If
-        _PointSize = cboFontSize.Text
+        Dim vSize As Integer
+        If Not Integer.TryParse(cboFontSize.Text.Trim, vSize) Then
+            Exit Sub
+        End If
+        _PointSize = vSize
         lstFonts.pFontSize = cboFontSize.Text
         mRefreshFontDisplay()
     End Sub
