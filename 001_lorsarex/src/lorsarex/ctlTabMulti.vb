@@ -220,6 +220,8 @@ Public Class ctlTabMulti
         Dim col_Fore As Color = Color.FromArgb(oGlobal.Settings.GetInt(SettingKey.tabMultiForeColor, Color.Black.ToArgb))
         _GridBackColor = col_Back
         _GridForeColor = col_Fore
+        _BackColor = _GridBackColor
+        _ForeColor = _GridForeColor
         ctlCharMapNav.cmdBackColor.pSelectedColor = _GridBackColor
         ctlCharMapNav.cmdForeColor.pSelectedColor = _GridForeColor
 
