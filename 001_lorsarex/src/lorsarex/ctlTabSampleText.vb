@@ -144,7 +144,7 @@ Public Class ctlTabSampleText
         _SampleText = oGlobal.Settings.GetString(SettingKey.tabTextSampleText)
         ' Limits the restored text before it reaches the size control and the preview.
         If _SampleText.Length > 5000 Then
-            _SampleText = _SampleText.Substring(0, 4999)
+            _SampleText = _SampleText.Substring(0, 5000)
         End If
 
         ctlSizeText.pSampleText = _SampleText
