@@ -149,6 +149,7 @@ Public Class ctlTabSingle
         ' SetCharacterScrollValues uses it to find that character again in the new font.
         _CharacterString = ctlCharPanel.pCharString
         moEnumLogFont = oFont.tEnumLogFont
+        ctlCharPanel.pApiFont = moEnumLogFont
         ' The panel's map is assigned again before SetCharacterScrollValues reads the panel's
         ' glyph count and character index.
         ctlCharPanel.pCharacterMapID = ctlCharPanel.pCharacterMapID
