@@ -122,13 +122,21 @@ Public Class ctlTextSurface
 
                     Dim lcText As String
                     lcText = _SampleText
+                    Select Case _LetterCase
+                        Case eLetterCase.Upper
+                            lcText = _SampleText.ToUpper
+                        Case eLetterCase.Lower
+                            lcText = _SampleText.ToLower
+                    End Select
                     lnWidth = gr.MeasureString(lcText, moFont).Width
                     lnHeight = gr.MeasureString(lcText, moFont).Height
                     ' Centres the measured text. A 200-pixel-wide control with 120-pixel text
                     ' gives a left of 40.
                     lnLeft = (Me.Size.Width / 2) - (lnWidth / 2)
                     lnTop = (Me.Size.Height / 2) - (lnHeight / 2)
-                    e.Graphics.DrawString(lcText, moFont, New SolidBrush(Color.Black), lnLeft, lnTop)
+                    Using loTextBrush As New SolidBrush(_ForeColor)
+                        e.Graphics.DrawString(lcText, moFont, loTextBrush, lnLeft, lnTop)
+                    End Using
                 End If
             End If
             If Me.mbDrawAnsiCode Then
@@ -227,7 +235,9 @@ Public Class ctlTextSurface
             End If
             ' The font is rebuilt so its family and style are kept and the new point size applies.
             ' Before any GDI+ font is set, only the size is stored and no repaint happens.
+            Dim loOldFont As Font = moFont
             moFont = New Font(moFont.FontFamily, _FontSize, moFont.Style, GraphicsUnit.Point)
+            loOldFont.Dispose()
             Refresh()
         End Set
     End Property
@@ -258,7 +268,11 @@ Public Class ctlTextSurface
             End If
             ' The size of the passed font is ignored and the current point size is used. Nothing
             ' is ignored, and no repaint is triggered.
+            Dim loOldFont As Font = moFont
             moFont = New Font(value.FontFamily, _FontSize, value.Style, GraphicsUnit.Point)
+            If loOldFont IsNot Nothing Then
+                loOldFont.Dispose()
+            End If
         End Set
     End Property
     Public Property pApiFont As ENUMLOGFONT
@@ -377,8 +391,8 @@ Public Class ctlTextSurface
         Dim lnRowHeight As Int32
         Dim lcTempString As String = ""
         ' Converts points to device pixels. At 96 DPI a 12 pt size gives 16, and the default 99
-        ' gives 132. A positive lfHeight asks GDI for the cell height.
-        moEnumLogFont.elfLogFont.lfHeight = (_FontSize * lnDPI / 72)
+        ' gives 132. It is stored negative, so GDI matches the character height to the point size.
+        moEnumLogFont.elfLogFont.lfHeight = -(_FontSize * lnDPI / 72)
         moEnumLogFont.elfLogFont.lfWidth = 0
         If moEnumLogFont.elfFullName = "Witched" And moEnumLogFont.elfLogFont.lfCharSet = 2 Then moEnumLogFont.elfLogFont.lfCharSet = 1
         lnBk = SetTextAlign(hDC, TA_LEFT)
