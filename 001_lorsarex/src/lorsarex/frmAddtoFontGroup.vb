@@ -494,8 +494,8 @@ Public Class frmAddtoFontGroup
                 If ValidateFolder(sPath) Then
 
                     If installedCount > 0 Then
-                        sText = iFontCount & " font file" & IIf(iFontCount > 1, "s", "") & " will be uninstalled and moved to ""{0}"" " & _
-                                sTargetText & "."
+                        sText = iFontCount & " font file" & IIf(iFontCount > 1, "s", "") & " will be moved to ""{0}"" " & _
+                                sTargetText & ". " & installedCount & " installed font file" & IIf(installedCount > 1, "s", "") & " will be uninstalled first."
                     Else
                         sText = iFontCount & " font file" & IIf(iFontCount > 1, "s", "") & " will be moved to ""{0}"" " & _
                                 sTargetText & "."
@@ -1108,7 +1108,11 @@ Public Class frmAddtoFontGroup
 
             Me.lvFolder.CreateNewFolder(True)
         Catch ex As Exception
-
+            Me.AcceptButton = Me.cmdOK
+            cTaskDialog.MessageBox(oGlobal.appName, _
+                    "Unable to create the new folder.", ex.Message, _
+                        "", "", "", _
+                     eTaskDialogButtons.OK, eSysIcons.Error, eSysIcons.Information)
         End Try
 
     End Sub
