@@ -163,6 +163,7 @@ Public Class frmColorDialog
             Me.BackColor = pBackColor
         End If
 
+        Me.StartPosition = FormStartPosition.Manual
         Me.CenterToScreen()
 
         ' Set after CenterToScreen so x and y replace the centred position.
@@ -256,7 +257,9 @@ Public Class frmColorDialog
         Dim rcPaint As Rectangle = New System.Drawing.Rectangle(5, 5, 10, 10)
 
         g.DrawRectangle(System.Drawing.Pens.Silver, rcPaint)
-        g.FillRectangle(New SolidBrush(_DefaultColor), rcPaint)
+        Using brDefault As New SolidBrush(_DefaultColor)
+            g.FillRectangle(brDefault, rcPaint)
+        End Using
 
     End Sub
 
@@ -271,6 +274,8 @@ Public Class frmColorDialog
         ' Clicking outside closes the popup as a Cancel, except while the More colors dialog holds
         ' focus.
         If _ShowingMoreColors Then Return
+        ' A choice already made and reported is left as it is.
+        If Me.DialogResult <> Windows.Forms.DialogResult.None Then Return
 
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
@@ -288,12 +293,13 @@ Public Class frmColorDialog
         ' the first paint.
         Dim nOffset As Integer = _ParentButton.Width
 
-        Dim penBorderPressed As Pen = New Pen(_BorderPressed)
+        Using penBorderPressed As Pen = New Pen(_BorderPressed)
 
-        g.DrawLine(penBorderPressed, Rect.Left, Rect.Top, Rect.Left, Rect.Bottom)
-        g.DrawLine(penBorderPressed, Rect.Left, Rect.Bottom, Rect.Right, Rect.Bottom)
-        g.DrawLine(penBorderPressed, Rect.Right, Rect.Top, Rect.Right, Rect.Bottom)
-        g.DrawLine(penBorderPressed, Rect.Left + nOffset - 1, Rect.Top, Rect.Right, Rect.Top)
+            g.DrawLine(penBorderPressed, Rect.Left, Rect.Top, Rect.Left, Rect.Bottom)
+            g.DrawLine(penBorderPressed, Rect.Left, Rect.Bottom, Rect.Right, Rect.Bottom)
+            g.DrawLine(penBorderPressed, Rect.Right, Rect.Top, Rect.Right, Rect.Bottom)
+            g.DrawLine(penBorderPressed, Rect.Left + nOffset - 1, Rect.Top, Rect.Right, Rect.Top)
+        End Using
     End Sub
 
     Public Sub OnMouseDownPanel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -341,7 +347,7 @@ Public Class frmColorDialog
     ''' </summary>
     Public Sub DrawPanel(ByVal sender As Object)
         Dim objPanel As ctlColorPanel = sender
-        Dim g As Graphics = Me.CreateGraphics()
+        Using g As Graphics = Me.CreateGraphics()
 
         Dim pPen As Pen
 
@@ -371,11 +377,18 @@ Public Class frmColorDialog
         g.DrawRectangle(pPen, New Rectangle((objPanel.Left) - 3, (objPanel.Top) - 3, 14 + 1, 14 + 1))
 
         If objPanel.pButtonState = ctlOfficeButton.ButtonState.Hover Then
-            g.FillRectangle(New SolidBrush(_HoverBackColor), New Rectangle((objPanel.Left) - 2, (objPanel.Top) - 2, 13 + 1, 13 + 1))
+            Using brHover As New SolidBrush(_HoverBackColor)
+                g.FillRectangle(brHover, New Rectangle((objPanel.Left) - 2, (objPanel.Top) - 2, 13 + 1, 13 + 1))
+            End Using
         Else
-            g.FillRectangle(New SolidBrush(_NormalBackColor), New Rectangle((objPanel.Left) - 2, (objPanel.Top) - 2, 13 + 1, 13 + 1))
+            Using brNormal As New SolidBrush(_NormalBackColor)
+                g.FillRectangle(brNormal, New Rectangle((objPanel.Left) - 2, (objPanel.Top) - 2, 13 + 1, 13 + 1))
+            End Using
 
         End If
+
+        pPen.Dispose()
+        End Using
 
     End Sub
     ''' <summary>
