@@ -191,7 +191,6 @@ Public Class frmCopyFontList
             Else
                 bAddToList = lvi.Selected
             End If
-            bAddToList = True
             If bAddToList Then
                 ' Each item's Tag must hold an index into pFontList. Both pListview and pFontList
                 ' must be set before OK is clicked.
@@ -273,9 +272,11 @@ Public Class frmCopyFontList
                 oSet.SetValue(SettingKey.cflDelimiter, 32)
                 ' Other
             Case Me.rdoOther.Checked
-                ' This relies on txtDelim holding exactly one character (MaxLength is 1). Asc
-                ' raises an error on an empty string.
-                oSet.SetValue(SettingKey.cflDelimiter, Asc(Me.txtDelim.Text))
+                ' txtDelim holds at most one character (MaxLength is 1). Asc raises an error
+                ' on an empty string, so an empty box is not stored.
+                If Me.txtDelim.Text.Length > 0 Then
+                    oSet.SetValue(SettingKey.cflDelimiter, Asc(Me.txtDelim.Text))
+                End If
         End Select
 
         oSet.SetValue(SettingKey.cflFullPath, Me.chkFullPath.Checked)
