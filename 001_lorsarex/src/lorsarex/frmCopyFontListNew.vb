@@ -88,6 +88,7 @@ Public Class frmCopyFontListNew
         _ListView = pLV
         _fontlist = pFontFamilyCollection
         _FontListCopySelection = pSelection
+        If pSelection = eFontListCopySelection.Selected Then rdoSelected.Checked = True Else rdoAll.Checked = True
 
         rdoAll.Text = "All fonts in list (" & pLV.Items.Count & ")"
         rdoSelected.Text = "Only selected (" & pLV.SelectedItems.Count & ")"
@@ -309,7 +310,7 @@ Public Class frmCopyFontListNew
         Select Case True
             Case rdoTab.Checked : ss.SetValue(SettingKey.cflDelimiter, Asc(vbTab))
             Case rdoComma.Checked : ss.SetValue(SettingKey.cflDelimiter, Asc(CChar(",")))
-            Case rdoOther.Checked : ss.SetValue(SettingKey.cflDelimiter, Asc(txtDelim.Text))
+            Case rdoOther.Checked And txtDelim.Text.Length > 0 : ss.SetValue(SettingKey.cflDelimiter, Asc(txtDelim.Text))
         End Select
         ss.SetValue(SettingKey.cflFullPath, chkFullPath.Checked)
         ss.SetValue(SettingKey.cflHeaderRow, chkHeader.Checked)
@@ -366,7 +367,7 @@ Public Class frmCopyFontListNew
         Select Case True
             Case rdoComma.Checked : delim = ","
             Case rdoTab.Checked : delim = vbTab
-            Case rdoOther.Checked : delim = txtDelim.Text
+            Case rdoOther.Checked : delim = If(txtDelim.Text.Length > 0, txtDelim.Text, ",")
         End Select
 
         'Field names.
@@ -504,7 +505,7 @@ Public Class frmCopyFontListNew
         Select Case True
             Case rdoComma.Checked : delim = ","
             Case rdoTab.Checked : delim = vbTab
-            Case rdoOther.Checked : delim = txtDelim.Text
+            Case rdoOther.Checked : delim = If(txtDelim.Text.Length > 0, txtDelim.Text, ",")
         End Select
         ' Parses the generated text with the same delimiter and quote handling, so the preview
         ' shows the fields as they would be split when read back.
