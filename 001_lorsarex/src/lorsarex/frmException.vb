@@ -114,6 +114,7 @@ Public Class frmException
         Dim LTgrayPen As New Pen(SystemColors.ButtonShadow)
         ' Draws a one-pixel separator along the top of the button panel.
         g.DrawLine(LTgrayPen, 0, 1, pnlBottom.Width, 1)
+        LTgrayPen.Dispose()
         LTgrayPen = Nothing
     End Sub
     Private Sub lnkCopy_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCopy.LinkClicked
