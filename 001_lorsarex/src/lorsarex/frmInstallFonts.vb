@@ -141,6 +141,7 @@ Public Class frmInstallFonts
             Return _ScreenMode
         End Get
         Set(value As ScreenMode)
+            _ScreenMode = value
             Select Case value
                 Case ScreenMode.Idle
                     Me.Cursor = Cursors.Default
@@ -371,7 +372,7 @@ Public Class frmInstallFonts
             Case FontInstallTargetOption.nOtherFolder
                 Me.rdoFolder.Checked = True
             Case FontInstallTargetOption.nLeaveInPlace
-                Me.rdoLeave.Checked = True
+                If Not _SourceIsRemovableDrive Then Me.rdoLeave.Checked = True
         End Select
 
         chkCreateLog.Checked = bCreateLog
