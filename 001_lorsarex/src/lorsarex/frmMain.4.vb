@@ -479,8 +479,8 @@ Partial Public Class frmMain
         Dim nIndex As Integer
 
         If mnActiveFontList = eFontListSelection.InstalledFonts Then
-            ' An empty installed list returns here, before any of the steps that follow.
-            If ctlInstalledFonts.ctlFLV.lv.Items.Count = 0 Then Exit Sub
+            ' An empty installed list skips the reseeding of slot 0.
+            If ctlInstalledFonts.ctlFLV.lv.Items.Count > 0 Then
 
             oItem = CType(ctlInstalledFonts.ctlFLV.lv.Items(0), OLVListItem)
             ' Each row carries its own index into pFontList. The row's position in the listview is
@@ -492,15 +492,17 @@ Partial Public Class frmMain
             ' eFontListSelection.InstalledFonts has the value 0, since the read below indexes by
             ' enum value.
             moFontSelectionArray(0) = oFont
+            End If
         End If
 
-        ' The installed list is wired to the comparison tab even when another list is the active
-        ' one.
+        ' The installed list is wired to the comparison tab only when it is the active one.
+        If mnActiveFontList = eFontListSelection.InstalledFonts Then
         With ctlTabCompareFonts
             .pFontFamilyCollection = oInstalledFonts.pFontList
             .pFontListView = ctlInstalledFonts.ctlFLV.lv
             .pFontListSelection = eFontListSelection.InstalledFonts
         End With
+        End If
 
         ' Called after slot 0 may have been reseeded, so the views pick up the first installed
         ' font when that list is active.
