@@ -484,8 +484,8 @@ Partial Public Class frmMain
         ' pListViewIndex is a row position in the list view. GetFontFamilyListIndex gives the
         ' position used to index oFontFamilyList.
         nFontListIndex = GetFontFamilyListIndex(oItem)
-        ' This is the collection's own object, not a copy.
-        oFontFamily = oFontFamilyList(nFontListIndex)
+        ' This is a copy of the collection's object, so path edits below leave the list intact.
+        oFontFamily = CType(oFontFamilyList(nFontListIndex).Clone, cFontFamily)
 
         '  -- cancel uninstall of system fonts --
         If oGlobal.Settings.GetBool(SettingKey.ProtectSystemFonts, True) = True Then
@@ -833,7 +833,7 @@ Partial Public Class frmMain
                 bSourceIsRemovableDrive = False
                 nCount = Me.ctlFontSearch.ctlFLV.pSelectionCount
                 nFontFileSource = eFontFileSource.FromSearch
-                sFontFileSourceName = ctlFontGroups.pCurrentShortPath
+                sFontFileSourceName = ""
                 Me.ctlFontSearch.mRefreshSelectionCounts()
                 oSelectionCounts = Me.ctlFontSearch.ctlFLV.pSelectionCounts
 
