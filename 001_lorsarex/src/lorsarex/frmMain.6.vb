@@ -147,6 +147,8 @@ Partial Public Class frmMain
 					oFormPrint.Dispose()
 				End If
 				oFormPrint = Nothing
+				oFPL.Dispose()
+				oFPL = Nothing
 				' Clears the default instance of frmPrintLoader, so the next access to
 				' My.Forms.frmPrintLoader creates a new form.
 				My.Forms.frmPrintLoader = Nothing
@@ -189,6 +191,7 @@ Partial Public Class frmMain
 		ctlInstalledFonts.ReadFonts()
 
 		oLogger.WriteLine("Finished refreshing Installed Fonts tab", False)
+		Me.Cursor = Cursors.Default
 	End Sub
 
 	Private Sub RefreshFonts()
