@@ -416,8 +416,8 @@ Public Class frmOptions
             ctlSampleSheets.txtFooterLeft.Text = .GetString(SettingKey.SampleSheetLeftFooter)
             ctlSampleSheets.txtFooterRight.Text = .GetString(SettingKey.SampleSheetRightFooter)
 
-            ctlSampleParagraphs.txtParagraph1.Text = .GetString(SettingKey.SampleParagraph1)
-            ctlSampleParagraphs.txtParagraph2.Text = .GetString(SettingKey.SampleParagraph2)
+            ctlSampleParagraphs.txtParagraph1.Text = .GetString(SettingKey.SampleParagraph1).Replace("@cr", vbCrLf)
+            ctlSampleParagraphs.txtParagraph2.Text = .GetString(SettingKey.SampleParagraph2).Replace("@cr", vbCrLf)
 
 
             With ctlFontCatalog
@@ -498,6 +498,7 @@ Public Class frmOptions
         If Not f Is Nothing Then f.Dispose()
         If Not fg Is Nothing Then fg.Dispose()
         If Not bg Is Nothing Then bg.Dispose()
+        If Not sf Is Nothing Then sf.Dispose()
     End Sub
     ''' <summary>
     ''' Links a list caption to its page id and the page control that ShowNewPage makes visible.
