@@ -462,8 +462,8 @@ Public Class frmOptionsNew
         ctlSampleSheets.txtFooterLeft.Text = nSet.GetString(SettingKey.SampleSheetLeftFooter)
         ctlSampleSheets.txtFooterRight.Text = nSet.GetString(SettingKey.SampleSheetRightFooter)
 
-        CtlSampleParagraphs.txtParagraph1.Text = nSet.GetString(SettingKey.SampleParagraph1)
-        CtlSampleParagraphs.txtParagraph2.Text = nSet.GetString(SettingKey.SampleParagraph2)
+        CtlSampleParagraphs.txtParagraph1.Text = nSet.GetString(SettingKey.SampleParagraph1).Replace("@cr", vbCrLf)
+        CtlSampleParagraphs.txtParagraph2.Text = nSet.GetString(SettingKey.SampleParagraph2).Replace("@cr", vbCrLf)
 
         With ctlFontCatalog
             .chkPrintFontName.Checked = nSet.GetBool(SettingKey.InventoryPrintFontName)
@@ -540,6 +540,9 @@ Public Class frmOptionsNew
         yPos = e.Bounds.Top + e.Bounds.Height / 2 - nMaxHeight / 2
         xPos = e.Bounds.X + 10
         nGraphics.DrawString(nText, nFont, nTextBrush, xPos, yPos)
+        nTextBrush.Dispose()
+        If nBgBrush IsNot Nothing Then nBgBrush.Dispose()
+        sfText.Dispose()
     End Sub
 
     ''' <summary>
