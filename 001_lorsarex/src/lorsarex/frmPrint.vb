@@ -71,6 +71,11 @@ Public Class frmPrint
     Dim bLoading As Boolean = True
 
     ''' <summary>
+    ''' The character set selection the character maps were last built for.
+    ''' </summary>
+    Dim oMapCharSet As eCharacterSet
+
+    ''' <summary>
     ''' Bound to cboStyle. The list order is the index saved under PrintCatalogStyle.
     ''' </summary>
     Dim oCatalogs As New cFontSheetCollection
@@ -245,11 +250,18 @@ Public Class frmPrint
             oCurrentCatalog = Nothing
         End If
 
+        'unload type1 fonts here
+        Call RemoveType1Fonts()
+
     End Sub
 
     'preview background worker
 
     Private Sub oBW_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles oBW.DoWork
+        Me.Invoke(New MethodInvoker(AddressOf ShowPreviewDocument))
+    End Sub
+
+    Private Sub ShowPreviewDocument()
         ' Clears first so the preview never shows the previous document. Afterwards only the
         ' document of the checked mode is shown.
         ctlPrintPreview.ppMain.Document = Nothing
@@ -325,6 +337,7 @@ Public Class frmPrint
 
                 TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, "There is a printer problem.", pPrintableAreaOut, "", "", "", TaskDialog.eTaskDialogButtons.OK, TaskDialog.eSysIcons.Information, TaskDialog.eSysIcons.Information)
 
+                PrintDialog1.Dispose()
                 Exit Sub
 
             End If
@@ -338,8 +351,6 @@ Public Class frmPrint
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        'unload type1 fonts here
-        Call RemoveType1Fonts()
         Debug.Print("frmPrint - cmdCancel_Click()")
         DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
@@ -535,6 +546,8 @@ Public Class frmPrint
         Dim lHdc As System.IntPtr = gr.GetHdc
         Dim sCharacter As String = ""
         Dim lGi() As Integer
+
+        oMapCharSet = oCharSet
 
         ' The Unicode choice is loaded with the ANSI character set.
         If oCharSet = eCharacterSet.UNICODE Then oCharSet = eCharacterSet.ANSI_CHARSET
@@ -768,9 +781,9 @@ Public Class frmPrint
             oCurrentCatalog.pPrintTextBounds = chkPrintTextBounds.Checked
             oCurrentCatalog.pHKL = Me.pHKL
             oCurrentCatalog.Style = CType(cboStyle.SelectedItem, cFontSheet)
-            ' The character maps are rebuilt only when the new document's character set differs
-            ' from the selection.
-            If oCurrentCatalog.pPageOptions.CharacterSet <> oCharSet Then
+            ' The character maps are rebuilt only when the new document's character set or the set
+            ' the maps were last built for differs from the selection.
+            If oCurrentCatalog.pPageOptions.CharacterSet <> oCharSet Or oMapCharSet <> oCharSet Then
                 BuildCharacterMapForFonts()
                 oCurrentCatalog.pPageOptions.CharacterSet = oCharSet
             End If
@@ -806,7 +819,7 @@ Public Class frmPrint
                 oCurrentSample.pPrintTextBounds = chkPrintTextBounds.Checked
                 oCurrentSample.pHKL = Me.pHKL
 
-                If oCurrentSample.pPageOptions.CharacterSet <> oCharSet Then
+                If oCurrentSample.pPageOptions.CharacterSet <> oCharSet Or oMapCharSet <> oCharSet Then
                     BuildCharacterMapForFonts()
                     oCurrentSample.pCharacterSet = oCharSet
                 End If
