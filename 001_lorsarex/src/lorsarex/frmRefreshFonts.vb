@@ -223,10 +223,10 @@ Public Class frmRefreshFonts
     End Sub
     Public Sub mSetCurrentPath(ByVal pPath As String)
         If Me.InvokeRequired Then
-            Dim d As New delSetCurrentFont(AddressOf mSetCurrentfont)
+            Dim d As New delSetCurrentFont(AddressOf mSetCurrentPath)
             Me.Invoke(d, New Object() {pPath})
         Else
-            Me.lblCurrentFont.Text = pPath
+            Me.lblFolder.Text = pPath
         End If
     End Sub
     Public Sub mSetStatus(ByVal pStatus As String)
