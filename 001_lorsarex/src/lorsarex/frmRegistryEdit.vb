@@ -94,6 +94,7 @@ Public Class frmRegistryEdit
 
         ' FileName stays empty when the dialog is cancelled, which the length check relies on.
         lFile = lDialog.FileName
+        lDialog.Dispose()
 
         'exit if no file was selected
         If lFile.Length = 0 Then Exit Sub
