@@ -192,8 +192,8 @@ Public Class frmSplash
 				finalOpacity = 100
 				step1 = 10
 			Case FadeDirection.FadeOut
-				ivar = 0
-				finalOpacity = 100
+				ivar = 100
+				finalOpacity = 0
 				step1 = -10
 		End Select
 
