@@ -343,7 +343,7 @@ Public Class frmUninstallFonts
                 cmdPickMoveFolder.Enabled = False
             Case rdoLeave.Checked
                 cmdPickCopyFolder.Enabled = False
-                cmdPickMoveFolder.Enabled = True
+                cmdPickMoveFolder.Enabled = False
         End Select
 
     End Sub
