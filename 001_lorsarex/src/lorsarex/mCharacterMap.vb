@@ -313,9 +313,8 @@ Public Module mCharacterMap
     ''' </summary>
     Private Sub LoadGlyphBlocks(ByRef pArray() As cUnicodeMap, pLogFont As ENUMLOGFONT)
 
-        ' The ranges are read from the font here. The font fields changed below do not affect
-        ' them.
-        Dim llist_of_ranges As List(Of FontRange) = GetUnicodeRangesForFont(pLogFont)
+        ' The ranges are read from the font once the font fields below have been set.
+        Dim llist_of_ranges As List(Of FontRange)
         Dim lRange As New FontRange
 
         Dim llocal_list_count As Integer = 0
@@ -329,6 +328,8 @@ Public Module mCharacterMap
         End If
 
         pLogFont.elfLogFont.lfCharSet = 1
+
+        llist_of_ranges = GetUnicodeRangesForFont(pLogFont)
 
         ' Counting pass. It must stay in step with the fill pass below.
         For index As Integer = 0 To llist_of_ranges.Count - 1
