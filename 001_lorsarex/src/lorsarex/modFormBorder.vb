@@ -51,6 +51,7 @@ Module modFormBorder
         ' "Free" the pen.
         pnHoriz.Dispose()
         pnVert.Dispose()
+        g.Dispose()
     End Sub
 End Module
 End Namespace
