@@ -28,6 +28,9 @@ Module modForms
 		Dim rcInfo As Rectangle = New Rectangle(62, 19, pForm.Width - (70), 30)
 		e.Graphics.DrawString(pTitleText, pTitleFont, Brushes.Black, 62, 4)
 		e.Graphics.DrawString(pInfoText, pInfoFont, Brushes.Black, rcInfo)
+		lgbrBack.Dispose()
+		pTitleFont.Dispose()
+		pInfoFont.Dispose()
 
 	End Sub
 
