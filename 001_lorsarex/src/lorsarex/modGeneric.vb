@@ -410,7 +410,6 @@ Module modGeneric
     Public Function GetDpiScaleFactorY(ByVal pForm As Control) As Single
 
         Dim factor As Single
-        Dim g As Graphics = pForm.CreateGraphics
         Dim dpi As Integer = modGeneric.GetDpiY(pForm)
 
         ' Determine a factor to multiply all control's dimensions and locations
@@ -430,8 +429,9 @@ Module modGeneric
 
         grp.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         grp.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighQuality
-        grp.DrawImage(bm, 0, 0, pW - 1, pH - 1)
+        grp.DrawImage(bm, 0, 0, pW, pH)
         grp.Dispose()
+        bm.Dispose()
 
         Return bmp
 
