@@ -150,6 +150,7 @@ Module modImageList
 		With tempILarge
 			.TransparentColor = System.Drawing.Color.Transparent
 			.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
+			.ImageSize = New System.Drawing.Size(32, 32)
 		End With
 		
 		Try

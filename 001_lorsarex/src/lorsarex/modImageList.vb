@@ -142,6 +142,7 @@ Module modImageList
         ' has no alpha chanell
         ilSoap.TransparentColor = Color.Transparent
         ilSoap.ColorDepth = ColorDepth.Depth32Bit
+        ilSoap.ImageSize = New Size(32, 32)
         ilSoap.Images.Add("question", img0)
         ilSoap.Images.Add("truetype", img1)
         ilSoap.Images.Add("typeone", img2)
