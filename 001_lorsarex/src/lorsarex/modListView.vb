@@ -101,7 +101,7 @@ Module modListView
         hdi.mask = HDI_FORMAT
         SendMessage(hdrCntrl, HDM_GETITEMW, pColIndex, hdi)
 
-        hdi.fmt = CInt(CStr(hdi.fmt) & CStr(HDF_NOSORT))
+        hdi.fmt = hdi.fmt And HDF_NOSORT
         hdi.pszText = pLV.Columns(pColIndex).Text
         ' Each case assigns fmt outright, so format flags read back from the header are not kept.
         Select Case pSortorder
@@ -120,7 +120,7 @@ Module modListView
 
     ''' <summary>
     ''' Returns Nothing when the list is empty or no item is checked or selected. For anchor index 3
-    ''' it tries 2, 1 and 0, then 3 up to the last item.
+    ''' it tries 2, 1 and 0, then 4 up to the last item.
     ''' </summary>
     Public Function SelectClosestUnselectedItem(ByVal pLV As ListView) As ListViewItem
         Dim bFound As Boolean = False
@@ -168,8 +168,8 @@ Module modListView
             ' If none found, look forwards for closest unselected item.
             '--------------------------------------------------------
             If IsNothing(resultItem) Then
-                ' Starts at the anchor itself, so the anchor can be returned.
-                For ix As Integer = anchorItem.Index To pLV.Items.Count - 1
+                ' Starts after the anchor, so the anchor is not returned.
+                For ix As Integer = anchorItem.Index + 1 To pLV.Items.Count - 1
                     currentItem = pLV.Items(ix)
                     If (Not currentItem.Selected) Or (Not currentItem.Checked) Then
                         resultItem = currentItem
