@@ -72,8 +72,8 @@ Module modMenu
 
         Try
 
-            ' cache the toolstrip style used on this platform
-            lToolStyle = lorsarex.GetToolstripStyle()
+            ' cache the menu style used on this platform
+            lToolStyle = lorsarex.GetMenuStyle()
             ' A stored value outside the three listed styles matches no case, and the strips keep
             ' whatever renderer they already had.
             Select Case lToolStyle
@@ -126,12 +126,12 @@ Module modMenu
         End Try
 
         ' This block runs after the one above and also sets ToolStrip1. Whatever it assigns is
-        ' what ToolStrip1 finally shows, so ToolStrip1 follows the menu style setting while
-        ' mnuStrip and the context menus follow the toolbar style setting.
+        ' what ToolStrip1 finally shows, so ToolStrip1 follows the toolbar style setting while
+        ' mnuStrip and the context menus follow the menu style setting.
         Try
 
-            ' cache the menu style used on this platform
-            lMenuStyle = lorsarex.GetMenuStyle()
+            ' cache the toolstrip style used on this platform
+            lMenuStyle = lorsarex.GetToolstripStyle()
             Select Case lMenuStyle
 
                 Case eToolstripStyle.Office2003, eToolstripStyle.Professional
@@ -550,6 +550,7 @@ Module modMenu
         Else
             pForm.mnuFilePrint.Enabled = True
             pForm.mnuFilePrinterSetup.Enabled = True
+            pForm.mnuFilePrintAllFontsInFolder.Enabled = True
             pForm.tsbPrintNew.Enabled = True
             pForm.tsbPrintAllFontsInFolderDD.Enabled = True
             pForm.tsbPrintDD.Enabled = True
