@@ -123,6 +123,13 @@ Module modMenuActions
             MSG &= "Runtime error: " & ex.Message
             MsgBox(MSG, MsgBoxStyle.Exclamation, oGlobal.appName)
             bRet = False
+        Finally
+            If oTW IsNot Nothing Then
+                Try
+                    oTW.Dispose()
+                Catch
+                End Try
+            End If
         End Try
 
         If bRet Then
