@@ -133,8 +133,8 @@ Public Class cUtf8Checker
                 Return False
             End If
 
-            ' E1 80 - BF 80 - BF : 1110xxxx 10xxxxxx 10xxxxxx
-            If buffer(position + 1) < &H80 OrElse buffer(position + 1) > &HBF OrElse buffer(position + 2) < &H80 OrElse buffer(position + 2) > &HBF Then
+            ' E1 80 - BF 80 - BF : 1110xxxx 10xxxxxx 10xxxxxx (ED allows only 80 - 9F as second byte)
+            If buffer(position + 1) < &H80 OrElse buffer(position + 1) > &HBF OrElse (byte1 = &HED AndAlso buffer(position + 1) > &H9F) OrElse buffer(position + 2) < &H80 OrElse buffer(position + 2) > &HBF Then
                 bytes = 0
                 Return False
             End If
