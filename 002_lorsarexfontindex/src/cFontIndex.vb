@@ -536,6 +536,7 @@ Public Class cFontIndex
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
+            bSuccess = False
             MsgBox(ex.Message)
         End Try
         cmd = Nothing
@@ -574,6 +575,7 @@ Public Class cFontIndex
             bSuccess = True
         End If
 
+        CloseDataReader(dr)
         cmd = Nothing
         Return bSuccess
     End Function
@@ -723,6 +725,7 @@ Public Class cFontIndex
             sError &= vbCrLf
             sError &= ex.Message
             MsgBox(sError)
+            Return False
         End Try
         cmd = Nothing
         Return True
@@ -759,11 +762,11 @@ Public Class cFontIndex
         cmd.Parameters.AddWithValue("@FullFamilyName", TrimParam(pRow.FullFamilyName, 300))
         cmd.Parameters.AddWithValue("@FontSubFamily", TrimParam(pRow.FontSubFamily, 300))
         cmd.Parameters.AddWithValue("@PostscriptName", TrimParam(pRow.PostscriptName, 300))
-        cmd.Parameters.AddWithValue("@IsRegular", pRow.IsRegular)
-        cmd.Parameters.AddWithValue("@IsBold", pRow.IsBold)
-        cmd.Parameters.AddWithValue("@IsItalic", pRow.IsItalic)
-        cmd.Parameters.AddWithValue("@IsStrikeout", pRow.IsStrikeout)
-        cmd.Parameters.AddWithValue("@isUnderline", pRow.IsUnderline)
+        cmd.Parameters.AddWithValue("@IsRegular", IIf(pRow.IsRegular.HasValue = False, DBNull.Value, pRow.IsRegular))
+        cmd.Parameters.AddWithValue("@IsBold", IIf(pRow.IsBold.HasValue = False, DBNull.Value, pRow.IsBold))
+        cmd.Parameters.AddWithValue("@IsItalic", IIf(pRow.IsItalic.HasValue = False, DBNull.Value, pRow.IsItalic))
+        cmd.Parameters.AddWithValue("@IsStrikeout", IIf(pRow.IsStrikeout.HasValue = False, DBNull.Value, pRow.IsStrikeout))
+        cmd.Parameters.AddWithValue("@isUnderline", IIf(pRow.IsUnderline.HasValue = False, DBNull.Value, pRow.IsUnderline))
         cmd.Parameters.AddWithValue("@Weight", pRow.Weight)
         cmd.Parameters.AddWithValue("@Embedding", pRow.Embedding)
         cmd.Parameters.AddWithValue("@PanoseFamily", pRow.PanoseFamily)
@@ -817,10 +820,11 @@ Public Class cFontIndex
     End Function
 #Region "** database **"
     ''' <summary>
-    ''' Needs _ConnectionString to be built first. Each call creates a new connection and replaces
-    ''' _Connection, and methods that call this start on the new object.
+    ''' Needs _ConnectionString to be built first. A connection that is still open is kept, so
+    ''' none is left open behind a new one, and a command running on it elsewhere is not cut off.
     ''' </summary>
     Public Sub mOpenConnection()
+        If _IsConnectionOpen Then Exit Sub
         _Connection = New SqlCeConnection(_ConnectionString)
         _Connection.Open()
         _IsConnectionOpen = True
@@ -831,6 +835,7 @@ Public Class cFontIndex
             _Connection.Close()
         End If
         _Connection = Nothing
+        _IsConnectionOpen = False
     End Sub
     Public Sub mCloseConnection()
         If _Connection IsNot Nothing Then
@@ -997,6 +1002,9 @@ Public Class cFontIndex
         sSQL = "ALTER TABLE fontfile ALTER COLUMN id IDENTITY (1,1)"
         cmd.CommandText = sSQL
         cmd.ExecuteNonQuery()
+        cmd = Nothing
+        conn.Close()
+        conn = Nothing
     End Sub
     ''' <summary>
     ''' Runs only for a newly created file. Adding a column here needs the matching change in the
