@@ -444,6 +444,12 @@ Public Class cFontIndexer
 
                 AddToTextLog("cFontIndexer.RunIndexer() - Seaching for fonts in " & p)
 
+                If _Cancel Then Exit For
+
+                Dim sPath2 As String = p
+                ' A bare drive such as "d:" gets a trailing "\" so it names the root of that drive.
+                If sPath2.Substring(sPath2.Length - 1, 1) = ":" Then sPath2 &= "\"
+
                 _SearchUiStatus = String.Format("Indexing {0}", p)
                 RaiseEvent eIndexerSearchUiStateChanged(_SearchUiStatus)
 
@@ -452,7 +458,7 @@ Public Class cFontIndexer
                 AddToLog(_MinorStatus)
 
                 _aDir.CancelRead = False
-                _aDir.Path = p
+                _aDir.Path = sPath2
                 ' The argument is True only for the first folder and False for each one after it.
                 ' The files of all folders are then read as the one list _aDir.Files.
                 _aDir.ReadFilesFromPath(iCount = 0)
@@ -601,7 +607,7 @@ ErrorHandler:
                 Case bSameDate = False
                     iRowID = CInt(oRow.ID)
                     sMD5 = oRow.MD5
-                    dFileStamp = oRow.FileStamp
+                    dFileStamp = File.GetLastWriteTime(pFile)
                     bNoMD5 = PopulateRowFromFontFile(pFile, sMD5, dFileStamp, oRow)
                     If oRow IsNot Nothing Then
                         _Index.mUpdateRecord(iRowID, oRow)
