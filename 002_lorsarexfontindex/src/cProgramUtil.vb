@@ -143,8 +143,12 @@ Public Class cTypeOneInfo
             ' Reset clears only the name and style fields. _ValidFile, _PFBFile and the two sizes
             ' are left as they are.
             Reset()
+            _PFBFile = ""
+            _MetricFileSizeBytes = 0
+            _FontFileSizeBytes = 0
 
             If Not IO.File.Exists(value) Then
+                _ValidFile = eFontValid.FileSizeIsZero
                 Reset()
                 Exit Property
             End If
@@ -187,6 +191,7 @@ Public Class cTypeOneInfo
             End Try
 
             If Not fSucceeded Then
+                _ValidFile = eFontValid.BadFontData
                 Reset()
                 Exit Property
             End If
