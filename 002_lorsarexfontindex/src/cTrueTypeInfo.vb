@@ -235,7 +235,7 @@ Public Class cTrueTypeInfo
         Version0 = 78
         Version1 = 86
         Version234 = 96
-        Version5 = 98
+        Version5 = 100
     End Enum
     Private Enum ttfMetricsVersion
         Version0 = 0
@@ -613,7 +613,9 @@ Public Class cTrueTypeInfo
                                                 Try
                                                     ReDim TempBytes(m_FileSizeBytes - (NameOffsetInBytes + 1))
                                                     FileGet(c, TempBytes, NameOffsetInBytes + 1)
+                                                    UTF8 = True
                                                 Catch ex As Exception
+                                                    UTF8 = False
                                                 End Try
                                             Else
                                                 Try
@@ -878,11 +880,18 @@ Public Class cTrueTypeInfo
 
         ' The directory entries follow the 12-byte offset table. Each FileGet continues from where
         ' the previous one ended, so nothing may read the file between these calls.
-        For i = 0 To nTables - 1
-            FileGet(c, TempDirEntry)
-            s = TempDirEntry.Tag.ToUpper
-            sTables = sTables & s & ", "
-        Next
+        Try
+            For i = 0 To nTables - 1
+                FileGet(c, TempDirEntry)
+                s = TempDirEntry.Tag.ToUpper
+                sTables = sTables & s & ", "
+            Next
+        Catch ex As Exception
+            FileClose(c)
+            m_ValidFontFile = eFontValid.BadFontData
+            m_FileFormat = FontFileFormat.fmtNone
+            Return False
+        End Try
         ' Each test is a substring search over the comma-joined, upper-case tag list built above.
         hasCMap = InStr(sTables, "CMAP") <> 0
         hasHead = InStr(sTables, "HEAD") <> 0
@@ -1221,6 +1230,8 @@ Public Class cTrueTypeInfo
                     v = m_Metrics1.usWeightClass
                 Case ttfMetricsVersion.Version3
                     v = m_Metrics234.usWeightClass
+                Case ttfMetricsVersion.Version5
+                    v = m_Metrics5.usWeightClass
             End Select
             ' usWeightClass keeps file byte order on load, so it is swapped here. Example: 400,
             ' stored as the bytes 01 90, arrives as -28671 and swaps back to 400.
@@ -1316,7 +1327,7 @@ Public Class cTrueTypeInfo
         FontNames(2) = GetFontInfo(NameID.gfiFullFontName)
         On Error Resume Next
         For c = 0 To 2
-            Lf = New System.Drawing.Font(FontNames(1), 12)
+            Lf = New System.Drawing.Font(FontNames(c), 12)
             If Lf.Name = FontNames(c) Then
                 m_FaceName = FontNames(c)
                 xGetFaceName = True
@@ -1444,6 +1455,8 @@ Public Class cTrueTypeInfo
                 GetFsSelectionBit = BitValueI(m_Metrics1.fsSelection, CInt(pBit))
             Case ttfMetricsVersion.Version3
                 GetFsSelectionBit = BitValueI(m_Metrics234.fsSelection, CInt(pBit))
+            Case ttfMetricsVersion.Version5
+                GetFsSelectionBit = BitValueI(m_Metrics5.fsSelection, CInt(pBit))
         End Select
     End Function
 
@@ -1480,6 +1493,8 @@ Public Class cTrueTypeInfo
                 GetEmbeddingBit = BitValueI(m_Metrics1.fsType, CInt(pBit))
             Case ttfMetricsVersion.Version3
                 GetEmbeddingBit = BitValueI(m_Metrics234.fsType, CInt(pBit))
+            Case ttfMetricsVersion.Version5
+                GetEmbeddingBit = BitValueI(m_Metrics5.fsType, CInt(pBit))
         End Select
     End Function
 
@@ -1498,8 +1513,10 @@ Public Class cTrueTypeInfo
         m_Broadcast = False
         m_FileNameTTF = ""
         m_FaceName = ""
-        m_LocaleID = 0
+        m_LocaleID = GetSystemDefaultLCID()
         m_WasInstalled = False
+        m_NameRecs = Nothing
+        m_Strings = Nothing
         m_ValidFontFile = eFontValid.IsValid
         m_PanoseFamily = New PanoseFamilyType(PanoseFamilyType.ePanoseFamily.PAN_ANY)
         m_PanoseSerif = New PanoseSerif(PanoseSerif.ePanoseSerif.PAN_ANY)
