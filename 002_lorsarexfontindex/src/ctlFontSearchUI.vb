@@ -220,6 +220,7 @@ Public Class ctlFontSearchUI
         ctlNewCriteria = _Stack.Pop
         RemoveHandler ctlNewCriteria.eEnterKeyPressed, AddressOf ctlCriteria_eEnterKeyPressed
         Me.Controls.Remove(ctlNewCriteria)
+        ctlNewCriteria.Dispose()
         mArrangeCriteria()
 
     End Sub
@@ -295,11 +296,11 @@ Public Class ctlFontSearchUI
         pnlControls.Top = oLastCriteria.Bottom + OPTIONS_Y_OFFSET
 
         ' The first true case wins. If pMaxSearch is 1, a single criterion matches the first case,
-        ' so Add is disabled and Remove stays enabled.
+        ' so Add is disabled and Remove is disabled as well.
         Select Case True
             Case (iCriteriaCount = _MaxSearch)
                 lnkAdd.Enabled = False
-                lnkRemove.Enabled = True
+                lnkRemove.Enabled = (iCriteriaCount > 1)
             Case (iCriteriaCount = 1)
                 lnkAdd.Enabled = True
                 lnkRemove.Enabled = False
