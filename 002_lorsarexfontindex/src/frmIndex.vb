@@ -31,6 +31,15 @@ Public Class frmIndex
         'set form font based on system font
         SetFormFont(Me)
 
+        AddHandler oIndexer.eMinorStatusChange, AddressOf oIndexer_eMinorStatusChange
+        AddHandler oIndexer.eMajorStatusChange, AddressOf oIndexer_eMajorStatusChange
+        AddHandler oIndexer.eDetailStatusChange, AddressOf oIndexer_eDetailStatusChange
+        AddHandler oIndexer.eRecordCountChange, AddressOf oIndexer_eRecordCountChange
+        AddHandler oIndexer.eLogChange, AddressOf oIndexer_eLogChange
+        AddHandler oIndexer.eProgressPercentChange, AddressOf oIndexer_ePercentChange
+        AddHandler oIndexer.eIndexerStopped, AddressOf oIndexer_eIndexerStopped
+        AddHandler oIndexer.eIndexerStarted, AddressOf oIndexer_eIndexerStarted
+        AddHandler oIndexer.eIndexRebuilt, AddressOf oIndexer_eIndexRebuilt
     End Sub
 
     ''' <summary>
@@ -160,6 +169,21 @@ Public Class frmIndex
         oIndexer = Nothing
 
         Me.Close()
+    End Sub
+
+    Private Sub frmIndex_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If oIndexer IsNot Nothing Then
+            RemoveHandler oIndexer.eMinorStatusChange, AddressOf oIndexer_eMinorStatusChange
+            RemoveHandler oIndexer.eMajorStatusChange, AddressOf oIndexer_eMajorStatusChange
+            RemoveHandler oIndexer.eDetailStatusChange, AddressOf oIndexer_eDetailStatusChange
+            RemoveHandler oIndexer.eLogChange, AddressOf oIndexer_eLogChange
+            RemoveHandler oIndexer.eRecordCountChange, AddressOf oIndexer_eRecordCountChange
+            RemoveHandler oIndexer.eProgressPercentChange, AddressOf oIndexer_ePercentChange
+            RemoveHandler oIndexer.eIndexerStopped, AddressOf oIndexer_eIndexerStopped
+            RemoveHandler oIndexer.eIndexerStarted, AddressOf oIndexer_eIndexerStarted
+            RemoveHandler oIndexer.eIndexRebuilt, AddressOf oIndexer_eIndexRebuilt
+            oIndexer = Nothing
+        End If
     End Sub
 
     ''' <summary>
