@@ -245,7 +245,7 @@ Public Class frmIndexOptions
         lMsg += "No font files will be deleted. This simply forces Printer's Apprentice to reread your font files for search purposes. " & ControlChars.CrLf & ControlChars.CrLf
         lMsg += "Are you sure you want to do this?"
 
-        If MsgBox(lMsg, MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, "Rebuild Font Index") = MsgBoxResult.No Then
+        If MsgBox(lMsg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Rebuild Font Index") = MsgBoxResult.No Then
             Exit Sub
         End If
 
