@@ -46,7 +46,7 @@ Public Module modUI
             Case "Windows XP", "Windows 2003"
                 eOS = eOsPlatform.XP
 
-            Case "Windows Vista", "Windows 2008"
+            Case "Windows Vista", "Windows 2008", "Windows Server 2008"
                 eOS = eOsPlatform.Vista
 
             Case "Windows 7"

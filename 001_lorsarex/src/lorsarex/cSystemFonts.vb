@@ -97,7 +97,7 @@ Namespace lorsarex
                     _PlatformID = PlatformID.Windows8
                 Case "Windows 2003".ToLower
                     _PlatformID = PlatformID.Server2003
-                Case "Windows 2008".ToLower
+                Case "Windows 2008".ToLower, "Windows Server 2008".ToLower
                     _PlatformID = PlatformID.Server2008
                 Case "Windows 10".ToLower
                     _PlatformID = PlatformID.Windows10
