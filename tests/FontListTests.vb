@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports Xunit
 Imports lorsarex
 
@@ -32,6 +33,36 @@ Public Class FontListTests
         Assert.Equal({"Bad font data", "DejaVu Sans Bold", "DejaVu Serif"}, aNames(oAll))
         Assert.Equal("FontForge", oAll.Cast(Of cFontFamily).First(Function(f) f.pFullName = "DejaVu Serif").pFontIndexRow.Vendor)
         Assert.Empty(aNames(ReadFolder(Path.Combine(sDir, "Empty"), False)))
+    End Sub
+
+End Class
+
+''' <summary>Edit > Delete on the Font Files tab.</summary>
+Public Class FontDeleteTests
+    Implements IClassFixture(Of MainWindowFixture)
+
+    Private ReadOnly W As MainWindowFixture
+
+    Public Sub New(ByVal pFixture As MainWindowFixture)
+        W = pFixture
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheSelectedFontsAndNothingWithNoneSelected()
+        Dim c As ctlFontFiles = W.ShowFolder(1, W.Folder, 5)
+        Dim lv As ListView = c.ctlFLV.lv
+        lv.SelectedItems.Clear()
+        W.Click(W.Main.mnuEditDelete)
+        Assert.Equal(5, Directory.GetFiles(W.Folder).Length)
+        lv.Items(0).Selected = True
+        lv.Items(1).Selected = True
+        W.Click(W.Main.mnuEditDelete, Sub(f) f.DialogResult = DialogResult.Yes)
+        Assert.Equal(3, Directory.GetFiles(W.Folder).Length)
+        ' The rows left stay on their own fonts.
+        For Each li As BrightIdeasSoftware.OLVListItem In lv.Items
+            Assert.Equal(li.Text, c.EnumFontFolder.pFontList(CType(li.RowObject, cFontListviewItem).pFontListIndex).pFullName)
+        Next
+        Assert.Equal(3, lv.Items.Count)
     End Sub
 
 End Class
