@@ -37,8 +37,8 @@ Public Class FontListTests
 
 End Class
 
-''' <summary>Edit > Delete on the Font Files tab.</summary>
-Public Class FontDeleteTests
+''' <summary>Deleting and renaming font files on the Font Files tab.</summary>
+Public Class FontFilesTabTests
     Implements IClassFixture(Of MainWindowFixture)
 
     Private ReadOnly W As MainWindowFixture
@@ -63,6 +63,26 @@ Public Class FontDeleteTests
             Assert.Equal(li.Text, c.EnumFontFolder.pFontList(CType(li.RowObject, cFontListviewItem).pFontListIndex).pFullName)
         Next
         Assert.Equal(3, lv.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub RenameKeepsAFontOfASubfolderInItsFolder()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "renametest")
+        If Directory.Exists(sDir) Then Directory.Delete(sDir, True)
+        Directory.CreateDirectory(Path.Combine(sDir, "Sub"))
+        File.Copy("/usr/share/fonts/truetype/dejavu/DejaVuSerif.ttf", Path.Combine(sDir, "Sub", "DejaVuSerif.ttf"))
+        W.Main.ctlFontFiles.pIncludeSubfoldersChecked = True
+        Try
+            Dim c As ctlFontFiles = W.ShowFolder(1, sDir, 1)
+            ' The label edit of the row, as the list ends it once the user has typed the new name.
+            Dim lv As ListView = c.ctlFLV.lv
+            lv.GetType().GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {New LabelEditEventArgs(0, "Renamed.ttf")})
+            Dim sNew As String = Path.Combine(sDir, "Sub", "Renamed.ttf")
+            Assert.True(File.Exists(sNew))
+            Assert.Equal(sNew, c.EnumFontFolder.pFontList(CType(CType(lv.Items(0), BrightIdeasSoftware.OLVListItem).RowObject, cFontListviewItem).pFontListIndex).pFontFile)
+        Finally
+            W.Main.ctlFontFiles.pIncludeSubfoldersChecked = False
+        End Try
     End Sub
 
 End Class
