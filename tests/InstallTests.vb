@@ -99,6 +99,29 @@ Public Class InstallTests
     End Sub
 
     <Fact>
+    Public Sub FontWhoseFileNameEndsAnInstalledOnesInstallsAndUninstallsAlone()
+        ' "sansmono.ttf" is the tail of the installed "DejaVuSansMono.ttf", but another file.
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "Suffix Test")
+        If Directory.Exists(sDir) Then Directory.Delete(sDir, True)
+        Directory.CreateDirectory(sDir)
+        Dim sFile As String = Path.Combine(sDir, "SansMono.ttf")
+        File.Copy("/usr/share/fonts/truetype/dejavu/DejaVuSansMono.ttf", sFile)
+        Dim sEntry As String = "Suffix Sans Mono (TrueType)"
+
+        Dim m As cFontManager = Manager(sFile, sEntry)
+        m.pTargetOption = FontInstallTargetOption.nLeaveInPlace
+        Assert.Equal(fmResultCode.Success, m.Install().ResultCode)
+        Assert.Equal(sFile, RegisteredFile(sEntry))
+
+        m = Manager(sFile, sEntry)
+        m.pUninstallTargetOption = FontUninstallTargetOption.nLeaveInPlace
+        m.pTargetFolder = ""
+        Assert.Equal(fmResultCode.Success, m.Uninstall().ResultCode)
+        Assert.Null(RegisteredFile(sEntry))
+        Assert.Equal("/usr/share/fonts/truetype/dejavu/DejaVuSansMono.ttf", RegisteredFile("DejaVu Sans Mono (TrueType)"))
+    End Sub
+
+    <Fact>
     Public Sub SystemFontsAreGuardedFromUninstall()
         EnsureGlobals()
         Dim s As New cSystemFonts
