@@ -20,6 +20,15 @@ Public Class LicenceAndRegistryTests
         Assert.NotNull(oEntry)
         Assert.True(IO.File.Exists(oEntry.pValue))
         Assert.Null(New cFontRegistry().FindByFontName("No Such Font Here", eFontType.TrueType, New cATM()))
+        ' A value with no file gets no entry; the fonts read after it are still found with their own file.
+        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts")
+            k.SetValue("A Font Without File (TrueType)", "")
+            Dim oFontRegistry As New cFontRegistry()
+            k.DeleteValue("A Font Without File (TrueType)")
+            For Each sName In {"DejaVu Sans", "DejaVu Sans Mono", "DejaVu Serif"}
+                Assert.Equal(sName.Replace(" ", "") & ".ttf", IO.Path.GetFileName(oFontRegistry.FindByFontName(sName, eFontType.TrueType, New cATM()).pValue))
+            Next
+        End Using
     End Sub
 
 End Class
