@@ -91,4 +91,24 @@ Public Class PrintTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub SampleSheetTemplateKeepsStylesAndMacros()
+        Dim oFont As cFontFamily = FontFileFont("DejaVu Sans")
+        oFont.pCharacterMap(97) = New cUnicodeMap(97, "&H61", "", True)
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "sheet-" & Guid.NewGuid().ToString("N") & ".xml")
+        File.WriteAllText(sFile, "<pdl Name=""Test"" PageType=""SampleSheet"">" &
+            "<font Key=""Heading"" FontName=""DejaVu Sans"" FontSize=""12"" FontBold=""True"" FontItalic=""True""/>" &
+            "<element Key=""Glyph"" Type=""text"" Text=""(a) @chr(97)"" FontKey=""Heading"" x1=""0"" y1=""0"" x2=""100"" y2=""20""/>" &
+            "<element Key=""Type"" Type=""text"" Text=""@fonttype font"" FontKey=""Heading"" x1=""0"" y1=""20"" x2=""100"" y2=""40""/></pdl>")
+        ' Read as cPrintSample reads each sheet.
+        Dim oPDL As New cSampleSheetPDL With {.oFontFamily = oFont, .FileName = sFile,
+            .PageOptions = New cPageOptions With {.PrintedOutputType = ePrintedOutputType.SampleSheet, .PrintFontType = True}}
+        oPDL.ReadXML()
+        File.Delete(sFile)
+        Assert.Equal(FontStyle.Bold Or FontStyle.Italic, CType(oPDL.FontCollection("Heading"), cSampleSheetFontElement).Font.Style)
+        ' A ")" before the character macro, and a macro that opens the text.
+        Assert.Equal("a", CType(oPDL.ElementCollection("Glyph"), cSampleSheetElement).Text)
+        Assert.Equal("TrueType font", CType(oPDL.ElementCollection("Type"), cSampleSheetElement).Text)
+    End Sub
+
 End Class
