@@ -1,8 +1,10 @@
 Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports Xunit
 Imports lorsarex
 
-''' <summary>The font view tabs: the style a font file is shown in, and the compare list's drawing.</summary>
+''' <summary>The font view tabs: the style a font file is shown in, the compare list's drawing, the character tabs' sizes and colours.</summary>
 Public Class FontViewTests
 
     <Fact>
@@ -26,6 +28,18 @@ Public Class FontViewTests
             Using bmp As New Bitmap(400, 300)
                 c.DrawToBitmap(bmp, New Rectangle(0, 0, 400, 300))
             End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WheelAfterSliderDragStepsFromTheDraggedSize()
+        EnsureGlobals()
+        Using c As New ctlTabSingle
+            ' The user drags the size slider to 200, then turns the wheel over the character once.
+            c.ctlSizeAnsi.tbFontSize.Value = 200
+            GetType(TrackBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.ctlSizeAnsi.tbFontSize, {EventArgs.Empty})
+            GetType(Control).GetMethod("OnMouseWheel", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.ctlCharPanel, {New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120)})
+            Assert.Equal(205, c.pPointSize)
         End Using
     End Sub
 
