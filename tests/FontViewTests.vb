@@ -43,4 +43,20 @@ Public Class FontViewTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MultiCharacterGridKeepsItsSavedColoursWhenTheSizeChanges()
+        EnsureGlobals()
+        Dim sBefore As String = oGlobal.Settings.GetString(SettingKey.tabMultiBackColor)
+        oGlobal.Settings.SetValue(SettingKey.tabMultiBackColor, Color.Yellow.ToArgb)
+        Try
+            Using c As New ctlTabMulti
+                c.SetUserOptions()
+                c.pPointSize = 60
+                Assert.Equal(Color.Yellow.ToArgb, c.ctlCharmap.pBackColor.ToArgb)
+            End Using
+        Finally
+            oGlobal.Settings.SetValue(SettingKey.tabMultiBackColor, sBefore)
+        End Try
+    End Sub
+
 End Class
