@@ -1,3 +1,5 @@
+Imports System.Drawing
+Imports System.Windows.Forms
 Imports Xunit
 Imports lorsarex
 
@@ -26,6 +28,42 @@ Public Class SettingsAndDataTests
         Dim u As New cUnicodeLookup()
         Assert.Equal("Latin Capital Letter A", u.GetDescription("&h0041"))
         Assert.Equal("CJK Unified Ideograph", u.GetDescription("&h4e01"))
+    End Sub
+
+    <Fact>
+    Public Sub OptionsShowSavedParagraphWithItsLineBreaks()
+        EnsureGlobals()
+        Dim sOld As String = oGlobal.Settings.GetString(SettingKey.SampleParagraph1)
+        Dim sShown As String = Nothing
+        ' Save a two-line paragraph with OK, then open the dialog again as Tools > Options does.
+        For Each bSave As Boolean In {True, False}
+            Using f As New frmOptions
+                f.pOptionsMode = eOptionsMode.General
+                AddHandler f.Shown, Sub()
+                                        If bSave Then
+                                            f.ctlSampleParagraphs.txtParagraph1.Text = "One." & vbCrLf & "Two."
+                                            f.cmdOK.PerformClick()
+                                        Else
+                                            sShown = f.ctlSampleParagraphs.txtParagraph1.Text
+                                            f.Close()
+                                        End If
+                                    End Sub
+                f.ShowDialog()
+            End Using
+        Next
+        oGlobal.Settings.SetValue(SettingKey.SampleParagraph1, sOld)
+        Assert.Equal("One." & vbCrLf & "Two.", sShown)
+    End Sub
+
+    <Fact>
+    Public Sub WindowSavedOnADesktopPartNowGoneIsPlacedOnTheDesktop()
+        EnsureGlobals()
+        Dim rDesktop As Rectangle = SystemInformation.VirtualScreen
+        oGlobal.Settings.SetValue(SettingKey.FontInstallWindowPlacement, String.Format("{0},{1},400,300", rDesktop.Right + 100, rDesktop.Top + 10))
+        Using f As New Form
+            SettingsUtility.RestoreWindowLocation(f, SettingKey.FontInstallWindowPlacement, Nothing)
+            Assert.True(rDesktop.Contains(f.DesktopBounds.Location))
+        End Using
     End Sub
 
 End Class
