@@ -178,6 +178,17 @@ Public Class MenuJobTests
         Assert.Equal(5, lv.SelectedItems.Count)
     End Sub
 
+    <Fact>
+    Public Sub OptionsStyleTheMenusAfterTheMenuStyleAndTheToolbarAfterTheToolbarStyle()
+        ' Flat menus and an Office style toolbar, applied as Tools > Options applies them on OK.
+        oGlobal.Settings.SetValue(SettingKey.MenuStyle, CInt(eToolstripStyle.Flat))
+        oGlobal.Settings.SetValue(SettingKey.ToolbarStyle, CInt(eToolstripStyle.Professional))
+        SetMenuToolbarStyle(W.Main)
+        Assert.Same(oGlobal.ToolStrip_RendererFlat, W.Main.mnuStrip.Renderer)
+        Assert.Same(oGlobal.ToolStrip_RendererFlat, W.Main.ctlFontFiles.mnuContext.Renderer)
+        Assert.Equal(ToolStripRenderMode.Professional, W.Main.ToolStrip1.RenderMode)
+    End Sub
+
     ''' <summary>Edit > Copy to Font Group of the selected fonts into a new, empty group; the group's folder.</summary>
     Private Function CopySelectedToNewGroup(ByVal pName As String) As String
         Dim sGroup As String = Path.Combine(oGlobal.FontGroupFolder, pName)
