@@ -189,6 +189,14 @@ Public Class MenuJobTests
         Assert.Equal(ToolStripRenderMode.Professional, W.Main.ToolStrip1.RenderMode)
     End Sub
 
+    <Fact>
+    Public Sub UninstallOfTheTopFontSelectsTheFontBelowItNext()
+        Dim lv As ListView = W.ShowFolder(1, W.Folder, 5).ctlFLV.lv
+        lv.SelectedItems.Clear()
+        lv.Items(0).Selected = True
+        Assert.Equal(1, modListView.SelectClosestUnselectedItem(lv).Index)
+    End Sub
+
     ''' <summary>Edit > Copy to Font Group of the selected fonts into a new, empty group; the group's folder.</summary>
     Private Function CopySelectedToNewGroup(ByVal pName As String) As String
         Dim sGroup As String = Path.Combine(oGlobal.FontGroupFolder, pName)
