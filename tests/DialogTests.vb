@@ -1,5 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
+Imports BrightIdeasSoftware
+Imports lorsarex
 Imports lorsarex.TaskDialog
 
 ''' <summary>The task dialog that the program asks its questions with.</summary>
@@ -21,6 +23,25 @@ Public Class DialogTests
         Assert.Equal(DialogResult.Yes, AnswerWith(Sub(f) f.AcceptButton.PerformClick(), eTaskDialogButtons.YesNo))
         Assert.Equal(DialogResult.No, AnswerWith(Sub(f) f.Close(), eTaskDialogButtons.YesNo))
         Assert.False(cTaskDialog.VerificationChecked)
+    End Sub
+
+    <Fact>
+    Public Sub CopyFontListTakesTheOtherDelimiterWhileItsBoxIsEmpty()
+        Dim ff As cFontFamily = FontFileFont("DejaVu Sans")
+        Dim oFFC As New cFontFamilyCollection
+        Dim lv As New ObjectListView
+        lv.AllColumns.Add(New OLVColumn With {.Text = "Name", .AspectName = "pFullName"})
+        lv.Columns.Add(lv.AllColumns(0))
+        lv.SetObjects({New cFontListviewItem(ff, oFFC.Add(ff))})
+        Using d As New frmCopyFontListNew(eFontListSelection.UninstalledFonts, lv, oFFC, frmCopyFontListNew.eFontListCopyTarget.ToClip, frmCopyFontListNew.eFontListCopySelection.All)
+            d.Show()
+            d.rdoComma.Checked = True
+            d.txtDelim.Text = ""
+            d.rdoOther.Checked = True
+            d.cmdOK.PerformClick()
+            Assert.Equal(DialogResult.OK, d.DialogResult)
+            Assert.Contains("DejaVu Sans", d.pStringData)
+        End Using
     End Sub
 
 End Class
