@@ -23,6 +23,11 @@ Public Class IndexTests
         c.IsBold = True
         Dim r = idx.pFontIndex.mFind(New ArrayList From {c}, cFontIndex.eAndOr.And)
         Assert.Equal({"dejavusans-bold.ttf"}, r.Select(Function(x) x.FileName.ToLower))
+        ' A font changed on disk is stored with its new stamp, so the next pass leaves it.
+        Dim sBold As String = Path.Combine(sDir, "DejaVuSans-Bold.ttf")
+        File.SetLastWriteTime(sBold, New Date(2020, 1, 2, 3, 4, 5))
+        idx.mFindFile(sBold, False, False, False)
+        Assert.Equal(New Date(2020, 1, 2, 3, 4, 5), idx.pFontIndex.mFind(sBold, False, False).FileStamp)
     End Sub
 
     <Fact>
