@@ -12,6 +12,15 @@ Public Class IndexTests
         For Each f In {"DejaVuSans.ttf", "DejaVuSans-Bold.ttf", "DejaVuSerif.ttf"}
             File.Copy("/usr/share/fonts/truetype/dejavu/" & f, Path.Combine(sDir, f), True)
         Next
+        ' A font whose OS/2 table is version 5, 100 bytes long, keeps its metrics.
+        Dim b As Byte() = File.ReadAllBytes("/usr/share/fonts/truetype/liberation/LiberationSans-Bold.ttf")
+        For i As Integer = 12 To 11 + 16 * (b(4) * 256 + b(5)) Step 16
+            If Text.Encoding.ASCII.GetString(b, i, 4) = "OS/2" Then
+                b(i + 15) = 100
+                b((b(i + 9) * 256 + b(i + 10)) * 256 + b(i + 11) + 1) = 5
+            End If
+        Next
+        File.WriteAllBytes(Path.Combine(sDir, "os2v5.ttf"), b)
         Dim idx As New cFontIndexer(False)
         Dim done As New Threading.ManualResetEvent(False)
         AddHandler idx.eIndexerStopped, Sub() done.Set()
@@ -23,6 +32,7 @@ Public Class IndexTests
         c.IsBold = True
         Dim r = idx.pFontIndex.mFind(New ArrayList From {c}, cFontIndex.eAndOr.And)
         Assert.Equal({"dejavusans-bold.ttf"}, r.Select(Function(x) x.FileName.ToLower))
+        Assert.Equal(700, idx.pFontIndex.mFind(Path.Combine(sDir, "os2v5.ttf"), False, False).Weight)
         ' A font changed on disk is stored with its new stamp, so the next pass leaves it.
         Dim sBold As String = Path.Combine(sDir, "DejaVuSans-Bold.ttf")
         File.SetLastWriteTime(sBold, New Date(2020, 1, 2, 3, 4, 5))
