@@ -32,6 +32,14 @@ Public Class FontViewTests
     End Sub
 
     <Fact>
+    Public Sub CompareTabIgnoresAPastedSizeThatIsNoNumber()
+        EnsureGlobals()
+        Using c As New ctlTabCompareFonts
+            c.cboFontSize.Text = "4x"
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WheelAfterSliderDragStepsFromTheDraggedSize()
         EnsureGlobals()
         Using c As New ctlTabSingle
