@@ -6,7 +6,7 @@
  *   what fontconfig lists, and, as Windows loads every registered font when a session starts, the
  *   font files that the registry's Fonts key names by their full path (Mono's registry, read from
  *   MONO_REGISTRY_PATH); a Type 1 font that a TrueType or OpenType twin stands for is left out, as
- *   Windows lists only the registered format. Add/RemoveFontResource(Ex)A add and take away font
+ *   Windows lists only the registered format. Add/RemoveFontResource(Ex)A and ...ExW add and take away font
  *   files for this process, any loaded one, with paths compared without case as Windows does.
  *   GetGlyphIndicesW and GetFontUnicodeRanges read the selected font's character map.
  * - Text drawn on a DC that Graphics.GetHdc handed out (Mono's is libgdiplus's own Graphics) goes
@@ -418,8 +418,10 @@ int RemoveFontResourceExA(const char *file, int fl, void *pdv) {
     return ok;
 }
 
-long AddFontResourceA(const char *file) { return AddFontResourceExA(file, 0, NULL); }
-long RemoveFontResourceA(const char *file) { return RemoveFontResourceExA(file, 0, NULL); }
+int AddFontResourceA(const char *file) { return AddFontResourceExA(file, 0, NULL); }
+int AddFontResourceExW(const char *file, int fl, void *pdv) { return AddFontResourceExA(file, fl, pdv); }
+int RemoveFontResourceExW(const char *file, int fl, void *pdv) { return RemoveFontResourceExA(file, fl, pdv); }
+int RemoveFontResourceA(const char *file) { return RemoveFontResourceExA(file, 0, NULL); }
 
 /* ---------- fonts, device contexts and the font selected into each */
 
@@ -748,6 +750,10 @@ int TextOutW(void *hdc, int x, int y, char *s, int n) {
     return 1;
 }
 int DeleteDC(int hdc) { return 1; }
+int ReleaseDC(void *hwnd, void *hdc) { return 1; }
+/* Mono's Bitmap.GetHicon hands out a libgdiplus copy of the bitmap as the icon; this frees it. */
+int GdipDisposeImage(void *image);
+int DestroyIcon(void *hicon) { return hicon && GdipDisposeImage(hicon) == 0; }
 
 intptr_t GetWindowDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }
 intptr_t GetDC(void *hwnd) { return __sync_add_and_fetch(&next_dc, 1); }
@@ -796,7 +802,7 @@ int DrawTextW(void *hdc, char *text, int n, RECT *rc, unsigned fmt) {
 /* ---------- windows and messages: no window of this host answers, so a message gets 0 */
 
 intptr_t SendMessage(void *hwnd, int msg, intptr_t wparam, void *lparam) { return 0; }
-intptr_t SendMessageTimeoutA(void *hwnd, int msg, void *wparam, void *lparam, int flags, int timeout, int result) { return 1; }
+intptr_t SendMessageTimeoutA(void *hwnd, int msg, void *wparam, void *lparam, int flags, int timeout, intptr_t *result) { return 1; }
 
 /* US layout: the character a virtual key gives, shifted when the Shift entry (16) is down. */
 int ToAsciiEx(int vk, int scan, const uint8_t *state, uint8_t *out, int flags, int hkl) {

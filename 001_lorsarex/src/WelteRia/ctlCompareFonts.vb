@@ -194,7 +194,9 @@ Public Class ctlCompareFonts
             _ItemHeight = CInt(_FontSize * pG.DpiY / 72!)
             _ItemHeight = CInt(_ItemHeight + _InfoFontSize * pG.DpiY / 72!)
             _ItemHeight += 6
+            pG.Dispose()
 
+            RecreateHandle()
             Refresh()
         End Set
     End Property
@@ -253,6 +255,7 @@ Public Class ctlCompareFonts
             sFontFile = _FontFamilyCollection.Item(nFontIndex).sFontFile
             nFontType = _FontFamilyCollection.Item(nFontIndex).nFontType
         Catch ex As Exception
+            mF1.Dispose()
             Exit Sub
         End Try
 

@@ -19,6 +19,7 @@ Public Class frmAddtoFontGroup
         InProgress = 2
         Done = 3
     End Enum
+    Private Declare Function ReleaseDC Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
 #Region "Property: pFonts"
     ''' <summary>
     ''' Holds cFontFamily items. lvFonts Tags index into this list, so it must not be reordered or
@@ -493,8 +494,8 @@ Public Class frmAddtoFontGroup
                 If ValidateFolder(sPath) Then
 
                     If installedCount > 0 Then
-                        sText = iFontCount & " font file" & IIf(iFontCount > 1, "s", "") & " will be uninstalled and moved to ""{0}"" " & _
-                                sTargetText & "."
+                        sText = iFontCount & " font file" & IIf(iFontCount > 1, "s", "") & " will be moved to ""{0}"" " & _
+                                sTargetText & ". " & installedCount & " installed font file" & IIf(installedCount > 1, "s", "") & " will be uninstalled first."
                     Else
                         sText = iFontCount & " font file" & IIf(iFontCount > 1, "s", "") & " will be moved to ""{0}"" " & _
                                 sTargetText & "."
@@ -876,6 +877,7 @@ Public Class frmAddtoFontGroup
         Logger = Nothing
         _FontManager = Nothing
         Result = Nothing
+        ReleaseDC(Me.pHostForm.Handle, hdc)
 
     End Sub
 
@@ -1106,7 +1108,11 @@ Public Class frmAddtoFontGroup
 
             Me.lvFolder.CreateNewFolder(True)
         Catch ex As Exception
-
+            Me.AcceptButton = Me.cmdOK
+            cTaskDialog.MessageBox(oGlobal.appName, _
+                    "Unable to create the new folder.", ex.Message, _
+                        "", "", "", _
+                     eTaskDialogButtons.OK, eSysIcons.Error, eSysIcons.Information)
         End Try
 
     End Sub
