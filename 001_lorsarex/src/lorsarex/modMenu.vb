@@ -73,10 +73,10 @@ Module modMenu
         Try
 
             ' cache the menu style used on this platform
-            lToolStyle = lorsarex.GetMenuStyle()
+            lMenuStyle = lorsarex.GetMenuStyle()
             ' A stored value outside the three listed styles matches no case, and the strips keep
             ' whatever renderer they already had.
-            Select Case lToolStyle
+            Select Case lMenuStyle
 
                 Case eToolstripStyle.Office2003, eToolstripStyle.Professional
 
@@ -84,17 +84,17 @@ Module modMenu
                     ' eToolstripStyle must keep the same numbers as the ToolStripRenderMode
                     ' members they stand for. Renumbering the enum would silently switch every
                     ' strip to a different built-in renderer.
-                    pForm.ToolStrip1.RenderMode = CType(lToolStyle, ToolStripRenderMode)
-                    pForm.mnuStrip.RenderMode = CType(lToolStyle, ToolStripRenderMode)
+                    pForm.ToolStrip1.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.mnuStrip.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
 
                     ' context menus
-                    pForm.ctlInstalledFonts.mnuContext.RenderMode = CType(lToolStyle, ToolStripRenderMode)
-                    pForm.ctlFontFiles.mnuContext.RenderMode = CType(lToolStyle, ToolStripRenderMode)
-                    pForm.ctlFontFiles.mnuFolderContext.RenderMode = CType(lToolStyle, ToolStripRenderMode)
-                    pForm.ctlFontGroups.mnuContext.RenderMode = CType(lToolStyle, ToolStripRenderMode)
-                    pForm.ctlFontGroups.mnuFolderContext.RenderMode = CType(lToolStyle, ToolStripRenderMode)
-                    pForm.ctlTabSingleChar.mnuContext.RenderMode = CType(lToolStyle, ToolStripRenderMode)
-                    pForm.ctlTabMultiChar.mnuContext.RenderMode = CType(lToolStyle, ToolStripRenderMode)
+                    pForm.ctlInstalledFonts.mnuContext.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.ctlFontFiles.mnuContext.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.ctlFontFiles.mnuFolderContext.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.ctlFontGroups.mnuContext.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.ctlFontGroups.mnuFolderContext.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.ctlTabSingleChar.mnuContext.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.ctlTabMultiChar.mnuContext.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
 
                 Case eToolstripStyle.Flat
 
@@ -131,12 +131,12 @@ Module modMenu
         Try
 
             ' cache the toolstrip style used on this platform
-            lMenuStyle = lorsarex.GetToolstripStyle()
-            Select Case lMenuStyle
+            lToolStyle = lorsarex.GetToolstripStyle()
+            Select Case lToolStyle
 
                 Case eToolstripStyle.Office2003, eToolstripStyle.Professional
 
-                    pForm.ToolStrip1.RenderMode = CType(lMenuStyle, ToolStripRenderMode)
+                    pForm.ToolStrip1.RenderMode = CType(lToolStyle, ToolStripRenderMode)
 
                 Case eToolstripStyle.Flat
 
@@ -216,14 +216,13 @@ Module modMenu
         pForm.picMove.Image = GetIcon(cIcons.eIcon.FileMove, lStyle, cIcons.eSize.s32)
         pForm.picLeave.Image = GetIcon(cIcons.eIcon.Folder, lStyle, cIcons.eSize.s32)
 
-        ' The variable names are swapped here: bm holds the 256 px image and bm256 holds the 48 px
-        ' one. The call still passes the 48 px image first and the 256 px image second, the same
-        ' order used in DrawIconToPictureBox.
-        bm = GetIcon(cIcons.eIcon.Trash, lStyle, cIcons.eSize.s256)
-        bm256 = GetIcon(cIcons.eIcon.Trash, lStyle, cIcons.eSize.s48)
+        ' The call passes the 48 px image first and the 256 px image second, the same order used
+        ' in DrawIconToPictureBox.
+        bm256 = GetIcon(cIcons.eIcon.Trash, lStyle, cIcons.eSize.s256)
+        bm = GetIcon(cIcons.eIcon.Trash, lStyle, cIcons.eSize.s48)
         ' Unlike DrawIconToPictureBox and SetPrintDialogIcons, there is no XP branch here. The
         ' header icon is always drawn through DrawScaledIcon.
-        Call lorsarex.DrawScaledIcon(bm256, bm, pForm.ctlDialogHeader.picIcon, 48)
+        Call lorsarex.DrawScaledIcon(bm, bm256, pForm.ctlDialogHeader.picIcon, 48)
 
         pForm.picLeave.BorderStyle = BorderStyle.None
         pForm.picDelete.BorderStyle = BorderStyle.None
@@ -249,9 +248,9 @@ Module modMenu
         pForm.picFolder.Image = GetIcon(cIcons.eIcon.FileCopy, lStyle, cIcons.eSize.s32)
         pForm.picLeave.Image = GetIcon(cIcons.eIcon.Folder, lStyle, cIcons.eSize.s32)
 
-        bm = GetIcon(cIcons.eIcon.FontsFolder, lStyle, cIcons.eSize.s256)
-        bm256 = GetIcon(cIcons.eIcon.FontsFolder, lStyle, cIcons.eSize.s48)
-        Call lorsarex.DrawScaledIcon(bm256, bm, pForm.ctlDialogHeader.picIcon, 48)
+        bm256 = GetIcon(cIcons.eIcon.FontsFolder, lStyle, cIcons.eSize.s256)
+        bm = GetIcon(cIcons.eIcon.FontsFolder, lStyle, cIcons.eSize.s48)
+        Call lorsarex.DrawScaledIcon(bm, bm256, pForm.ctlDialogHeader.picIcon, 48)
 
         pForm.picLeave.BorderStyle = BorderStyle.None
         pForm.picFontsFolder.BorderStyle = BorderStyle.None
