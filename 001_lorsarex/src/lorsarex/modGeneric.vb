@@ -6,8 +6,7 @@ Module modGeneric
 
     Public Function xxGetNameFromByteArray(ByVal src() As Byte) As String
 
-        Dim result As String = ""
-        Return result
+        Return ""
 
     End Function
 
@@ -15,7 +14,6 @@ Module modGeneric
     ''' Returns true if at least one item in the pLV.Items collection is checked. 
     ''' </summary>
     Public Function xxlvAtLeastOneSelected(ByVal pLV As ListView) As Boolean
-        Dim result As Boolean = False
         Dim listViewItem As ListViewItem
 
         ' Returns on the first checked item; the Selected state of items is never consulted, so a
@@ -24,7 +22,7 @@ Module modGeneric
             If listViewItem.Checked Then Return True
         Next
 
-        Return result
+        Return False
     End Function
 
     ''' <summary>
@@ -397,25 +395,21 @@ Module modGeneric
     ''' </summary>
     Public Function GetDpiScaleFactorX(ByVal pForm As Control) As Single
 
-        Dim factor As Single
         Dim dpi As Integer = modGeneric.GetDpiX(pForm)
 
         ' Determine a factor to multiply all control's dimensions and locations
         ' with:
-        factor = 100 * dpi / 96 / 100
-        Return factor
+        Return 100 * dpi / 96 / 100
 
     End Function
 
     Public Function GetDpiScaleFactorY(ByVal pForm As Control) As Single
 
-        Dim factor As Single
         Dim dpi As Integer = modGeneric.GetDpiY(pForm)
 
         ' Determine a factor to multiply all control's dimensions and locations
         ' with:
-        factor = 100 * dpi / 96 / 100
-        Return factor
+        Return 100 * dpi / 96 / 100
     End Function
     
     '' http://stackoverflow.com/questions/1922040/resize-an-image-c-sharp
@@ -445,14 +439,14 @@ Module modGeneric
                                ByVal pControl As PictureBox, ByVal pOriginalSize As Integer)
 
         Dim g As Graphics = pControl.CreateGraphics
-        Dim dpi16 As Integer = g.DpiY
+        Dim dpiY As Integer = g.DpiY
         Dim factorY As Single
         Dim factorX As Single
         Dim sScaleSpacer As String = ""
 
         ' Only exactly 96 dpi vertically skips scaling. Any other value, lower included, resizes
         ' the control.
-        If dpi16 = 96 Then
+        If dpiY = 96 Then
             ' don't scale anything
             ' set image as is and exit
             pControl.Image = pDefaultImage
@@ -531,7 +525,6 @@ Module modGeneric
         Dim g As Graphics = pButton.CreateGraphics
         Dim dpiY As Integer = g.DpiY
         Dim dpiX As Integer = g.DpiX
-        Dim imgScaled As Image
         Dim factorY As Single
         Dim factorX As Single
 
@@ -561,10 +554,8 @@ Module modGeneric
             Dim newW As Integer = w * factorX
             Dim newH As Integer = h * factorY
 
-            imgScaled = modGeneric.ScaleImage(pImageToScale, newW, newH)
-
             ' assign scaled image to button
-            pButton.Image = imgScaled
+            pButton.Image = modGeneric.ScaleImage(pImageToScale, newW, newH)
 
             g.Dispose()
 
@@ -578,10 +569,10 @@ Module modGeneric
     Public Sub ScalePictureBox(ByVal pb As PictureBox)
         ' The box must already sit on a form; FindForm returns Nothing otherwise.
         Dim frm As Form = pb.FindForm
-        Dim dpi96 As Integer = modGeneric.GetDpiY(frm)
-        Dim dpi96x As Integer = modGeneric.GetDpiX(frm)
+        Dim dpiY As Integer = modGeneric.GetDpiY(frm)
+        Dim dpiX As Integer = modGeneric.GetDpiX(frm)
 
-        If dpi96 = 96 Then
+        If dpiY = 96 Then
             Exit Sub
         End If
 
