@@ -731,7 +731,7 @@ Partial Public Class frmMain
 				sClipboardText = ctlTabFontInfo.rtfInfo.Text
 
 				oData.SetData(DataFormats.Text, sClipboardText)
-				oData.SetData(DataFormats.Rtf, Convert.ToString(sRichText))
+				oData.SetData(DataFormats.Rtf, sRichText)
 				Clipboard.SetDataObject(oData)
 				Exit Sub
 		End Select

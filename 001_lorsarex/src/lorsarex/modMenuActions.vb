@@ -84,7 +84,7 @@ Module modMenuActions
             .OverwritePrompt = True
             ' The dialog result is not checked. A cancel leaves FileName empty, which the test
             ' below relies on. From here sMSG holds the file path, not the empty-list message.
-            .ShowDialog(CType(pForm, IWin32Window))
+            .ShowDialog(pForm)
             sMSG = .FileName
         End With
         If sMSG.Length = 0 Then
