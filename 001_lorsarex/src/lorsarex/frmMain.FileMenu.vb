@@ -417,7 +417,7 @@ Partial Public Class frmMain
 		Dim sPath As String = Nothing ''print all fonts in selected folder if in Uninstalled Font Files tab
 		Dim oDir As New cDirectory
 		Dim nTotalNumber As Integer = 0 ''total number of fonts to print
-		Dim bCancel As Boolean = False
+		Dim bPrintNow As Boolean = False
 		Dim bIncludeSubfolders As Boolean = False
 		Dim oPFL As New cFontFamilyCollection
 
@@ -491,7 +491,7 @@ Partial Public Class frmMain
 			Case eFontListSelection.InstalledFonts
 				bIncludeSubfolders = False
 				oPFL = oInstalledFonts.pFontList
-				bCancel = True
+				bPrintNow = True
 
 			Case eFontListSelection.UninstalledFonts
 				bIncludeSubfolders = ctlFontFiles.pIncludeSubfoldersChecked
@@ -499,13 +499,13 @@ Partial Public Class frmMain
 				''be checked for this operation.
 				If bIncludeSubfolders Then
 					oPFL = oEnumFontFolder.pFontList
-					bCancel = True
+					bPrintNow = True
 				Else
 					AddHandler ctlFontFiles.eFinishedReadingFonts, AddressOf PrintAllFontsReadFontsFinished
 					' The handler is attached before the checkbox changes, so it is already in
 					' place when the re-read raises eFinishedReadingFonts.
 					ctlFontFiles.pIncludeSubfoldersChecked = True
-					bCancel = False
+					bPrintNow = False
 				End If
 
 			Case eFontListSelection.FontGroups
@@ -514,23 +514,23 @@ Partial Public Class frmMain
 				''be checked for this operation.
 				If bIncludeSubfolders Then
 					oPFL = oEnumFontGroup.pFontList
-					bCancel = True
+					bPrintNow = True
 				Else
 					AddHandler ctlFontGroups.eFinishedReadingFonts, AddressOf PrintAllFontsReadFontsFinished
 					ctlFontGroups.pIncludeSubfoldersChecked = True
-					bCancel = False
+					bPrintNow = False
 				End If
 
 			Case eFontListSelection.FontSearch
 				bIncludeSubfolders = False
 				oPFL = oEnumFontSearch.pFontList
 
-				bCancel = True
+				bPrintNow = True
 		End Select
 
-		' Here bCancel = True means the list is ready to print now. False means printing waits for
-		' eFinishedReadingFonts and PrintAllFontsReadFontsFinished.
-		If bCancel = False Then Exit Sub
+		' With bPrintNow False, printing waits for eFinishedReadingFonts and
+		' PrintAllFontsReadFontsFinished.
+		If bPrintNow = False Then Exit Sub
 
 		PrintAllFontsShowPrintDialog(oPFL)
 
