@@ -110,26 +110,18 @@ Partial Public Class frmMain
     ''' A value of -1 means no character was hit, and the event is then ignored.
     ''' </summary>
     Private Sub ctlTabMultiChar_PanelClick(ByRef pSelectedAnsiCode As Integer) Handles ctlTabMultiChar.PanelClick
-        Dim nCharValue As Integer
-
-        nCharValue = pSelectedAnsiCode
-
         If pSelectedAnsiCode = -1 Then Exit Sub
 
-        ctlTabSingleChar.pCharVal = nCharValue
+        ctlTabSingleChar.pCharVal = pSelectedAnsiCode
 
     End Sub
 
     Private Sub ctlTabMultiChar_PanelDoubleClick(ByRef pSelectedAnsiCode As Integer) Handles ctlTabMultiChar.PanelDoubleClick
-        Dim nCharValue As Integer
-
-        nCharValue = pSelectedAnsiCode
-
         If pSelectedAnsiCode = -1 Then Exit Sub
 
         ' The single-character tab is brought up first, then told which character to show.
         tabMain.SelectedTab = tabSingleChar
-        ctlTabSingleChar.pCharVal = nCharValue
+        ctlTabSingleChar.pCharVal = pSelectedAnsiCode
 
     End Sub
 
@@ -488,10 +480,7 @@ Partial Public Class frmMain
             nIndex = CType(oItem.RowObject, cFontListviewItem).pFontListIndex
 
             oFont = ctlInstalledFonts.EnumFonts.pFontList.Item(nIndex)
-            ' The literal 0 is the installed list's slot only while
-            ' eFontListSelection.InstalledFonts has the value 0, since the read below indexes by
-            ' enum value.
-            moFontSelectionArray(0) = oFont
+            moFontSelectionArray(eFontListSelection.InstalledFonts) = oFont
             End If
         End If
 
