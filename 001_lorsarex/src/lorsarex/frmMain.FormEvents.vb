@@ -313,7 +313,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub tabPreview_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles tabMain.SelectedIndexChanged
+    Private Sub tabMain_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles tabMain.SelectedIndexChanged
         Dim sTab As String = ""
 
         If tabMain.SelectedTab Is Nothing Then Exit Sub
