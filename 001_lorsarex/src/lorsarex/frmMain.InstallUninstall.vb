@@ -154,8 +154,8 @@ Partial Public Class frmMain
                 If bIsCheckbox = True Then
                     ' In checkbox mode a row counts as selected when it is checked. A row that is
                     ' only highlighted counts only when pSelectionCount is zero, so highlighting
-                    ' stands in for checking only while nothing is checked. The loop at 279 uses
-                    ' the same rule, and both loops must stay in step so that the system-font
+                    ' stands in for checking only while nothing is checked. The second loop below
+                    ' uses the same rule, and both loops must stay in step so that the system-font
                     ' check covers exactly the fonts passed to the dialog.
                     bThisItemSelected = (oListItem.Checked = True) Or ((oListItem.Selected = True) And (nCount = 0))
                 Else
