@@ -112,7 +112,7 @@ Partial Public Class frmMain
         ' Every value that the dialog may change is captured before it opens, so only settings
         ' that actually changed trigger work after OK.
         Dim lbIsShowingFontPath As Boolean = oGlobal.Settings.GetBool(SettingKey.ShowFullPath)
-        Dim bShowPathChanged As Boolean = False
+        Dim bShowFullPath As Boolean = False
         Dim lsOldFontGroupFolder As String = oGlobal.FontGroupFolder
         Dim lsOldTabOrder As String = oGlobal.Settings.GetString(SettingKey.TabOrder)
         Dim lsTabOrder As String = ""
@@ -153,8 +153,8 @@ Partial Public Class frmMain
                     RestoreTabOrder()
                 End If
 
-                bShowPathChanged = oGlobal.Settings.GetBool(SettingKey.ShowFullPath)
-                If lbIsShowingFontPath <> bShowPathChanged Then
+                bShowFullPath = oGlobal.Settings.GetBool(SettingKey.ShowFullPath)
+                If lbIsShowingFontPath <> bShowFullPath Then
                     ctlInstalledFonts.mRefreshFontPaths()
                     ctlFontFiles.mRefreshFontPaths()
                 End If
@@ -286,13 +286,13 @@ Partial Public Class frmMain
             For lnLoop = 0 To tabMain.TabPages.Count - 1
                 lsTabName = tabMain.TabPages.Item(lnLoop).Text.ToLower
                 Select Case lsTabName
-                    Case TabNameStrings.TAB_SINGLE.ToLower : lsTabs &= CStr(0) & ","
-                    Case TabNameStrings.TAB_MULTI.ToLower : lsTabs &= CStr(1) & ","
-                    Case TabNameStrings.TAB_TEXT.ToLower : lsTabs &= CStr(2) & ","
-                    Case TabNameStrings.TAB_KEYBOARD.ToLower : lsTabs &= CStr(3) & ","
-                    Case TabNameStrings.TAB_FONTINFO.ToLower : lsTabs &= CStr(4) & ","
-                    Case TabNameStrings.TAB_COMPARE.ToLower : lsTabs &= CStr(5) & ","
-                    Case TabNameStrings.TAB_COMPARE_SELECTED.ToLower : lsTabs &= CStr(6) & ","
+                    Case TabNameStrings.TAB_SINGLE.ToLower : lsTabs &= CInt(TABORDER.enumTabOrder.tabSingle) & ","
+                    Case TabNameStrings.TAB_MULTI.ToLower : lsTabs &= CInt(TABORDER.enumTabOrder.tabMulti) & ","
+                    Case TabNameStrings.TAB_TEXT.ToLower : lsTabs &= CInt(TABORDER.enumTabOrder.tabText) & ","
+                    Case TabNameStrings.TAB_KEYBOARD.ToLower : lsTabs &= CInt(TABORDER.enumTabOrder.tabKeyboard) & ","
+                    Case TabNameStrings.TAB_FONTINFO.ToLower : lsTabs &= CInt(TABORDER.enumTabOrder.tabFontInfo) & ","
+                    Case TabNameStrings.TAB_COMPARE.ToLower : lsTabs &= CInt(TABORDER.enumTabOrder.tabFontList) & ","
+                    Case TabNameStrings.TAB_COMPARE_SELECTED.ToLower : lsTabs &= CInt(TABORDER.enumTabOrder.tabCompareSelected) & ","
                 End Select
             Next
 
@@ -317,7 +317,7 @@ Partial Public Class frmMain
         Dim loTextTab As TabPage = Me.tabText
         Dim loKeyboardTab As TabPage = Me.tabKeyboard
         Dim loInfoTab As TabPage = Me.tabInfo
-        Dim loSelectedTab As TabPage = Me.tabCompare
+        Dim loCompareTab As TabPage = Me.tabCompare
         Dim loCompareSelectedTab As TabPage = Me.tabCompareSelected
 
         Dim lsTabArray() As String
@@ -348,13 +348,13 @@ Partial Public Class frmMain
                 ' An index outside 0 to 6 adds no page, and a non-numeric entry throws. Either way
                 ' the default order is restored below.
                 Select Case CInt(lsTabArray(lnLoop))
-                    Case 0 : tabMain.TabPages.Add(loSingleCharTab)
-                    Case 1 : tabMain.TabPages.Add(loMultiCharTab)
-                    Case 2 : tabMain.TabPages.Add(loTextTab)
-                    Case 3 : tabMain.TabPages.Add(loKeyboardTab)
-                    Case 4 : tabMain.TabPages.Add(loInfoTab)
-                    Case 5 : tabMain.TabPages.Add(loSelectedTab)
-                    Case 6 : tabMain.TabPages.Add(loCompareSelectedTab)
+                    Case TABORDER.enumTabOrder.tabSingle : tabMain.TabPages.Add(loSingleCharTab)
+                    Case TABORDER.enumTabOrder.tabMulti : tabMain.TabPages.Add(loMultiCharTab)
+                    Case TABORDER.enumTabOrder.tabText : tabMain.TabPages.Add(loTextTab)
+                    Case TABORDER.enumTabOrder.tabKeyboard : tabMain.TabPages.Add(loKeyboardTab)
+                    Case TABORDER.enumTabOrder.tabFontInfo : tabMain.TabPages.Add(loInfoTab)
+                    Case TABORDER.enumTabOrder.tabFontList : tabMain.TabPages.Add(loCompareTab)
+                    Case TABORDER.enumTabOrder.tabCompareSelected : tabMain.TabPages.Add(loCompareSelectedTab)
                 End Select
             Next
             ' The order is kept only if exactly seven pages were added. Any other count rebuilds
@@ -371,7 +371,7 @@ Partial Public Class frmMain
             tabMain.TabPages.Add(loTextTab)
             tabMain.TabPages.Add(loKeyboardTab)
             tabMain.TabPages.Add(loInfoTab)
-            tabMain.TabPages.Add(loSelectedTab)
+            tabMain.TabPages.Add(loCompareTab)
             tabMain.TabPages.Add(loCompareSelectedTab)
         End If
         tabMain.ResumeLayout()
