@@ -669,10 +669,10 @@ Partial Public Class ctlFontFiles
                 ' but unchecked item counts only when nothing is checked. For example, 2 checked
                 ' and 1 other selected gives 2 fonts; 0 checked and 3 selected gives 3.
                 bSelected = (oFLVItem.Checked) Or _
-                    (CBool(oFLVItem.Selected)) And _
+                    (oFLVItem.Selected) And _
                     (nNumCheckedItems = 0)
             Else
-                bSelected = CBool(oFLVItem.Selected)
+                bSelected = oFLVItem.Selected
             End If
 
             If bSelected Then

@@ -16,7 +16,7 @@ Partial Public Class ctlFontFiles
       End Set
    End Property
 
-   Dim _WTF As Boolean = False
+   Dim _RestoringSelectedFolder As Boolean = False
 
 #Region "public properties"
 
@@ -749,7 +749,7 @@ Partial Public Class ctlFontFiles
          SetPathCosmetics(sPath)
          Me.lvTree.Focus()
 
-         If _WTF Then _WTF = False
+         If _RestoringSelectedFolder Then _RestoringSelectedFolder = False
 
       End If
 
@@ -800,8 +800,8 @@ Partial Public Class ctlFontFiles
       bIsFileSystem = NodeIsFileSystem(node)
 
       bIsFolder = node.IsFolder
-      bIsFolderLink = ((node.GetAttributes(&H40000) And &H40000) <> 0)
-      bIsSpecialFolder = node.IsSpecialFolder(CType(17, SpecialFolders))
+      bIsFolderLink = ((node.GetAttributes(NodeAttributes.Link) And NodeAttributes.Link) <> 0)
+      bIsSpecialFolder = node.IsSpecialFolder(SpecialFolders.Drives)
 
       ' this stuff only for fonts group console page
       bIsMsFonts = False
@@ -966,7 +966,7 @@ Partial Public Class ctlFontFiles
       ' restore the south status
       oForm1.oStatus.State = StatusBarState.Normal
 
-      If _WTF Then
+      If _RestoringSelectedFolder Then
          If ctlFLV.lv.Items.Count > 0 Then SetFont()
       End If
 

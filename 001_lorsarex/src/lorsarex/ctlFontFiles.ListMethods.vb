@@ -21,7 +21,7 @@ Partial Public Class ctlFontFiles
             Select Case _SelectedFont.nFontType
                 Case eFontType.OpenType, eFontType.TrueType, eFontType.TrueTypeFontCollection
                     sFontFullname = _SelectedFont.pFullName
-                    nTotFonts = AddFontResourceEx(sFontFile, 16, IntPtr.Zero)
+                    nTotFonts = AddFontResourceEx(sFontFile, FR_PRIVATE, IntPtr.Zero)
                     bRet = (nTotFonts > 0)
                 Case eFontType.Type1
                     ' For Type 1 fonts, AddFontResourceEx takes the metric file and the outline
@@ -29,7 +29,7 @@ Partial Public Class ctlFontFiles
                     ' string, because removal only matches a resource added under the same name
                     ' and flags.
                     Dim s As String = sMetricFile & "|" & sFontFile
-                    nTotFonts = AddFontResourceEx(s, 16, IntPtr.Zero)
+                    nTotFonts = AddFontResourceEx(s, FR_PRIVATE, IntPtr.Zero)
                     bRet = (nTotFonts > 0)
             End Select
             ' Re-enumerates only when at least one font resource was actually added.
@@ -55,7 +55,7 @@ Partial Public Class ctlFontFiles
             End Select
             ' Name and flags must be identical to those passed to AddFontResourceEx in
             ' InstallCurrentFont, or nothing is removed.
-            nTotFonts = RemoveFontResourceEx(sFontFile, 16, IntPtr.Zero)
+            nTotFonts = RemoveFontResourceEx(sFontFile, FR_PRIVATE, IntPtr.Zero)
             Debug.Print("ctlFontFiles_UninstallCurrentFont - " & sFontFile)
         End If
     End Sub
@@ -218,18 +218,18 @@ Partial Public Class ctlFontFiles
     Public Function RemoveListItemFromListView(ByVal pFontFile As String) As Boolean
         Dim bRet As Boolean = False
         Dim nIndex As Integer
-        Dim fIndex As cFontFamily
+        Dim oFont As cFontFamily
         With ctlFLV.lv
             ' Exit For after the removal is required, since modifying Items invalidates this
             ' enumeration. Only the first row whose bare file name matches, case-insensitively and
             ' ignoring the folder, is removed.
             For Each li As ListViewItem In .Items
                 nIndex = GetFontFamilyListIndex(li)
-                fIndex = _EnumFontFolder.pFontList(nIndex)
-                Dim sFile1 As String = System.IO.Path.GetFileName(fIndex.pFontFile)
+                oFont = _EnumFontFolder.pFontList(nIndex)
+                Dim sFile1 As String = System.IO.Path.GetFileName(oFont.pFontFile)
                 Dim sFile2 As String = System.IO.Path.GetFileName(pFontFile)
                 If sFile1.ToLower = sFile2.ToLower Then
-                    EnumFontFolder.pFontList.Remove(fIndex)
+                    EnumFontFolder.pFontList.Remove(oFont)
                     .Items.Remove(li)
                     .Refresh()
                     bRet = True
@@ -244,13 +244,11 @@ Partial Public Class ctlFontFiles
     ''' nIndex is a row position in lv.Items (display order), not an index into pFontList.
     ''' </summary>
     Public Function RemoveListItemFromListView(ByVal nIndex As Integer) As Boolean
-        Dim bRet As Boolean = False
         Dim oitem As BrightIdeasSoftware.OLVListItem = ctlFLV.lv.Items(nIndex)
         Dim nListIndex As Integer = GetFontFamilyListIndex(oitem)
         Dim oFont As cFontFamily = _EnumFontFolder.pFontList(nListIndex)
         EnumFontFolder.pFontList.Remove(oFont)
-        bRet = ctlFLV.mRemoveListItem(oitem)
-        Return bRet
+        Return ctlFLV.mRemoveListItem(oitem)
     End Function
 
     Public Function mMarkFontsAsInstalledByIndex(ByVal pIndex As Integer, ByVal pFontManager As cFontManager) As Boolean
@@ -338,12 +336,12 @@ Partial Public Class ctlFontFiles
         Dim nListItem As Integer
         Dim bRes As Boolean
 
-        Dim bSuccess As Boolean = False
-        Dim bX As Boolean = False
+        Dim bMetricFileDeleted As Boolean = False
+        Dim bFontFileDeleted As Boolean = False
         Dim sErrMsg As String = ""
         Dim sStackTrace As String = ""
 
-        Dim ex As frmException
+        Dim oException As frmException
 
         Dim nInstalledFonts As Integer = 0
         Dim arrFonts() As String
@@ -462,8 +460,8 @@ Partial Public Class ctlFontFiles
         ' font file and its metric file are gone, and the first failure shows the error dialog and
         ' stops. Rows removed before the failure stay removed, and later files are left on disk.
         For nListItem = 0 To arrItems.Count - 1
-            bX = False
-            bSuccess = False
+            bFontFileDeleted = False
+            bMetricFileDeleted = False
             sErrMsg = ""
             sStackTrace = ""
             ' Entries were stored as "font|metric", so an empty metric still yields two elements:
@@ -475,30 +473,30 @@ Partial Public Class ctlFontFiles
             If sFile.Length > 0 Then
                 Try
                     System.IO.File.Delete(sFile)
-                    bX = True
+                    bFontFileDeleted = True
                 Catch ex1 As Exception
-                    bX = False
+                    bFontFileDeleted = False
                     sErrMsg = ex1.Message
                     sStackTrace = ex1.StackTrace
                     sResult = sFile
                 End Try
             Else
-                bX = True
+                bFontFileDeleted = True
             End If
             If sMetricFile.Length > 0 Then
                 Try
                     System.IO.File.Delete(sMetricFile)
-                    bSuccess = True
+                    bMetricFileDeleted = True
                 Catch ex2 As Exception
-                    bSuccess = False
+                    bMetricFileDeleted = False
                     sErrMsg = ex2.Message
                     sStackTrace = ex2.StackTrace
                     sResult = sMetricFile
                 End Try
             Else
-                bSuccess = True
+                bMetricFileDeleted = True
             End If
-            If bX And bSuccess Then
+            If bFontFileDeleted And bMetricFileDeleted Then
                 olvi = arrListItems(nListItem)
                 ' Uses olvi.Index at removal time rather than a position saved earlier, because
                 ' each earlier removal shifts the rows after it.
@@ -506,10 +504,10 @@ Partial Public Class ctlFontFiles
             Else
                 sMsg = "Error deleting font file."
                 sMsg2 = "Printer's Apprentice could not delete the following file: " & vbCrLf & vbCrLf & sResult & "."
-                ex = New frmException(sMsg, sMsg2, "ctlFontFiles.mnuDelete_Click()", _
+                oException = New frmException(sMsg, sMsg2, "ctlFontFiles.mnuDelete_Click()", _
                                         sErrMsg, sStackTrace)
-                ex.ShowDialog()
-                ex = Nothing
+                oException.ShowDialog()
+                oException = Nothing
                 Exit For
             End If
         Next nListItem
@@ -567,9 +565,8 @@ Partial Public Class ctlFontFiles
     End Sub
 
     Public Sub mRestoreSettings()
-        Dim bX As Boolean = False
-        Dim bY As Boolean = False
-        Dim bZ As Boolean = False
+        Dim bFontFilesPropertiesVisible As Boolean = False
+        Dim bFontGroupsPropertiesVisible As Boolean = False
         Dim nTemp As Integer = 0
 
         Dim frm As frmMain = Nothing
@@ -592,10 +589,10 @@ Partial Public Class ctlFontFiles
         Select Case _Mode
             Case eFontListSelection.UninstalledFonts
                 ctlFLV.mRestoreColumnWidths()
-                bX = oGlobal.Settings.GetBool(SettingKey.fontfilesPropertySheetVisible, True)
-                spcBottom.Panel2Collapsed = Not bX
+                bFontFilesPropertiesVisible = oGlobal.Settings.GetBool(SettingKey.fontfilesPropertySheetVisible, True)
+                spcBottom.Panel2Collapsed = Not bFontFilesPropertiesVisible
                 If IsNothing(frm) = False Then
-                    frm.mnuViewFontFilesFontProperties.Checked = bX
+                    frm.mnuViewFontFilesFontProperties.Checked = bFontFilesPropertiesVisible
                 End If
                 nTemp = oGlobal.Settings.GetInt(SettingKey.fontfilesSplitterTopPos)
                 ' Zero or negative means no saved position. SplitterDistance throws for values the
@@ -621,10 +618,10 @@ Partial Public Class ctlFontFiles
                 spcBottom.FixedPanel = Windows.Forms.FixedPanel.Panel2
             Case eFontListSelection.FontGroups
                 ctlFLV.mRestoreColumnWidths()
-                bY = oGlobal.Settings.GetBool(SettingKey.fontgroupsPropertySheetVisible, True)
-                spcBottom.Panel2Collapsed = Not bY
+                bFontGroupsPropertiesVisible = oGlobal.Settings.GetBool(SettingKey.fontgroupsPropertySheetVisible, True)
+                spcBottom.Panel2Collapsed = Not bFontGroupsPropertiesVisible
                 If IsNothing(frm) = False Then
-                    frm.mnuViewFontGroupsFontProperties.Checked = bY
+                    frm.mnuViewFontGroupsFontProperties.Checked = bFontGroupsPropertiesVisible
                 End If
                 nTemp = oGlobal.Settings.GetInt(SettingKey.fontgroupsSplitterTopPos)
                 ' The integer converts to Boolean here, so only zero is skipped and negative
@@ -654,7 +651,7 @@ Partial Public Class ctlFontFiles
 
         ' With no saved folder, _SelectedPathRestored is left unchanged.
         If s.Length = 0 Then Exit Sub
-        _WTF = True
+        _RestoringSelectedFolder = True
         Try
             If IO.Directory.Exists(s) Then
                 Me.lvTree.SelectNode(s, True, True)
