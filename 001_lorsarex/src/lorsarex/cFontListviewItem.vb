@@ -495,8 +495,7 @@ Public Class cFontListviewItem
     End Property
 
     ''' <summary>
-    ''' The style-flag getters below use the same character as a literal rather than this constant,
-    ''' so the two must be changed together.
+    ''' The style-flag getters below show this character for a set flag.
     ''' </summary>
     Private Const STYLE_FLAG_CHAR As String = "•"
     Public ReadOnly Property pStyleFlagCharacter As String
@@ -510,7 +509,7 @@ Public Class cFontListviewItem
     ''' </summary>
     Public ReadOnly Property pIsRegular As String
         Get
-            Return IIf(_IsRegular, "•", "")
+            Return IIf(_IsRegular, STYLE_FLAG_CHAR, "")
         End Get
     End Property
     Public ReadOnly Property pIsRegularFlag As Boolean
@@ -520,7 +519,7 @@ Public Class cFontListviewItem
     End Property
     Public ReadOnly Property pIsBold As String
         Get
-            Return IIf(_IsBold, "•", "")
+            Return IIf(_IsBold, STYLE_FLAG_CHAR, "")
         End Get
     End Property
     Public ReadOnly Property pIsBoldFlag As Boolean
@@ -530,7 +529,7 @@ Public Class cFontListviewItem
     End Property
     Public ReadOnly Property pIsItalic As String
         Get
-            Return IIf(_IsItalic, "•", "")
+            Return IIf(_IsItalic, STYLE_FLAG_CHAR, "")
         End Get
     End Property
     Public ReadOnly Property pIsItalicFlag As Boolean
@@ -540,7 +539,7 @@ Public Class cFontListviewItem
     End Property
     Public ReadOnly Property pIsStrikeThrough As String
         Get
-            Return IIf(_IsStrikethrough, "•", "")
+            Return IIf(_IsStrikethrough, STYLE_FLAG_CHAR, "")
         End Get
     End Property
     Public ReadOnly Property pIsStrikeThroughFlag As Boolean
@@ -550,7 +549,7 @@ Public Class cFontListviewItem
     End Property
     Public ReadOnly Property pIsUnderline As String
         Get
-            Return IIf(_IsUnderline, "•", "")
+            Return IIf(_IsUnderline, STYLE_FLAG_CHAR, "")
         End Get
     End Property
     Public ReadOnly Property pIsUnderlineFlag As Boolean

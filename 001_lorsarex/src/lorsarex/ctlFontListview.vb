@@ -581,22 +581,22 @@ Public Class ctlFontListview
     End Function
 
     Public Function mRemoveListViewItemByFontListIndex(pFontListIndex As Integer) As Boolean
-        Dim a As List(Of cFontListviewItem) = New List(Of cFontListviewItem)
+        Dim mylist As List(Of cFontListviewItem) = New List(Of cFontListviewItem)
         Dim intCountDeleted As Integer = 0
 
         For Each o As cFontListviewItem In lv.Objects
             If pFontListIndex = o.pFontListIndex Then
-                a.Add(o)
+                mylist.Add(o)
             End If
         Next
         ' Removal runs after the scan for the same reason as in mRemoveListViewItemByFileName.
         ' Duplicate indexes are all removed.
-        For Each o As cFontListviewItem In a
+        For Each o As cFontListviewItem In mylist
             intCountDeleted += 1
             lv.RemoveObject(o)
         Next
 
-        a = Nothing
+        mylist = Nothing
 
         Return intCountDeleted > 0
 
@@ -645,15 +645,15 @@ Public Class ctlFontListview
     End Function
 
     Public Sub mSelectFontsByVendor(pVendor As String)
-        Dim a As String = ""
+        Dim sVendor As String = ""
         Dim bSelect As Boolean = False
         Dim lviFont As cFontListviewItem = Nothing
 
         For Each li As OLVListItem In lv.Items
             lviFont = li.RowObject
-            a = lviFont.pVendor
+            sVendor = lviFont.pVendor
             ' A row or argument whose vendor is Nothing throws here.
-            bSelect = (a.ToLower = pVendor.ToLower)
+            bSelect = (sVendor.ToLower = pVendor.ToLower)
             li = lv.ModelToItem(lviFont)
             ' Every row is set, so rows of other vendors are unchecked or deselected. The match is
             ' exact apart from case.
@@ -988,28 +988,22 @@ Public Class ctlFontListview
     ''' </summary>
     Private Function delColName(pRow As Object) As Integer
 
-        Dim rtn As Integer = 0
         Dim fontobject As cFontListviewItem = CType(pRow, cFontListviewItem)
 
-        rtn = fontobject.pIcon
-        Return rtn
+        Return fontobject.pIcon
 
     End Function
 
     Private Function delColInstalled(pRow As Object) As Integer
-        Dim rtn As Integer = 0
         Dim fontobject As cFontListviewItem = CType(pRow, cFontListviewItem)
-        rtn = fontobject.pInstalledIcon
-        Return rtn
+        Return fontobject.pInstalledIcon
     End Function
 
     Private Function delColHidden(pRow As Object) As Integer
-        Dim rtn As Integer = 0
         Dim fontobject As cFontListviewItem = CType(pRow, cFontListviewItem)
         Dim rowobject As String = ""
-        rtn = fontobject.pHiddenIcon
 
-        Return rtn
+        Return fontobject.pHiddenIcon
 
     End Function
 
@@ -1029,12 +1023,9 @@ Public Class ctlFontListview
     End Function
 
     Private Function delColSystem(pRow As Object) As Integer
-        Dim rtn As Integer = 0
         Dim fontobject As cFontListviewItem = CType(pRow, cFontListviewItem)
 
-        rtn = fontobject.pSystemIcon
-
-        Return rtn
+        Return fontobject.pSystemIcon
     End Function
 
     Private Function delColTest(e As System.EventArgs, g As Graphics, r As Rectangle, pRow As Object) As Boolean
@@ -1056,15 +1047,15 @@ Public Class ctlFontListview
     ''' row.
     ''' </summary>
     Private Function delColSize(pRowObject As Object) As String
-        Dim fs As String = ""
-        Dim fn As Integer = CType(pRowObject, Integer)
+        Dim sSize As String = ""
+        Dim nSize As Integer = CType(pRowObject, Integer)
         ' A size of zero or less leaves the cell empty instead of showing "0k".
-        If fn > 0 Then
+        If nSize > 0 Then
             ' CInt rounds half to even, so 1536 bytes gives "2k" and 2560 bytes also gives "2k".
             ' 300 bytes gives "0k".
-            fs = CInt(fn / 1024).ToString & "k"
+            sSize = CInt(nSize / 1024).ToString & "k"
         End If
-        Return fs
+        Return sSize
     End Function
 
     Private Sub lv_FormatRow(sender As Object, e As FormatRowEventArgs) Handles lv.FormatRow

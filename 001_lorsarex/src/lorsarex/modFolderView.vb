@@ -54,13 +54,10 @@ Module modFolderView
 	'	special folder return false for Application Data.
 	Public Function NodeIsSystemFolder(ByVal pNode As FOVTreeNode) As Boolean
 		' 8/19/2017
-		Dim pResult As Boolean = False
 		Dim pPath As String = ""
 
 		' The desktop node returns True even when no special folder matches.
-		pResult = (pNode.IsDesktop) Or (NodeIsSpecialFolder(pNode))
-
-		Return pResult
+		Return (pNode.IsDesktop) Or (NodeIsSpecialFolder(pNode))
 	End Function
 
 	Public Function NodeIsSpecialFolder(ByVal pNode As FOVTreeNode) As Boolean
@@ -84,7 +81,7 @@ Module modFolderView
 
 		' In addition, we can try VB.Net environment
 		' if node is a file system node and FolderView does not identify it, then 
-		If ((Not pResult) And NodeIsFileSystem(pNode)) Then
+		If ((Not pResult) And pNodeIsFilesysType) Then
 			' The second pass runs only for file-system nodes. It compares the node path, ignoring
 			' case, with each .NET special folder path. A folder that does not exist on this
 			' machine yields an empty path.
