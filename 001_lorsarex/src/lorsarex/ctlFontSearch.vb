@@ -257,7 +257,7 @@ Public Class ctlFontSearch
             mUpdateStatusBar()
         End If
     End Sub
-    Private Sub ctlSearchUI_Text() Handles ctlSearchUI.eSearchButtonClicked
+    Private Sub ctlSearchUI_eSearchButtonClicked() Handles ctlSearchUI.eSearchButtonClicked
         Dim oForm As frmMain = Nothing
         Dim oFC As ctlFontSearch = Nothing
 
@@ -488,7 +488,7 @@ Public Class ctlFontSearch
         ctlFLV.mRestoreColumnWidths()
 
         ' Setting pSelectionMode also switches the list's checkboxes on or off.
-        pSelectionMode = CInt(oGlobal.Settings.GetInt(SettingKey.SelectionMode))
+        pSelectionMode = oGlobal.Settings.GetInt(SettingKey.SelectionMode)
 
         bVisible = oGlobal.Settings.GetBool(SettingKey.searchPropertySheetVisible, True)
         spcBottom.Panel2Collapsed = Not bVisible
@@ -933,7 +933,7 @@ Public Class ctlFontSearch
 
         Dim bValid As Boolean = False
         Dim nOrigListIndex As Integer = -1
-        Dim bStoredFolder As Boolean = False
+        Dim bFamilyAdd As Boolean = False
         Dim nTotalItems As Integer
         Dim sMessage As String = ""
         Dim sRecommendation As String = ""
@@ -1016,7 +1016,7 @@ Public Class ctlFontSearch
 
 
         For Each oCheckedLI In oLV.Items
-            bStoredFolder = False
+            bFamilyAdd = False
 
             If bChecked Then
                 ' In checkbox mode checked rows are taken, and selected rows count only when
@@ -1032,15 +1032,15 @@ Public Class ctlFontSearch
                 oFF = oFonts.Item(nOrigListIndex)
 
                 ' Only types stored as files are passed on; PrinterDevice and any type not listed
-                ' here leave bStoredFolder False and are skipped.
+                ' here leave bFamilyAdd False and are skipped.
                 Select Case oFF.nFontType
                     Case eFontType.Raster, eFontType.Vector, eFontType.TrueType, eFontType.OpenType, eFontType.Type1
-                        bStoredFolder = True
+                        bFamilyAdd = True
                     Case eFontType.PrinterDevice
-                        bStoredFolder = False
+                        bFamilyAdd = False
                 End Select
 
-                If bStoredFolder Then
+                If bFamilyAdd Then
                     frm.pFonts.Add(oFF)
                 End If
 

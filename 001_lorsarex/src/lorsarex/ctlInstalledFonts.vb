@@ -134,7 +134,7 @@ Public Class ctlInstalledFonts
         Dim li As ListViewItem = Me.ctlFLV.lv.Items(e.Index)
         ' e.NewValue is a CheckState. Unchecked (0) converts to False, while Checked (1) and
         ' Indeterminate (2) both convert to True, so an indeterminate item counts as checked.
-        Dim bChecked As Boolean = CType(CType(e.NewValue, Boolean), Boolean)
+        Dim bChecked As Boolean = CType(e.NewValue, Boolean)
 
         RaiseEvent FontCheckChanged(li, bChecked, Me.IsMassSelecting)
         ' This is a running count: +1 on check and -1 on uncheck. It stays correct only if every
@@ -308,7 +308,7 @@ Public Class ctlInstalledFonts
     Public Sub ReadFonts()
         Dim pAppForm As frmMain = _ParentForm
 
-        _bShowHiddenFonts = CType(oGlobal.Settings.GetBool(SettingKey.Windows7ShowHiddenFonts, False), Boolean)
+        _bShowHiddenFonts = oGlobal.Settings.GetBool(SettingKey.Windows7ShowHiddenFonts, False)
         ' Only the initial read creates a startup log. Later reads log only if a logger was
         ' supplied through pLogger.
         If Me.ReadMode = FontReadMode.Initial Then
@@ -354,7 +354,6 @@ Public Class ctlInstalledFonts
     Public Function RemoveListViewItemByFileName(ByVal pFileName As String, ByVal pComparePath As Boolean) As Boolean
         Dim bResult1 As Boolean = False
         Dim bResult2 As Boolean = False
-        Dim bResult As Boolean = False
 
         'Die First on the font list. Then each thing that copied a reference to the font
         'die last on the GUI that is watching the parent who is now dead.
@@ -369,12 +368,11 @@ Public Class ctlInstalledFonts
         'fonts collection and we will have an emptyReference. This is not easy to replicate.
         cEnumFonts.pFontRegistry.mRefresh(False)
 
-        bResult = bResult1 And bResult2
-        Return bResult
+        Return bResult1 And bResult2
     End Function
 
     Public Sub mRefreshFontPaths()
-        Dim bShowFullPath As Boolean = CType(oGlobal.Settings.GetBool(SettingKey.ShowFullPath), Boolean)
+        Dim bShowFullPath As Boolean = oGlobal.Settings.GetBool(SettingKey.ShowFullPath)
 
         ctlFLV.pShowFullpath = bShowFullPath
     End Sub
@@ -473,7 +471,7 @@ Public Class ctlInstalledFonts
     '               in the status bar.
     '-------------------------------------------------------------------------------------
     Private Sub FontEnumEnd(ByVal pIndex As Integer, ByVal pTotal As Integer) Handles _EnumFonts.FontEnumEnd
-        Dim crsOrigin As Cursor = CType(Me.Cursor, Cursor)
+        Dim crsOrigin As Cursor = Me.Cursor
         'Return a percentage value
         Dim iValue As Integer = 0 'Value Integer between 0 and 100
 
@@ -640,7 +638,7 @@ Public Class ctlInstalledFonts
         ' count.
         Me.pSelectionMode = CType(oGlobal.Settings.GetInt(SettingKey.SelectionMode), eLvSelectionMode)
 
-        bVisible = CType(oGlobal.Settings.GetBool(SettingKey.installedPropertySheetVisible, True), Boolean)
+        bVisible = oGlobal.Settings.GetBool(SettingKey.installedPropertySheetVisible, True)
         ' This sets the panel directly, so _FontPropertiesVisible is not updated from the stored
         ' setting.
         Me.SplitContainer.Panel2Collapsed = Not bVisible
@@ -877,9 +875,9 @@ Public Class ctlInstalledFonts
             End If
 
             If bAdd Then
-                Dim iH As Integer = CType(li.RowObject, cFontListviewItem).pFontListIndex
+                Dim iFontListIndex As Integer = CType(li.RowObject, cFontListviewItem).pFontListIndex
 
-                ff = ffc.Item(iH)
+                ff = ffc.Item(iFontListIndex)
 
                 ' Only types stored as files are passed on; PrinterDevice and any type not listed
                 ' here leave bFamilyAdd False and are skipped.

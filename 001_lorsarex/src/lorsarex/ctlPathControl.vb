@@ -77,7 +77,7 @@ Public Class ctlPathControl
         Me.Invalidate()
     End Sub
 
-    Private Sub Form1_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+    Private Sub ctlPathControl_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         Dim rect As Rectangle = Me.ClientRectangle
         ControlPaint.DrawBorder3D(e.Graphics, rect, Border3DStyle.Flat)
     End Sub
@@ -124,7 +124,6 @@ Public Class ctlPathControl
 
     Private Function ValidatePath() As Boolean
 
-        Dim pRetVal As Boolean = False
         Dim pFullPathToValidate As String = txtPath.Text.Trim
         Dim pPathExists As Boolean = False
         Dim pInvalidCharsForPath() As Char = System.IO.Path.GetInvalidPathChars()
@@ -180,11 +179,7 @@ Public Class ctlPathControl
             pPathExists = False
         End Try
 
-        ' set the function's return value
-        pRetVal = pPathExists
-
-        ' return
-        Return pRetVal
+        Return pPathExists
 
     End Function
 
