@@ -183,7 +183,7 @@ Public Class frmAddtoFontGroup
     Private Sub frmAddToFontGroup_Load(sender As Object, e As System.EventArgs) Handles Me.Load
 
         Dim oFont As cFontFamily
-        Dim Vitem As Integer = 0
+        Dim nLastIndex As Integer = 0
 
         Me.nScreenMode = ScreenMode.Idle
 
@@ -202,22 +202,22 @@ Public Class frmAddtoFontGroup
 
         'populate the listview at the left of the screen with the fonts
         'and add the fonts collection index as a tag to the listviewitems
-        Dim Pitem As ListViewItem
+        Dim oItem As ListViewItem
 
-        Vitem = pFonts.Count - 1
-        ' With zero fonts, Vitem is -1 and VB creates an empty array, so AddRange adds nothing.
-        Dim arLVitems(Vitem) As ListViewItem
+        nLastIndex = pFonts.Count - 1
+        ' With zero fonts, nLastIndex is -1 and VB creates an empty array, so AddRange adds nothing.
+        Dim arLVitems(nLastIndex) As ListViewItem
         For i = 0 To pFonts.Count - 1
             oFont = pFonts(i)
-            Pitem = New ListViewItem
-            Pitem.Text = oFont.pFullName
-            Pitem.SubItems.Add(oFont.pFontFile.ToLower)
+            oItem = New ListViewItem
+            oItem.Text = oFont.pFullName
+            oItem.SubItems.Add(oFont.pFontFile.ToLower)
 
-            Pitem.ImageIndex = oFont.nOriginalIcon
+            oItem.ImageIndex = oFont.nOriginalIcon
             ' Store the pFonts index before sorting reorders the rows. Every loop over lvFonts
             ' maps back to the font through this Tag.
-            Pitem.Tag = i
-            arLVitems(i) = Pitem
+            oItem.Tag = i
+            arLVitems(i) = oItem
         Next
         Me.lvFonts.Items.AddRange(arLVitems)
         ' Any SetLinkLabel run during RestoreSettings (through AfterSelect) saw an empty lvFonts,
@@ -1005,45 +1005,45 @@ Public Class frmAddtoFontGroup
 
     Private Sub SetCosmetics()
         Dim sTblItemCount As String = ""
-        Dim sIconStyle As eIconStyle = GetIconStyle()
-        Dim sBmp256 As Bitmap = Nothing
-        Dim sBmp48 As Bitmap = Nothing
+        Dim iconStyle As eIconStyle = GetIconStyle()
+        Dim bmp256 As Bitmap = Nothing
+        Dim bmp48 As Bitmap = Nothing
         Dim sHeaderText As String = ""
         Dim sContentText As String = ""
 
-        Me.picTargetIcon.Image = GetIcon(eIcon.FileCopy, sIconStyle, eSize.s32)
+        Me.picTargetIcon.Image = GetIcon(eIcon.FileCopy, iconStyle, eSize.s32)
         Me.picTargetIcon.BorderStyle = BorderStyle.None
 
         Select Case _ScreenAction
             Case eCopyMoveMode.CopyToFolder
-                Select Case sIconStyle
+                Select Case iconStyle
                     Case eIconStyle.XP
-                        Me.ctlDialogHeader.picIcon.Image = GetIcon(eIcon.FileCopy, sIconStyle, eSize.s48)
+                        Me.ctlDialogHeader.picIcon.Image = GetIcon(eIcon.FileCopy, iconStyle, eSize.s48)
 
                     Case Else
-                        sBmp256 = CType(GetIcon(eIcon.FileCopy, sIconStyle, eSize.s256), Bitmap)
-                        sBmp48 = CType(GetIcon(eIcon.FileCopy, sIconStyle, eSize.s48), Bitmap)
+                        bmp256 = CType(GetIcon(eIcon.FileCopy, iconStyle, eSize.s256), Bitmap)
+                        bmp48 = CType(GetIcon(eIcon.FileCopy, iconStyle, eSize.s48), Bitmap)
 
-                        DrawScaledIcon(sBmp48, sBmp256, Me.ctlDialogHeader.picIcon, 48)
+                        DrawScaledIcon(bmp48, bmp256, Me.ctlDialogHeader.picIcon, 48)
                 End Select
             Case eCopyMoveMode.MoveToFolder
-                Select Case sIconStyle
+                Select Case iconStyle
                     Case eIconStyle.XP
-                        Me.ctlDialogHeader.picIcon.Image = GetIcon(eIcon.FileMove, sIconStyle, eSize.s48)
+                        Me.ctlDialogHeader.picIcon.Image = GetIcon(eIcon.FileMove, iconStyle, eSize.s48)
                     Case Else
-                        sBmp256 = CType(GetIcon(eIcon.FileMove, sIconStyle, eSize.s256), Bitmap)
-                        sBmp48 = CType(GetIcon(eIcon.FileMove, sIconStyle, eSize.s48), Bitmap)
-                        DrawScaledIcon(sBmp48, sBmp256, Me.ctlDialogHeader.picIcon, 48)
+                        bmp256 = CType(GetIcon(eIcon.FileMove, iconStyle, eSize.s256), Bitmap)
+                        bmp48 = CType(GetIcon(eIcon.FileMove, iconStyle, eSize.s48), Bitmap)
+                        DrawScaledIcon(bmp48, bmp256, Me.ctlDialogHeader.picIcon, 48)
                 End Select
 
             Case eCopyMoveMode.CopyToGroup, eCopyMoveMode.MoveToGroup
-                Select Case sIconStyle
+                Select Case iconStyle
                     Case eIconStyle.XP
                         Me.ctlDialogHeader.picIcon.Image = My.Resources.foldergroup48_7
                     Case Else
-                        sBmp256 = CType(GetIcon(eIcon.FolderGroup, sIconStyle, eSize.s256), Bitmap)
-                        sBmp48 = CType(GetIcon(eIcon.FolderGroup, sIconStyle, eSize.s48), Bitmap)
-                        DrawScaledIcon(sBmp48, sBmp256, Me.ctlDialogHeader.picIcon, 48)
+                        bmp256 = CType(GetIcon(eIcon.FolderGroup, iconStyle, eSize.s256), Bitmap)
+                        bmp48 = CType(GetIcon(eIcon.FolderGroup, iconStyle, eSize.s48), Bitmap)
+                        DrawScaledIcon(bmp48, bmp256, Me.ctlDialogHeader.picIcon, 48)
 
                 End Select
 

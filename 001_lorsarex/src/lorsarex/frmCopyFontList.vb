@@ -108,7 +108,7 @@ Public Class frmCopyFontList
         Dim sFields As String = "" ' contains the location codes for where to place the font data
         Dim bIncludeFullPath As Boolean
         Dim lvi As ListViewItem
-        Dim bWorking As StringBuilder
+        Dim sbFontList As StringBuilder
         Dim nLVICount As Integer
         Dim nFntIndex As Integer
         Dim fntFam As cFontFamily
@@ -118,7 +118,7 @@ Public Class frmCopyFontList
         Dim bSelectByCheckbox, bAddToList As Boolean
 
         sField = ""
-        bWorking = New StringBuilder
+        sbFontList = New StringBuilder
         sFontType = ""
         sFDFilePath = ""
         sFDRCPath = ""
@@ -237,13 +237,13 @@ Public Class frmCopyFontList
                     End While
                 End If
                 ' Every line ends with CR+LF, including the last one.
-                bWorking.Append(sField & vbCrLf) ' end of line
+                sbFontList.Append(sField & vbCrLf) ' end of line
             End If
         Next
         ' Every delimiter choice sets Text, so the result is always plain text whatever separator
         ' is chosen.
         _stringformat = nStringFormat
-        _fontstring = bWorking.ToString()
+        _fontstring = sbFontList.ToString()
     End Sub
 
     Private Sub SaveSettings()

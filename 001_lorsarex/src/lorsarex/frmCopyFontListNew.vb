@@ -38,19 +38,19 @@ Public Class frmCopyFontListNew
         Dim pic As Image = Nothing
         Dim groupname As String = ""
         Dim txt As String = ""
-        Dim msg As String = ""
-        Dim finishedwithcurrentgroup As Boolean = False
-        Dim iGroupCount As Integer = 0
+        Dim aspect As String = ""
+        Dim canhide As Boolean = False
+        Dim iColumnCount As Integer = 0
 
         SetFormFont(Me)
 
         ' Add any initialization after the InitializeComponent() call.
 
         For Each col As OLVColumn In pLV.AllColumns
-            iGroupCount += 1
+            iColumnCount += 1
             ' Only the first column of pLV gets CanHide = False, so the user can never uncheck it.
             ' Every later column can be unchecked.
-            finishedwithcurrentgroup = iGroupCount > 1
+            canhide = iColumnCount > 1
             Select Case col.Name
                 Case "colInstalled" : txt = "Install Status"
                 Case "colFontFileSize" : txt = "File Size"
@@ -58,18 +58,18 @@ Public Class frmCopyFontListNew
                 Case Else : txt = col.Text
             End Select
             Select Case col.Name
-                Case "colInstalled" : msg = "pInstallStatus"
-                Case Else : msg = col.AspectName
+                Case "colInstalled" : aspect = "pInstallStatus"
+                Case Else : aspect = col.AspectName
             End Select
             ' Checked starts from the column's visibility, but RestoreSettings overwrites every
             ' Checked value before the list is shown.
-            cn = New cColumnItem(txt, col.IsVisible, msg, finishedwithcurrentgroup)
+            cn = New cColumnItem(txt, col.IsVisible, aspect, canhide)
             _List.Add(cn)
             ' Font Type has no column in pLV, so it is inserted right after the first column. Its
             ' AspectName must match the {pFontType} placeholder in CreateList.
-            If iGroupCount = 1 Then
+            If iColumnCount = 1 Then
                 txt = "Type"
-                msg = "pFontType"
+                aspect = "pFontType"
                 cn = New cColumnItem("Font Type", True, "pFontType", True)
                 _List.Add(cn)
             End If
@@ -323,7 +323,6 @@ Public Class frmCopyFontListNew
         Dim Fields As String = ss.GetString(SettingKey.cflFields)
         Dim ary As List(Of String) = Nothing
         Dim delim As Integer = ss.GetInt(SettingKey.cflDelimiter)
-        Dim bln As Boolean = False
 
         ' This is the default selection when nothing has been saved yet.
         If Fields.Trim.Length = 0 Then Fields = "Name, Font Type, Font File"
@@ -333,12 +332,11 @@ Public Class frmCopyFontListNew
 
         For Each ci As cColumnItem In _List
             ' Matching ignores case on both sides.
-            bln = ary.IndexOf(ci.ColumnName.ToLower) > -1
-            ci.Checked = bln
+            ci.Checked = ary.IndexOf(ci.ColumnName.ToLower) > -1
         Next
 
         Select Case delim
-            Case CInt(Asc(vbTab)) : rdoTab.Checked = True
+            Case Asc(vbTab) : rdoTab.Checked = True
             Case Asc(CChar(",")) : rdoComma.Checked = True
             ' Any stored code other than tab or comma selects "other" and puts that character in
             ' the box.
