@@ -558,7 +558,7 @@ Public Class cEnumFonts
         Dim oTypekitFont As cTypeKitFont = Nothing
         Dim sRegKey As String = ""
         Dim sRegKeyOpenType As String = ""
-        Dim bIsTypekit As Boolean = False
+        Dim bError As Boolean = False
         Dim nItem As Integer
         Dim sMsg As String = Nothing
         Dim sDebug As String
@@ -680,7 +680,7 @@ Public Class cEnumFonts
 
                         ' The row is dereferenced on the next line, so mFindFile has to return one
                         ' for this path.
-                        pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bIsTypekit)
+                        pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bError)
                         pFamily.nOutlineType = pFamily.pFontIndexRow.OutlineType
                         pFamily.nIcon = eFontDocumentIcon.TVB_OPENTYPEO
 
@@ -708,7 +708,7 @@ Public Class cEnumFonts
                             pFamily.pFontFile = sFontFile
                             pFamily.lFontFileSize = FileSize(sFontFile)
                             pFamily.sFontFileSize = FileSizeString(pFamily.lFontFileSize)
-                            pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bIsTypekit)
+                            pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bError)
                             pFamily.nOutlineType = pFamily.pFontIndexRow.OutlineType
                             pFamily.nIcon = eFontDocumentIcon.TVB_OPENTYPEO
                             pFamily.pIsTypeKit = True
@@ -792,7 +792,7 @@ Public Class cEnumFonts
                         pFamily.pFontFile = sFontFile
 
                         pFamily.pIsSystem = oGlobal.pSystemFonts.IsFileSystemFont(sFontFile)
-                        pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bIsTypekit)
+                        pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bError)
                         ' Overwritten before OutlineType and FileFormat are copied below, so the
                         ' mapping that follows sees a collection.
                         If sFontExt = ".ttc" Then
@@ -868,7 +868,7 @@ Public Class cEnumFonts
                         pFamily.nOutlineType = fontindex.eFontOutlineType.Postscript
                         pFamily.pIsSystem = False
                         sFontFile = pFamily.sMetricFile
-                        pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bIsTypekit)
+                        pFamily.pFontIndexRow = Me._FontIndexer.mFindFile(sFontFile, False, False, bError)
 
                     Else
                         pFamily.pFontFile = "unknown"
@@ -945,10 +945,7 @@ Public Class cEnumFonts
     ''' </summary>
     Private Function GetHdc() As IntPtr
 
-        Dim lHdc As IntPtr
-
-        lHdc = GetWindowDC(mnHwnd)
-        Return lHdc
+        Return GetWindowDC(mnHwnd)
 
     End Function
     Private Declare Function ReleaseDC Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
@@ -958,20 +955,17 @@ Public Class cEnumFonts
     ''' </summary>
     Private Function IsValidCharSet(ByVal pCharSet As Byte) As Boolean
 
-        'ANSI, Hebrew, Greek, Symbol, Default, OEM, ShiftJIS, Hangeul, GB2312, Big5, Thai
-        Dim bOK As Boolean = pCharSet = 0 _
-        Or pCharSet = 177 _
-        Or pCharSet = 161 _
-        Or pCharSet = 2 _
-        Or pCharSet = 1 _
-        Or pCharSet = 255 _
-        Or pCharSet = 128 _
-        Or pCharSet = 129 _
-        Or pCharSet = 134 _
-        Or pCharSet = 136 _
-        Or pCharSet = 222
-
-        Return bOK
+        Return pCharSet = eCharacterSet.ANSI_CHARSET _
+        Or pCharSet = eCharacterSet.HEBREW_CHARSET _
+        Or pCharSet = eCharacterSet.GREEK_CHARSET _
+        Or pCharSet = eCharacterSet.SYMBOL_CHARSET _
+        Or pCharSet = eCharacterSet.DEFAULT_CHARSET _
+        Or pCharSet = eCharacterSet.OEM_CHARSET _
+        Or pCharSet = eCharacterSet.SHIFTJIS_CHARSET _
+        Or pCharSet = eCharacterSet.HANGEUL_CHARSET _
+        Or pCharSet = eCharacterSet.GB2312_CHARSET _
+        Or pCharSet = eCharacterSet.CHINESEBIG5_CHARSET _
+        Or pCharSet = eCharacterSet.THAI_CHARSET
 
     End Function
     ''' <summary>
@@ -980,12 +974,7 @@ Public Class cEnumFonts
     Private Function FontIsVertical(ByVal pFaceName As String) As Boolean
 
 
-        Dim BoolVertical As Boolean = False
-
-
-        BoolVertical = pFaceName.Substring(0, 1) = "@"
-
-        Return BoolVertical
+        Return pFaceName.Substring(0, 1) = "@"
 
 
     End Function
