@@ -207,7 +207,7 @@ Public Class cEnumFontFolder
         Dim sIniRootKey As String = ""
         Dim bIsInstalled As Boolean = False
         Dim bIsHidden As Boolean = False
-        Dim pFontFamily As String = Nothing
+        Dim sFontFile As String = Nothing
         Dim pFamilyRow As cFontIndexRow = Nothing
         Dim oFont As cFontFamily = Nothing
         Dim oStatus As cFontInstallStatus = Nothing
@@ -219,24 +219,24 @@ Public Class cEnumFontFolder
         oFont = New cFontFamily
         oStatus = New cFontInstallStatus(cFontInstallStatus.StatusValue.NotInstalled)
         nFound += 1
-        pFontFamily = pPath
-        sExt = IO.Path.GetExtension(pFontFamily).ToLower
+        sFontFile = pPath
+        sExt = IO.Path.GetExtension(sFontFile).ToLower
         ' A .pfb path is redirected to its .pfm sibling, so Type 1 fonts always go through the
         ' .pfm branch.
         If sExt = ".pfb" Then
-            pFontFamily = IO.Path.ChangeExtension(pFontFamily, "pfm")
-            sExt = IO.Path.GetExtension(pFontFamily).ToLower
+            sFontFile = IO.Path.ChangeExtension(sFontFile, "pfm")
+            sExt = IO.Path.GetExtension(sFontFile).ToLower
         End If
 
         Select Case sExt
 
             Case ".ttf", ".otf"
-                Dim bOK As Boolean
-                pFamilyRow = _FontIndexer.mFindFile(pFontFamily, False, False, bOK)
+                Dim bError As Boolean
+                pFamilyRow = _FontIndexer.mFindFile(sFontFile, False, False, bError)
 
                 oFont.pFullName = pFamilyRow.FullFamilyName
                 oFont.sFaceName = pFamilyRow.FaceName
-                oFont.pFontFile = pFontFamily
+                oFont.pFontFile = sFontFile
                 oFont.nFontType = pFamilyRow.FileFormat
                 oFont.nOutlineType = pFamilyRow.OutlineType
                 oFont.lFontFileSize = pFamilyRow.FileSize
@@ -266,16 +266,16 @@ Public Class cEnumFontFolder
                         oFont.sIniEntry = oFont.pFullName & " (OpenType)"
                 End Select
 
-                oFont.pIsSystem = oGlobal.pSystemFonts.IsFileSystemFont(pFontFamily)
+                oFont.pIsSystem = oGlobal.pSystemFonts.IsFileSystemFont(sFontFile)
 
             Case ".pfm"
                 Dim sPfbCandidate As String = ""
                 Dim sMetricFile As String = ""
                 Dim sFileBase As String = ""
                 Dim sFileDir As String = ""
-                sPfbCandidate = IO.Path.ChangeExtension(pFontFamily, "pfb")
-                Dim bOK As Boolean
-                pFamilyRow = _FontIndexer.mFindFile(pFontFamily, False, False, bOK)
+                sPfbCandidate = IO.Path.ChangeExtension(sFontFile, "pfb")
+                Dim bError As Boolean
+                pFamilyRow = _FontIndexer.mFindFile(sFontFile, False, False, bError)
                 ' Only .pfm rows that the index marks valid produce an entry. Invalid ones return
                 ' -1.
                 If pFamilyRow.IsValid = eFontValid.IsValid Then
@@ -284,7 +284,7 @@ Public Class cEnumFontFolder
                     oFont.nFontType = eFontType.Type1
                     oFont.nOutlineType = fontindex.eFontOutlineType.Postscript
                     oFont.nIcon = eFontDocumentIcon.TVB_TYPE1
-                    oFont.sMetricFile = pFontFamily
+                    oFont.sMetricFile = sFontFile
                     oFont.lMetricFileSize = pFamilyRow.FileSize
                     oFont.sMetricFileSize = pFamilyRow.FileSizeString
                     oFont.pFontFile = sPfbCandidate
@@ -398,10 +398,10 @@ Public Class cEnumFontFolder
             Dim pFontFile As String = ""
             Dim sPfbCandidate As String = ""
             Dim pFontName As String = ""
-            Dim bPfmUsesFontIndex As Boolean = False
+            Dim bError As Boolean = False
             Dim oFontRegistry As cFontRegistry = Nothing
             Dim oType1FontRegistry As cFontRegistryType1 = Nothing
-            Dim otf As cFontRegistryEntry = Nothing
+            Dim pRegEntry As cFontRegistryEntry = Nothing
             Dim pRegSection As eRegistrySection = eRegistrySection.LocalMachine
             Dim nDex As Integer = 0
 
@@ -506,7 +506,7 @@ Public Class cEnumFontFolder
                         If bUseFontIndexer Then
                             pFamilyRow = _FontIndexRowList(nIndex)
                         Else
-                            pFamilyRow = _FontIndexer.mFindFile(sFile, False, False, bPfmUsesFontIndex)
+                            pFamilyRow = _FontIndexer.mFindFile(sFile, False, False, bError)
                         End If
 
                         oFont.pIsValid = (pFamilyRow.IsValid = eFontValid.IsValid)
@@ -550,7 +550,7 @@ Public Class cEnumFontFolder
                         If (IO.File.Exists(sPfbCandidate)) Then
                             _nPFB += 1
                         End If
-                        pFamilyRow = _FontIndexer.mFindFile(sFile, False, False, bPfmUsesFontIndex)
+                        pFamilyRow = _FontIndexer.mFindFile(sFile, False, False, bError)
 
                         oFont.pIsValid = (pFamilyRow.IsValid = eFontValid.IsValid)
                         oFont.pFullName = pFamilyRow.FullFamilyName
@@ -631,10 +631,10 @@ Public Class cEnumFontFolder
                 Select Case True
 
                     Case oCheckFont.nFontType = eFontType.OpenType Or oCheckFont.nFontType = eFontType.TrueType Or oCheckFont.nFontType = eFontType.TrueTypeCollection
-                        otf = _FontRegistry.FindByEmbeddedFontName(oCheckFont.sFaceName, oCheckFont.pFullName)
-                        If Not otf Is Nothing Then
-                            pFontFile = otf.pValue
-                            pRegSection = otf.pRegistrySection
+                        pRegEntry = _FontRegistry.FindByEmbeddedFontName(oCheckFont.sFaceName, oCheckFont.pFullName)
+                        If Not pRegEntry Is Nothing Then
+                            pFontFile = pRegEntry.pValue
+                            pRegSection = pRegEntry.pRegistrySection
                         End If
                     Case oCheckFont.nFontType = eFontType.Type1
                         pFontFile = oType1FontRegistry.FindbyPfbByFontName(oCheckFont.pFullName, oCheckFont.sFaceName)
@@ -686,7 +686,6 @@ Public Class cEnumFontFolder
             oFontRegistry = Nothing
             oType1FontRegistry = Nothing
         Catch ex As Exception
-            Dim Temp As String = ""
             If Not IsNothing(_Logger) Then
                 _Logger.Enabled = True
             End If
@@ -788,14 +787,12 @@ Public Class cEnumFontFolder
         End If
     End Function
     Private Function GetHdc() As IntPtr
-        Dim Cl As IntPtr
-        Cl = GetWindowDC(mnHwnd)
-        Return Cl
+        Return GetWindowDC(mnHwnd)
     End Function
     Private Function EnumFontUninstalled(ByRef lpNLF As ENUMLOGFONT, ByRef lpNTM As NEWTEXTMETRIC, ByVal lpFontType As Integer, ByVal lpLParam As Integer) As Integer
 
-        Dim TmpStr1 As String = StripNull(lpNLF.elfLogFont.lfFaceName)
-        Dim TmpStr2 As String = StripNull(lpNLF.elfFullName)
+        Dim sFaceName As String = StripNull(lpNLF.elfLogFont.lfFaceName)
+        Dim sFullName As String = StripNull(lpNLF.elfFullName)
         Dim bVert As Boolean
         Dim bPS As Boolean
 
@@ -804,7 +801,7 @@ Public Class cEnumFontFolder
             'skip it
             Return 1
         End If
-        If mbMatchNameOnly AndAlso Not (String.Equals(TmpStr2, _CurrentFont.pFullName, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(TmpStr1, _CurrentFont.sFaceName, StringComparison.OrdinalIgnoreCase)) Then
+        If mbMatchNameOnly AndAlso Not (String.Equals(sFullName, _CurrentFont.pFullName, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(sFaceName, _CurrentFont.sFaceName, StringComparison.OrdinalIgnoreCase)) Then
             Return 1
         End If
 
@@ -813,7 +810,7 @@ Public Class cEnumFontFolder
         ' A lookup by family lists every style of it, so once a font is copied only the one with
         ' the asked full name overwrites it. mbEnableFontSmoothing is passed through to the copied
         ' LOGFONT.
-        If mbEnumerated And TmpStr2 <> _CurrentFont.pFullName Then Return 1
+        If mbEnumerated And sFullName <> _CurrentFont.pFullName Then Return 1
         CopyLogFont(lpNLF, _CurrentFont.tEnumLogFont, mbEnableFontSmoothing)
         CopyNewTextMetric(lpNTM, _CurrentFont.tNewTextMetric)
         mbEnumerated = True
