@@ -578,7 +578,7 @@ Public Class cFontManager
       Else
         ' Files or registry failed after the resource was already removed, so the font is added
         ' back to GDI to keep it loaded. The return value of AddFontResource is not checked.
-        lRemoveFontResourceResult = AddFontResource(sSourceFile)
+        lAddFontResourceResult = AddFontResource(sSourceFile)
         _Logger.WriteLine("Reinstalling " & sSourceFile, False)
       End If
 
@@ -828,7 +828,7 @@ Public Class cFontManager
         ' The font is re-added under the same "metric|font" string that was removed. The result is
         ' not checked.
         sReinstallFile = _MetricFile & "|" & _FontFile
-        lRemoveFontResourceResult = AddFontResource(sReinstallFile)
+        lAddFontResourceResult = AddFontResource(sReinstallFile)
         _Logger.WriteLine("Reinstalling " & sReinstallFile, False)
       End If
     End If
@@ -1195,7 +1195,6 @@ Public Class cFontManager
     'Join PFM and PFB for use in Type One registry key value
     Dim sPFM As String = ""
     Dim sPFB As String = ""
-    Dim sReturn() As String
 
     If pPFM.Length = 0 Or pPFB.Length = 0 Then
       ' If either path is empty, this returns a one-element array holding "".
@@ -1213,9 +1212,7 @@ Public Class cFontManager
       sPFB = Path.GetFileName(pPFB)
     End If
 
-    sReturn = New String() {"T", sPFM.ToLower, sPFB.ToLower}
-
-    Return sReturn
+    Return New String() {"T", sPFM.ToLower, sPFB.ToLower}
   End Function
 
   Private Function IsFontProtected(ByVal pFilename) As Boolean
