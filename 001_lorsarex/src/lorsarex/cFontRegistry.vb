@@ -67,7 +67,7 @@ Public Class cFontRegistry
     ''' </summary>
     Private Sub mReadUserRegistry()
         Dim lsFontRegistry As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
-        Dim lsFontsList() As String, lsFontsListLM() As String
+        Dim lsFontsList() As String, lsSubKeysList() As String
         Dim lsValueName As String = ""
         Dim lsValue As String = ""
         Dim lsKey As String = ""
@@ -109,9 +109,9 @@ Public Class cFontRegistry
         ' Each subkey of the user fonts key is opened in turn and its values are added like the
         ' direct values, with the last constructor argument set to True.
         liCount = loKeyExt.SubKeyCount - 1
-        lsFontsListLM = loKeyExt.GetSubKeyNames()
+        lsSubKeysList = loKeyExt.GetSubKeyNames()
         loKeyExt.Close()
-        For Each lsKey In lsFontsListLM
+        For Each lsKey In lsSubKeysList
             lsValueName = ""
             lsValue = ""
             lsKey = lsFontRegistry + "\" + lsKey
@@ -382,9 +382,7 @@ Public Class cFontRegistry
     ''' a full path does not match. Returns Nothing when none matches.
     ''' </summary>
     Public Function FindByFileName(pFile As String) As cFontRegistryEntry
-        Dim loOut As cFontRegistryEntry = Nothing
-        loOut = Me.Find(Function(column As cFontRegistryEntry) column.pValue.ToLower = pFile.ToLower)
-        Return loOut
+        Return Me.Find(Function(loEntry As cFontRegistryEntry) loEntry.pValue.ToLower = pFile.ToLower)
     End Function
 End Class
 

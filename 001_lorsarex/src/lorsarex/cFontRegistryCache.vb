@@ -16,14 +16,12 @@ Public Class cFontRegistryCache
     End Property
     Default Public ReadOnly Property pKeys(ByVal pIndex As Object) As String
         Get
-            Dim ret As String = aKeys(CInt(pIndex))
-            Return ret
+            Return aKeys(CInt(pIndex))
         End Get
     End Property
     Public ReadOnly Property pValues(ByVal pIndex As Object) As String
         Get
-            Dim ret As String = aValues(CInt(pIndex))
-            Return ret
+            Return aValues(CInt(pIndex))
         End Get
     End Property
     Public ReadOnly Property pKeyCount() As Integer
@@ -40,7 +38,7 @@ Public Class cFontRegistryCache
     ''' the ATM entry is used.
     ''' </summary>
     Public Function GetFileByFont(ByVal pFontFullName As String, ByVal pFontType As eFontType, ByVal poAtm As cATM) As String
-        Dim ret As String = "unknown", temp As String
+        Dim ret As String = "unknown", tCandidate As String
         Dim tPosition As Integer = -1
         ' Every slot defaults to the bare name, so a name that already contains the type word is
         ' searched as given.
@@ -102,11 +100,11 @@ Public Class cFontRegistryCache
                 End If
         End Select
 
-        For Each temp In tSearchList
+        For Each tCandidate In tSearchList
             ' Keys were lower-cased in RefreshCache, so the candidate is lower-cased too. A match
             ' with an empty value keeps the search going, and the first non-empty value wins.
             If aKeys Is Nothing Then Exit For
-            tPosition = Array.IndexOf(aKeys, temp.ToLower)
+            tPosition = Array.IndexOf(aKeys, tCandidate.ToLower)
             If tPosition > -1 Then
                 ret = aValues(tPosition)
                 If ret.Length = 0 Then
@@ -129,7 +127,7 @@ Public Class cFontRegistryCache
         Dim tKey As Microsoft.Win32.RegistryKey = Nothing
         Dim tLastValuePos As Integer = -1
         Dim tValuePos As Integer = -1
-        Dim temp As String = ""
+        Dim tName As String = ""
         Dim tvalue As String = ""
         _CacheIsValid = False
         tKey = GetFontRegistrySection()
@@ -142,34 +140,34 @@ Public Class cFontRegistryCache
         ReDim aKeys(0 To tLastValuePos)
         ReDim aValues(0 To tLastValuePos)
         Dim pNames() As String = tKey.GetValueNames()
-        For Each temp In pNames
-            tvalue = tKey.GetValue(temp).ToString.ToLower
+        For Each tName In pNames
+            tvalue = tKey.GetValue(tName).ToString.ToLower
             ' .otf is tested before .ttf. Other files, such as .ttc, keep their name as read.
             Select Case True
                 Case tvalue.ToLower.IndexOf(".otf") > -1
                     ' Right takes the last 10 characters, the length of "(OpenType)". "Foo" and
                     ' "Foo(OpenType)" both become "Foo (OpenType)", stored as key "foo
                     ' (opentype)".
-                    If Not (Right(temp, 10).ToLower = "(OpenType)".ToLower) Then
-                        temp = temp & " (OpenType)"
+                    If Not (Right(tName, 10).ToLower = "(OpenType)".ToLower) Then
+                        tName = tName & " (OpenType)"
                     End If
-                    If temp.IndexOf(" (OpenType)") = -1 Then
-                        temp = temp.Replace("(OpenType)", " (OpenType)")
+                    If tName.IndexOf(" (OpenType)") = -1 Then
+                        tName = tName.Replace("(OpenType)", " (OpenType)")
                     End If
                 Case tvalue.ToLower.IndexOf(".ttf") > -1
                     ' TrueType works the same way: "Arial" with "arial.ttf" gives key "arial
                     ' (truetype)", which the " (TrueType)" search candidate finds.
-                    If Not (Right(temp, 10).ToLower = "(TrueType)".ToLower) Then
-                        temp = temp & " (TrueType)"
+                    If Not (Right(tName, 10).ToLower = "(TrueType)".ToLower) Then
+                        tName = tName & " (TrueType)"
                     End If
-                    If temp.IndexOf(" (TrueType)") = -1 Then
-                        temp = temp.Replace("(TrueType)", " (TrueType)")
+                    If tName.IndexOf(" (TrueType)") = -1 Then
+                        tName = tName.Replace("(TrueType)", " (TrueType)")
                     End If
             End Select
             tValuePos += 1
             ' A key and its value share one position, so GetFileByFont reads the value at the
             ' key's index.
-            aKeys(tValuePos) = temp.ToLower
+            aKeys(tValuePos) = tName.ToLower
             aValues(tValuePos) = tvalue
         Next
         tKey.Close()

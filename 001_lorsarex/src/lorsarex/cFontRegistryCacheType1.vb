@@ -19,26 +19,24 @@ Public Class cFontRegistryCacheType1
     End Property
     Default Public ReadOnly Property pKeys(ByVal pIndex As Object) As String
         Get
-            Dim ret As String = aKeys(CInt(pIndex))
-            Return ret
+            Return aKeys(CInt(pIndex))
         End Get
     End Property
     Public ReadOnly Property pValues(ByVal pIndex As Object) As String
         Get
-            Dim ret As String = aValues(CInt(pIndex))
-            Return ret
+            Return aValues(CInt(pIndex))
         End Get
     End Property
     Public ReadOnly Property pPfbFromValue(ByVal pIndex As Object) As String
         Get
             Dim ret As String = ""
             Dim tPos As Integer
-            Dim temp As String = aValues(CInt(pIndex))
+            Dim tValue As String = aValues(CInt(pIndex))
             ret = ""
-            tPos = temp.LastIndexOf("|")
+            tPos = tValue.LastIndexOf("|")
             ' Returns the text after the last "|": "a.pfb" from "T|a.pfm|a.pfb", and "" for an
             ' empty entry.
-            If tPos > -1 Then ret = temp.Substring(tPos + 1)
+            If tPos > -1 Then ret = tValue.Substring(tPos + 1)
             Return ret
         End Get
     End Property
@@ -59,7 +57,7 @@ Public Class cFontRegistryCacheType1
         Dim tValues() As String
         Dim tLastValuePos As Integer = -1
         Dim tValuePos As Integer = -1
-        Dim temp As String = ""
+        Dim tName As String = ""
         _CacheIsValid = False
         tKey = GetFontRegistrySectionType1()
         If IsNothing(tKey) Then
@@ -72,10 +70,10 @@ Public Class cFontRegistryCacheType1
         ReDim aKeys(0 To tLastValuePos)
         ReDim aValues(0 To tLastValuePos)
         Dim pNames() As String = tKey.GetValueNames()
-        For Each temp In pNames
-            tValues = tKey.GetValue(temp)
+        For Each tName In pNames
+            tValues = tKey.GetValue(tName)
             tValuePos += 1
-            aKeys(tValuePos) = temp.ToLower
+            aKeys(tValuePos) = tName.ToLower
             Try
                 ' For {"T","a.pfm","a.pfb"} this stores "T|a.pfm|a.pfb". An entry with fewer than
                 ' three strings raises an error and is stored as "".

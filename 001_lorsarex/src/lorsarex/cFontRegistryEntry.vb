@@ -278,7 +278,7 @@ Namespace lorsarex
             Dim fr As fontindex.cFontIndexRow = Nothing
             Dim pFQN As String = _Value
             Dim fldr As String = IO.Path.GetDirectoryName(pFQN)
-            Dim IsCleared As Boolean = False
+            Dim bError As Boolean = False
 
             'if the pFQN does not have a folder, then this is a relative path AND it must be in the %SystemRoot%\Fonts folder
             If fldr.Length = 0 Then
@@ -288,7 +288,7 @@ Namespace lorsarex
             End If
 
             ' A Nothing result or a row that is not Valid leaves every field as it was.
-            fr = pIndexer.mFindFile(pFQN, False, False, IsCleared)
+            fr = pIndexer.mFindFile(pFQN, False, False, bError)
 
             If fr Is Nothing Then Return
 
