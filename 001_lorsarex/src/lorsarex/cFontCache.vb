@@ -31,10 +31,9 @@ Public Class cFontCache
     End Property
     Public ReadOnly Property Count() As Integer
         Get
-            Dim ret, tmp As Integer
-            tmp = -1
-            ' ret is set only when the cache is valid, so an invalid cache reports 0, not -1.
-            If IsValid Then tmp = _dt.Rows.Count : ret = tmp
+            Dim ret As Integer
+            ' ret is set only when the cache is valid, so an invalid cache reports 0.
+            If IsValid Then ret = _dt.Rows.Count
             Return ret
         End Get
     End Property
@@ -72,7 +71,6 @@ Public Class cFontCache
             ' "fontcache" table rather than having its columns inferred.
             CreateStructure()
             If CBool(pRefreshFontCache) OrElse ReadData() Then
-                _dv = New DataView()
                 _dv = _dt.DefaultView
                 ' Find in FindFont searches on the sort column, so this sort must stay on "path".
                 _dv.Sort = "path"

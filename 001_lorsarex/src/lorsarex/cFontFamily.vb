@@ -256,8 +256,7 @@ Namespace lorsarex
             Get
                 ' And binds tighter than Or, so this is True for any Type1 font, or for an
                 ' OpenType font with PostScript outlines.
-                Dim bDraw As Boolean = nFontType = eFontType.Type1 Or (nFontType = eFontType.OpenType) And (nOutlineType = fontindex.eFontOutlineType.Postscript)
-                Return bDraw
+                Return nFontType = eFontType.Type1 Or (nFontType = eFontType.OpenType) And (nOutlineType = fontindex.eFontOutlineType.Postscript)
             End Get
         End Property
 
@@ -721,8 +720,7 @@ Namespace lorsarex
         ''' The returned DC must be freed by the caller, as EnumSingleFont does.
         ''' </summary>
         Private Function GetHdc() As IntPtr
-            Dim hDc As IntPtr = GetWindowDC(mnHwnd)
-            Return hDc
+            Return GetWindowDC(mnHwnd)
         End Function
 
         ''' <summary>

@@ -50,9 +50,7 @@ Namespace lorsarex
         End Sub
 
         Public Function Add(ByVal pItem As cFontFamily) As Integer
-            Dim lIndex As Integer
-            lIndex = List.Add(pItem)
-            Return lIndex
+            Return List.Add(pItem)
 
         End Function
         ''' <summary>
@@ -60,10 +58,10 @@ Namespace lorsarex
         ''' blank entry in its place; if the entry is not found, nothing changes.
         ''' </summary>
         Public Sub Remove(ByVal pItem As cFontFamily)
-            Dim i2 As Integer
-            i2 = IndexOf(pItem)
-            If i2 > -1 Then
-                List(i2) = New cFontFamily()
+            Dim iIndex As Integer
+            iIndex = IndexOf(pItem)
+            If iIndex > -1 Then
+                List(iIndex) = New cFontFamily()
             End If
         End Sub
         Public Function Contains(ByVal pItem As cFontFamily) As Boolean
@@ -132,7 +130,7 @@ Namespace lorsarex
             Dim i1 As Integer = 0
             Dim sSearchfor As String = ""
             Dim target As String = ""
-            Dim i2 As Integer = -1
+            Dim iIndex As Integer = -1
 
             If Not pComparePath Then
                 sSearchfor = System.IO.Path.GetFileName(pFileName)
@@ -146,14 +144,14 @@ Namespace lorsarex
                     target = System.IO.Path.GetFileName(target)
                 End If
                 If target.ToLower = sSearchfor.ToLower Then
-                    i2 = List.IndexOf(oFont)
+                    iIndex = List.IndexOf(oFont)
 
                 End If
             Next
-            If i2 > -1 Then
-                List(i2) = New cFontFamily()
+            If iIndex > -1 Then
+                List(iIndex) = New cFontFamily()
             End If
-            Return (i2 > -1)
+            Return (iIndex > -1)
         End Function
 
 
@@ -192,19 +190,17 @@ Namespace lorsarex
         ''' </summary>
         Public Function PrintDialog_GetListItemArray() As ListViewItem()
             Dim oFamily As cFontFamily
-            Dim Count As Integer = -1
-            Dim oList1 As ListViewItem = Nothing
+            Dim iCount As Integer = -1
             Dim sFont As String = ""
-            Count = Me.Count
+            iCount = Me.Count
             Dim oLvi() As ListViewItem
-            ReDim oLvi(Count - 1)
-            For iIndex As Integer = 0 To Count - 1
+            ReDim oLvi(iCount - 1)
+            For iIndex As Integer = 0 To iCount - 1
                 oFamily = Item(iIndex)
                 sFont = oFamily.pFullName
-                RaiseEvent eReportProgress(4, iIndex + 1, Count, sFont, "")
+                RaiseEvent eReportProgress(4, iIndex + 1, iCount, sFont, "")
 
-                oList1 = New ListViewItem(oFamily.pFullName, CInt(oFamily.nIcon))
-                oLvi(iIndex) = oList1
+                oLvi(iIndex) = New ListViewItem(oFamily.pFullName, CInt(oFamily.nIcon))
             Next
             Return oLvi
         End Function

@@ -34,7 +34,6 @@ Public Class cFontGroup
 
     Public ReadOnly Property pIsValid As Boolean
         Get
-            Dim result As Boolean = False
             Dim dirExists As Boolean = False
             Dim nameLen As Boolean = True
             Dim folderName As String = ""
@@ -49,8 +48,7 @@ Public Class cFontGroup
                 folderName = ""
                 dirExists = False
             End Try
-            result = (dirExists And folderName.Length > 0)
-            Return result
+            Return (dirExists And folderName.Length > 0)
         End Get
     End Property
 

@@ -52,10 +52,7 @@ Public Class cFontGuard
         End Get
     End Property
     Public Sub New()
-        Dim os, tmp As String
-        os = GetOSVersion()
-        tmp = os.ToLower()
-        Select Case tmp
+        Select Case GetOSVersion().ToLower()
             Case "Windows XP".ToLower
                 _PlatformID = PlatformID.WindowsXP
             Case "Windows Vista".ToLower
@@ -72,9 +69,8 @@ Public Class cFontGuard
             Case Else
                 _PlatformID = PlatformID.Windows7
         End Select
-        Dim tString As String = My.Resources.fontsbyplatform
         _ds = New DataSet()
-        Dim s As New StringReader(tString)
+        Dim s As New StringReader(My.Resources.fontsbyplatform)
         _ds.ReadXml(s)
         _dv = _ds.Tables(0).DefaultView
         _dv.Sort = "filename"
@@ -87,16 +83,16 @@ Public Class cFontGuard
         Dim tMsg As String
         Dim tDefault As String = ""
         Dim tRow As Integer = -1
-        Dim tTemp As String
+        Dim tFileName As String
         Dim sb As New StringBuilder
         _ProtectedCount = 0
         _ProtectedList = ""
         If _FilesToCheck.Count = 0 Then Exit Sub
         _FilesToCheck.Sort()
-        For Each tTemp In _FilesToCheck
+        For Each tFileName In _FilesToCheck
             ' Only the file name is compared, so the same name in two folders is counted twice.
-            tTemp = Path.GetFileName(tTemp).ToLower
-            tRow = _dv.Find(tTemp)
+            tFileName = Path.GetFileName(tFileName).ToLower
+            tRow = _dv.Find(tFileName)
             If tRow <> -1 Then
                 tNumFound = tNumFound + 1
                 tRowView = _dv.Item(tRow)
