@@ -793,7 +793,7 @@ EH:
 
 		FileClose(fs)
 
-		Dim isTrueType As Boolean
+		Dim isWindowsNT As Boolean
 		If (Not bCMAP) Or (Not bHEAD) Or (Not bHHEA) Or (Not bHMTX) Or _
 			(Not bMAXP) Or (Not bNAME) Or (Not bPOST) Then
 			VerifyFormat = False
@@ -801,8 +801,8 @@ EH:
 			m_FileFormat = FontFileFormat.fmtNone
 			Exit Function
 		ElseIf bDSIG Then
-			isTrueType = System.Environment.OSVersion.Platform = PlatformID.Win32NT
-			If isTrueType Then
+			isWindowsNT = System.Environment.OSVersion.Platform = PlatformID.Win32NT
+			If isWindowsNT Then
 				m_FileFormat = FontFileFormat.fmtOpenType
 			Else
 				Select Case sExt
@@ -1065,21 +1065,21 @@ EH:
 	Public ReadOnly Property Weight() As Integer
 		' returns a value from 100 to 900
 		Get
-			Dim var As Integer = 0
+			Dim nWeight As Integer = 0
 
 			Select Case mMetricsVersion
 				Case ttfMetricsVersion.Version0
-					var = m_Metrics0.usWeightClass
+					nWeight = m_Metrics0.usWeightClass
 				Case ttfMetricsVersion.Version1
-					var = m_Metrics1.usWeightClass
+					nWeight = m_Metrics1.usWeightClass
 				Case ttfMetricsVersion.Version3
-					var = m_Metrics3.usWeightClass
+					nWeight = m_Metrics3.usWeightClass
 			End Select
 			' usWeightClass is left in file byte order when read and is swapped only here, so it
 			' must not also be swapped at read time. Stored bytes 01 90 load as &H9001 and come
 			' out as &H0190 = 400.
-			var = ToLittleEndianI(var)
-			Return var
+			nWeight = ToLittleEndianI(nWeight)
+			Return nWeight
 		End Get
 	End Property
 
@@ -1099,16 +1099,16 @@ EH:
 	''' </summary>
 	Private Function GetFsSelectionBit(ByVal pBit As WindowsMetricsSelectionBit) As Boolean
 		' Mask off the specified bit of the selection flags
-		Dim var As Boolean
+		Dim bIsSet As Boolean
 		Select Case mMetricsVersion
 			Case ttfMetricsVersion.Version0
-				var = BitValueI(m_Metrics0.fsSelection, pBit)
+				bIsSet = BitValueI(m_Metrics0.fsSelection, pBit)
 			Case ttfMetricsVersion.Version1
-				var = BitValueI(m_Metrics1.fsSelection, pBit)
+				bIsSet = BitValueI(m_Metrics1.fsSelection, pBit)
 			Case ttfMetricsVersion.Version3
-				var = BitValueI(m_Metrics3.fsSelection, pBit)
+				bIsSet = BitValueI(m_Metrics3.fsSelection, pBit)
 		End Select
-		Return var
+		Return bIsSet
 	End Function
 
 	''' <summary>
@@ -1142,16 +1142,16 @@ EH:
 	End Function
 	Private Function GetEmbeddingBit(ByVal pBit As WindowsMetricsEmbeddingBit) As Boolean
 		' Mask off the specified bit of the embedding flags
-		Dim var As Boolean
+		Dim bIsSet As Boolean
 		Select Case mMetricsVersion
 			Case ttfMetricsVersion.Version0
-				var = BitValueI(m_Metrics0.fsType, pBit)
+				bIsSet = BitValueI(m_Metrics0.fsType, pBit)
 			Case ttfMetricsVersion.Version1
-				var = BitValueI(m_Metrics1.fsType, pBit)
+				bIsSet = BitValueI(m_Metrics1.fsType, pBit)
 			Case ttfMetricsVersion.Version3
-				var = BitValueI(m_Metrics3.fsType, pBit)
+				bIsSet = BitValueI(m_Metrics3.fsType, pBit)
 		End Select
-		Return var
+		Return bIsSet
 
 	End Function
 

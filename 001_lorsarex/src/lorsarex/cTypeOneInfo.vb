@@ -84,18 +84,18 @@ Public Class cTypeOneInfo
                 _FontFileSizeBytes = 0
             End If
             Dim sTypeOneFile As String = Space(CInt(_MetricFileSizeBytes))
-            Dim FileNum As Long
+            Dim FileNum As Integer
             ' FreeFile gives an unused file number, and Finally closes it even when the header
             ' read fails.
             FileNum = FreeFile()
             Try
-                FileOpen(CInt(FileNum), value, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
+                FileOpen(FileNum, value, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
                 ' Fills the header structure field by field from the start of the file.
-                FileGet(CInt(FileNum), _pfmH)
+                FileGet(FileNum, _pfmH)
             Catch ioex As System.Exception
                 valid = False
             Finally
-                FileClose(CInt(FileNum))
+                FileClose(FileNum)
             End Try
             If Not valid Then
                 Reset()
@@ -226,7 +226,7 @@ Public Class cTypeOneInfo
     ''' fails for 5011 bytes.
     ''' </summary>
     Private Function CheckFile() As Boolean
-        Dim vbOK As Boolean = True
+        Dim bOK As Boolean = True
         Dim lFileSize As Integer = 0
         Dim lFonHdrSize As Integer = 0
         If _PFMFile.Length = 0 Then
@@ -237,11 +237,11 @@ Public Class cTypeOneInfo
         lFonHdrSize = _pfmH.dfSize
         If lFileSize <> lFonHdrSize Then
             If Math.Abs(lFileSize - lFonHdrSize) > 10 Then
-                vbOK = False
+                bOK = False
             End If
         End If
-        _ValidFile = vbOK
-        Return vbOK
+        _ValidFile = bOK
+        Return bOK
     End Function
     ''' <summary>
     ''' Keeps the text before the first null; a leading null gives an empty string.
