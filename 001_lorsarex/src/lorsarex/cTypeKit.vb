@@ -117,14 +117,11 @@ Public Class cTypeKit
 
     Public ReadOnly Property pCreativeCloudRunning As Boolean
         Get
-            Dim result As Boolean = False
-
             ' The constructor always sets the flag, so this refresh only covers a flag that was
             ' never set.
             If Me._CreativeCloudRunning Is Nothing Then Me.mRefreshProcessInfo()
-            result = Me._CreativeCloudRunning
 
-            Return result
+            Return Me._CreativeCloudRunning
         End Get
     End Property
 
@@ -159,7 +156,6 @@ Public Class cTypeKit
     ''' </summary>
     Public ReadOnly Property pFontListAsText As String
         Get
-            Dim result As String = Nothing
             Dim tSB As New Text.StringBuilder
 
             For Each tFont As cTypeKitFont In Me._List
@@ -167,9 +163,7 @@ Public Class cTypeKit
                 tSB.AppendLine(tFont.pFileName)
             Next
 
-            result = tSB.ToString
-
-            Return result
+            Return tSB.ToString
         End Get
     End Property
 
@@ -285,7 +279,7 @@ Public Class cTypeKit
         Dim result As Boolean = False
         Dim tCCProcessName As String = "Creative Cloud.exe"
         Dim tTaskBarName As String = "Creative Cloud"
-        Dim tPids() As Process
+        Dim tProcesses() As Process
 
         ' Reset before scanning so that a scan with no match reports not running with an empty
         ' path. The version is left as it was.
@@ -293,24 +287,24 @@ Public Class cTypeKit
 
         Me._CreativeCloudRunning = False
 
-        tPids = Process.GetProcesses
-        For Each tPid In tPids
+        tProcesses = Process.GetProcesses
+        For Each tProcess In tProcesses
             ' Reading MainModule throws for processes this one may not inspect, such as system or
             ' elevated processes, so those are skipped.
             Try
                 ' Compared lowercased so the executable name matches in any case. The first match
                 ' ends the scan.
-                If tPid.MainModule.ModuleName.ToLower = tCCProcessName.ToLower Then
+                If tProcess.MainModule.ModuleName.ToLower = tCCProcessName.ToLower Then
                     Me._CreativeCloudRunning = True
-                    Me._CreativeCloudPath = tPid.MainModule.FileName
-                    Me._CreativeCloudVersion = tPid.MainModule.FileVersionInfo.ProductVersion
+                    Me._CreativeCloudPath = tProcess.MainModule.FileName
+                    Me._CreativeCloudVersion = tProcess.MainModule.FileVersionInfo.ProductVersion
                     Exit For
                 End If
             Catch ex As Exception
 
             End Try
         Next
-        For Each tProc As Process In tPids
+        For Each tProc As Process In tProcesses
             tProc.Dispose()
         Next
     End Sub
@@ -445,9 +439,9 @@ Public Class cTypeKitFont
 
     Public Overrides Function Equals(obj As Object) As Boolean
         If obj Is Nothing Then Return False
-        Dim objAsln = TryCast(obj, cTypeKitFont)
-        If objAsln Is Nothing Then Return False
-        Return Equals(objAsln)
+        Dim objAsFont = TryCast(obj, cTypeKitFont)
+        If objAsFont Is Nothing Then Return False
+        Return Equals(objAsFont)
     End Function
 
     ''' <summary>
