@@ -15,7 +15,7 @@ Public Class cATM
     Private msPfbFolder As String
     Private msPfmFolder As String
     Private msAtmExePath As String
-    Private mbHasType1Support As String
+    Private mbHasType1Support As Boolean
     Private msSystemFontFolder As String
     Private msType1FontRegKey As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Type 1 Installer\Type 1 Fonts"
 
@@ -127,7 +127,7 @@ Public Class cATM
         Dim hLM As RegistryKey = Registry.LocalMachine
         Dim hAtmHKey As RegistryKey
         Dim pfmarray As System.Array
-        Dim tempPFM As String = ""
+        Dim tempPFB As String = ""
         Dim PFB As String = ""
 
         ' Get entry, if any
@@ -140,13 +140,13 @@ Public Class cATM
 
         ' See if we have something
         If Not (pfmarray Is Nothing) Then
-            tempPFM = CType(pfmarray(2), String)
+            tempPFB = CType(pfmarray(2), String)
             PFB = CType(pfmarray(2), String)
             'Windows sometimes saves pfb as "fontname.pfb" rather than just "fontname"
-            If tempPFM.IndexOf("\") = -1 Then
-                PFB = Path.Combine(msPfbFolder, tempPFM)
+            If tempPFB.IndexOf("\") = -1 Then
+                PFB = Path.Combine(msPfbFolder, tempPFB)
                 If Dir(PFB, vbNormal).Length = 0 Then
-                    PFB = Path.Combine(msSystemFontFolder, tempPFM) '07.10.04 don't look for pfb's only in PFM_dir use "Adobe PFM Files"
+                    PFB = Path.Combine(msSystemFontFolder, tempPFB) '07.10.04 don't look for pfb's only in PFM_dir use "Adobe PFM Files"
                 End If
             End If
             ' The result is lower-cased, so callers should compare paths without regard to case.
@@ -258,27 +258,27 @@ Public Class cATM
         ' Get ATM dir from registry - reason: users can select a
         ' custom Windows folder at install time
         Dim hParent, hKey As RegistryKey
-        Dim csCurVersion As String
-        Dim ckkk As String
+        Dim csSetupKey As String
+        Dim csValueName As String
         Dim Result As String = ""
 
         hParent = Registry.LocalMachine
-        csCurVersion = "SOFTWARE\Adobe\Adobe Type Manager\Setup"
-        ckkk = ""
+        csSetupKey = "SOFTWARE\Adobe\Adobe Type Manager\Setup"
+        csValueName = ""
 
         ' Any other folder name leaves the value name empty.
         Select Case pFolderName.ToUpper()
             Case "ATM"
-                ckkk = "ATM_DIR"
+                csValueName = "ATM_DIR"
             Case "PFM"
-                ckkk = "PFM_DIR"
+                csValueName = "PFM_DIR"
             Case "PFB"
-                ckkk = "PFB_DIR"
+                csValueName = "PFB_DIR"
         End Select
 
-        hKey = hParent.OpenSubKey(csCurVersion)
+        hKey = hParent.OpenSubKey(csSetupKey)
         If Not (hKey Is Nothing) Then
-            Result = CType(hKey.GetValue(ckkk), String)
+            Result = CType(hKey.GetValue(csValueName), String)
             If Not (Result Is Nothing) Then
                 Result = StripNull(Result)
                 If Result <> "" Then

@@ -16,7 +16,7 @@ Public Class cVendorList
         Dim tLines() As String
         Dim key As String = ""
         Dim value As String = ""
-        Dim indexOfComma As String = ""
+        Dim indexOfComma As Integer = 0
 
         tLines = Split(tAllText, vbCrLf)
         For Each tLine As String In tLines

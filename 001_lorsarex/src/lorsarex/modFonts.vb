@@ -41,7 +41,6 @@ Module modFonts
 	' obtain the registry key to installed font, which is different from the
 	' key for some font API functions
 	Public Function GetFontRegistrySection() As RegistryKey
-		Dim pRegistryKey As RegistryKey = Nothing
 		Dim pKey As String = ""
 
 		' Only the Win32Windows and Win32NT platforms choose a key. Any other platform leaves pKey
@@ -60,8 +59,7 @@ Module modFonts
 
 		' The key is opened read-only and is Nothing when absent. The caller owns the returned key
 		' and must close it.
-		pRegistryKey = Registry.LocalMachine.OpenSubKey(pKey)
-		Return pRegistryKey
+		Return Registry.LocalMachine.OpenSubKey(pKey)
 	End Function
 
 	''' <summary>
@@ -69,7 +67,6 @@ Module modFonts
 	''' rules apply.
 	''' </summary>
 	Public Function GetFontRegistrySectionType1() As RegistryKey
-		Dim pRegistryKey As RegistryKey = Nothing
 		Dim pKey As String = ""
 
 		Select Case Environment.OSVersion.Platform
@@ -84,8 +81,7 @@ Module modFonts
 
 		End Select
 
-		pRegistryKey = Registry.LocalMachine.OpenSubKey(pKey)
-		Return pRegistryKey
+		Return Registry.LocalMachine.OpenSubKey(pKey)
 	End Function
 
 	''' <summary>
@@ -160,9 +156,8 @@ Module modFonts
 	End Function
 
 	Public Function GetEmptyLogFont() As LOGFONT
-		' In GDI, lfCharSet 1 is DEFAULT_CHARSET and lfPitchAndFamily 0 means default pitch with
-		' no family preference.
-		Return New LOGFONT() With {.lfPitchAndFamily = 0, .lfCharSet = 1, .lfFaceName = Nothing}
+		' In GDI, lfPitchAndFamily 0 means default pitch with no family preference.
+		Return New LOGFONT() With {.lfPitchAndFamily = 0, .lfCharSet = eCharacterSet.DEFAULT_CHARSET, .lfFaceName = Nothing}
 	End Function
 
 	Public Function GetEmptyEnumLogFont() As ENUMLOGFONT
