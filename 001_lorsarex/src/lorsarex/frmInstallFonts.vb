@@ -449,11 +449,9 @@ Public Class frmInstallFonts
     End Sub
 
     Private Function ValidateFolder(pPath As String) As Boolean
-        Dim bValid As Boolean = True
         ' An empty path is rejected without a call to Directory.Exists.
         If pPath.Length = 0 Then Return False
-        bValid = Directory.Exists(pPath)
-        Return bValid
+        Return Directory.Exists(pPath)
     End Function
 
     Private Sub SetRadioUI()
@@ -777,7 +775,7 @@ Public Class frmInstallFonts
     ''' </summary>
     Public Sub SetRegistryEntries()
         Dim nFolder As FontInstallTargetOption
-        Dim nEnum As Integer
+        Dim nIndex As Integer
         Dim oFontFamily As cFontFamily
 
         Dim sIniEntry As String = ""
@@ -798,14 +796,14 @@ Public Class frmInstallFonts
         End Select
 
         For Each oListViewItem As ListViewItem In lvFonts.Items
-            nEnum = CInt(oListViewItem.Tag)
-            oFontFamily = CType(pFontsToInstall(nEnum), cFontFamily)
+            nIndex = CInt(oListViewItem.Tag)
+            oFontFamily = CType(pFontsToInstall(nIndex), cFontFamily)
             sFontFile = oFontFamily.pFontFile
             sMetricFile = oFontFamily.sMetricFile
 
             Select Case oFontFamily.nFontType
-                ' Numeric font types 1 to 3 use a single font file.
-                Case 1 To 3
+                ' TrueType, OpenType and TrueType collections use a single font file.
+                Case eFontType.TrueType To eFontType.TrueTypeCollection
                     sIniEntry = oFontFamily.sIniEntry
                     Select Case nFolder
                         Case FontInstallTargetOption.nSystemFolder
@@ -835,8 +833,7 @@ Public Class frmInstallFonts
                     sRegistryvalue = sIniEntry & "=" & sMetricFile & " " & sFontFile
             End Select
 
-            ' Index 3 is ListviewColumns.RegistryEntry.
-            oListViewItem.SubItems(3).Text = sRegistryvalue
+            oListViewItem.SubItems(ListviewColumns.RegistryEntry).Text = sRegistryvalue
         Next
 
     End Sub
