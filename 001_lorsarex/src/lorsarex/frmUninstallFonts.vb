@@ -320,18 +320,15 @@ Public Class frmUninstallFonts
     ''' exist, because nothing here creates it.
     ''' </summary>
     Private Function ValidateFolder(ByVal pPath As String) As Boolean
-        Dim pFolderExists As Boolean = True
         If pPath.Length = 0 Then
             Return False
         End If
-        pFolderExists = IO.Directory.Exists(pPath)
-        Return pFolderExists
+        Return IO.Directory.Exists(pPath)
     End Function
 
     Private Sub SetRadioUI()
-        Const pTrue As Boolean = True
         ' Select Case True runs the branch of the first checked radio button.
-        Select Case pTrue
+        Select Case True
             Case rdoDelete.Checked
                 cmdPickCopyFolder.Enabled = False
                 cmdPickMoveFolder.Enabled = False
@@ -355,8 +352,8 @@ Public Class frmUninstallFonts
     ''' </summary>
     Private Sub SetLinkLabel()
         Dim pPrimaryText As String = ""
-        Dim pSecondaryText As String = ""
-        Dim pFolderExists As Boolean = False
+        Dim pFolder As String = ""
+        Dim pValid As Boolean = False
         Dim pLinkStart As Integer
         Dim pLinkLen As Integer
         Dim pFontcount As Integer = pFontsToUninstall.Count
@@ -365,8 +362,7 @@ Public Class frmUninstallFonts
         lnkOptions.Links.Clear()
         lnkOptions.ForeColor = Color.Black
 
-        Const pTrue As Boolean = True
-        Select Case pTrue
+        Select Case True
 
             Case rdoDelete.Checked
                 Select Case pFontFileSource
@@ -381,20 +377,19 @@ Public Class frmUninstallFonts
                 End Select
                 picTargetIcon.Image = picDelete.Image
                 ' Delete and Leave need no target folder, so they always count as ready.
-                pFolderExists = True
+                pValid = True
 
             Case rdoCopy.Checked
-                pSecondaryText = txtCopyFolder.Text
+                pFolder = txtCopyFolder.Text
                 ' Copy and Move are blocked until the folder text names an existing directory. An
                 ' empty folder and a missing folder get different messages.
-                If ValidateFolder(pSecondaryText) Then
+                If ValidateFolder(pFolder) Then
                     pPrimaryText = CStr(pFontcount) & " font file" & IIf(pFontcount > 1, "s", "") & " will be uninstalled and copied to the folder selected on the Options tab. Change Options."
                     picTargetIcon.Image = picCopy.Image
-                    pFolderExists = True
+                    pValid = True
                 Else
-                    Const xTrue As Boolean = True
-                    Select Case xTrue
-                        Case pSecondaryText.Length = 0
+                    Select Case True
+                        Case pFolder.Length = 0
                             pPrimaryText = "Cannot uninstall fonts. The target folder has not been specified. Change Options."
                         Case Else
                             pPrimaryText = "Cannot uninstall fonts. The target folder does not exist. Change Options."
@@ -403,15 +398,14 @@ Public Class frmUninstallFonts
                 End If
 
             Case rdoMove.Checked
-                pSecondaryText = txtMoveFolder.Text
-                If ValidateFolder(pSecondaryText) Then
+                pFolder = txtMoveFolder.Text
+                If ValidateFolder(pFolder) Then
                     pPrimaryText = CStr(pFontcount) & " font file" & IIf(pFontcount > 1, "s", "") & " will be uninstalled and moved to the folder selected on the Options tab. Change Options."
                     picTargetIcon.Image = picMove.Image
-                    pFolderExists = True
+                    pValid = True
                 Else
-                    Const xTrue As Boolean = True
-                    Select Case xTrue
-                        Case pSecondaryText.Length = 0
+                    Select Case True
+                        Case pFolder.Length = 0
                             pPrimaryText = "Cannot uninstall fonts. The target folder has not been specified. Change Options."
                         Case Else
                             pPrimaryText = "Cannot uninstall fonts. The target folder does not exist. Change Options."
@@ -426,7 +420,7 @@ Public Class frmUninstallFonts
                     pPrimaryText = CStr(pFontcount) & " font files will be left in their current folder and uninstalled. Change Options."
                 End If
                 picTargetIcon.Image = picLeave.Image
-                pFolderExists = True
+                pValid = True
 
         End Select
 
@@ -437,14 +431,14 @@ Public Class frmUninstallFonts
         lnkOptions.Links.Add(pLinkStart, pLinkLen, "Change Options")
         Dim x As New LinkArea(pPrimaryText.IndexOf("Change Options"), "Change Options".Length)
 
-        If pFolderExists = False Then
+        If pValid = False Then
             lnkOptions.ForeColor = Color.Red
         Else
             lnkOptions.ForeColor = Color.Black
         End If
 
         ' cmdOK is the dialog's AcceptButton, so disabling it also blocks Enter.
-        cmdOK.Enabled = pFolderExists
+        cmdOK.Enabled = pValid
 
     End Sub
 
@@ -456,8 +450,7 @@ Public Class frmUninstallFonts
         pSettings.SetValue(SettingKey.FontUinstallTargetCopyPath, txtCopyFolder.Text)
         pSettings.SetValue(SettingKey.FontUinstallTargetMovePath, txtMoveFolder.Text)
 
-        Const pTrue As Boolean = True
-        Select Case pTrue
+        Select Case True
             Case rdoDelete.Checked
                 ' The option is stored as its numeric value and read back with GetInt and CType.
                 ' The enum values must therefore stay stable across versions.
@@ -563,8 +556,7 @@ Public Class frmUninstallFonts
         fm.pLogger = pLogger
 
         ''''' Get uninstall options
-        Const pTrue As Boolean = True
-        Select Case pTrue
+        Select Case True
             Case rdoDelete.Checked
                 fm.pUninstallTargetOption = FontUninstallTargetOption.nDeleteFonts
                 fm.pTargetFolder = ""
@@ -785,14 +777,12 @@ Public Class frmUninstallFonts
         Dim pDlgHeading As String = ""
         Dim pDlgText As String = ""
 
-        Const pTrue As Boolean = True
-
         ' Leave and Delete write nothing to a folder, so they cannot collide.
         If rdoLeave.Checked Or rdoDelete.Checked Then
             Return CType(-1, DialogResult)
         End If
 
-        Select Case pTrue
+        Select Case True
             Case rdoCopy.Checked
                 pFolder = txtCopyFolder.Text
             Case rdoMove.Checked
@@ -815,9 +805,7 @@ Public Class frmUninstallFonts
             Return CType(-1, DialogResult)
         End If
 
-        Const pTrue2 As Boolean = True
-
-        Select Case pTrue2
+        Select Case True
             Case pCollisionCount = 1
                 pDlgHeading = "Do you want to overwrite the existing file?"
                 pDlgText = pCollisionCount & " font file already exists in " & pFolder & "." & vbNewLine & vbNewLine
@@ -828,10 +816,9 @@ Public Class frmUninstallFonts
                 pDlgText += "Click Yes to overwrite the existing files."
         End Select
 
-        Dim pDlgResult As DialogResult = CType(cTaskDialog.MessageBox(oGlobal.appName, pDlgHeading, pDlgText, _
-                                                  "", "", "", _
-                                                  eTaskDialogButtons.YesNo, eSysIcons.Question, eSysIcons.Information), DialogResult)
-        Return pDlgResult
+        Return cTaskDialog.MessageBox(oGlobal.appName, pDlgHeading, pDlgText, _
+                                      "", "", "", _
+                                      eTaskDialogButtons.YesNo, eSysIcons.Question, eSysIcons.Information)
 
     End Function
 
