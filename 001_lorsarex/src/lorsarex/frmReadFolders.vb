@@ -127,7 +127,7 @@ Public Class frmReadFolders
         Application.DoEvents()
     End Sub
 
-    Private Sub frmSplash_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub frmReadFolders_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Draw3dRoundBorder(Me, _Radius)
     End Sub
 

@@ -83,7 +83,7 @@ Public Class frmRefreshFonts
         Me.lblCurrentFile.Refresh()
     End Sub
 
-    Private Sub frmSplash_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub frmRefreshFonts_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Draw3dRoundBorder(Me, _Radius)
     End Sub
     Private Sub DrawGradient(ByVal color1 As Color, ByVal color2 As Color, ByVal mode As System.Drawing.Drawing2D.LinearGradientMode)
@@ -122,9 +122,9 @@ Public Class frmRefreshFonts
         clientRect.Height -= 1
 
         'draw into the image buffer
-        Dim ray3 As Drawing2D.GraphicsPath = DrawingHelper.RoundedRect(clientRect, _Radius, Corner.None)
+        Dim borderPath As Drawing2D.GraphicsPath = DrawingHelper.RoundedRect(clientRect, _Radius, Corner.None)
         aBuffer.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        aBuffer.DrawPath(shadowPen, ray3)
+        aBuffer.DrawPath(shadowPen, borderPath)
 
         'draw the image buffer into the graphics
         g.DrawImage(aBitmap, 0, 0)
@@ -145,7 +145,7 @@ Public Class frmRefreshFonts
         'free up resources
         aBitmap.Dispose()
         aBuffer.Dispose()
-        ray3.Dispose()
+        borderPath.Dispose()
     End Sub
     Private _DialogMode As eFontListSelection = eFontListSelection.UninstalledFonts
     Private _BlueBarHeight As Integer = 90
