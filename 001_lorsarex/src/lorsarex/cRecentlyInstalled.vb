@@ -27,19 +27,15 @@ Public Class cRecentlyInstalled
   End Sub
 
   Public Function IndexOf(ByVal pFontFileName As String) As Integer
-    Dim nToIndex As Integer = -1
     pFontFileName = pFontFileName.ToLower
     pFontFileName = System.IO.Path.GetFileName(pFontFileName)
-    nToIndex = _aList.IndexOf(pFontFileName)
-    Return nToIndex
+    Return _aList.IndexOf(pFontFileName)
   End Function
 
   Public Function IsRecent(ByVal pFontFileName As String) As Boolean
-    Dim nToIndex As Integer = -1
     pFontFileName = pFontFileName.ToLower
     pFontFileName = System.IO.Path.GetFileName(pFontFileName)
-    nToIndex = _aList.IndexOf(pFontFileName)
-    Return nToIndex > -1
+    Return _aList.IndexOf(pFontFileName) > -1
   End Function
 
 End Class
