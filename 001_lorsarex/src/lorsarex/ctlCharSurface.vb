@@ -129,7 +129,7 @@ Public Class ctlCharSurface
         InitializeComponent()
     End Sub
 
-    Private Sub ctlCharPanel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ctlCharSurface_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = mnBackColor
         ' The ANSI map is loaded once here with subrange 0. Later map or character-set changes
         ' reload only _CP.
@@ -285,7 +285,7 @@ Public Class ctlCharSurface
         Get
             Dim lsRet As String = ""
             Try
-                If moEnumLogFont.elfLogFont.lfCharSet = 2 Then ' symbol
+                If moEnumLogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
                     lsRet = _CpAnsi(pCharVal).sCharacter
                 Else
                     lsRet = _CP(pCharVal).sCharacter
@@ -399,11 +399,11 @@ Public Class ctlCharSurface
     End Sub
 
 
-    Private Sub pnlDrawing_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub ctlCharSurface_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
         RaiseEvent CharacterPanelClick(Me)
     End Sub
 
-    Private Sub pnlDrawing_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub ctlCharSurface_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         RaiseEvent CharacterPanelDoubleClick(Me)
     End Sub
 
@@ -472,17 +472,17 @@ Public Class ctlCharSurface
         Dim lpGr As Graphics = e.Graphics
         Dim lpRectangle As Rectangle = New Rectangle(0, 0, Me.Width, Me.Height)
         Dim lpShadowR As Rectangle = Nothing
-        Dim lbAlTv As Boolean
+        Dim lbFontLoaded As Boolean
 
         Dim lnLeft As Integer = 0
         Dim lnTop As Integer = 0
         Dim lsAns As String = Nothing
         Dim lsUid As String = Nothing
-        Dim lsUnc As String = Nothing
+        Dim lsKeyText As String = Nothing
         Dim lsDsc As String = Nothing
-        lbAlTv = Not IsNothing(moEnumLogFont.elfFullName)
+        lbFontLoaded = Not IsNothing(moEnumLogFont.elfFullName)
 
-        If lbAlTv Then
+        If lbFontLoaded Then
             If mbUseWin32 Then
                 DrawTextOnControl(e.Graphics, lpRectangle)
             Else
@@ -490,24 +490,24 @@ Public Class ctlCharSurface
                 ' loaded map.
                 If moFont IsNot Nothing Then
                     Dim lsChar As String
-                    Dim ln4, lnT, lnL, lnH As Integer
+                    Dim lnX, lnT, lnL, lnH As Integer
                     lsChar = Chr(mnCharVal)
 
                     lnL = CInt(lpGr.MeasureString(lsChar, moFont).Width)
                     lnH = CInt(lpGr.MeasureString(lsChar, moFont).Height)
                     ' Centers the measured string. A 40-pixel-wide glyph in a 146-wide control
                     ' starts at x 53.
-                    ln4 = CInt(Me.Size.Width / 2 - lnL / 2)
+                    lnX = CInt(Me.Size.Width / 2 - lnL / 2)
                     lnT = CInt(Me.Size.Height / 2 - lnH / 2)
 
                     Using oTextBrush As New SolidBrush(mnTextColor)
-                        e.Graphics.DrawString(lsChar, moFont, oTextBrush, ln4, lnT)
+                        e.Graphics.DrawString(lsChar, moFont, oTextBrush, lnX, lnT)
                     End Using
                 End If
             End If
         End If
 
-        If lbAlTv AndAlso pCharVal <= UBound(_CP) Then
+        If lbFontLoaded AndAlso pCharVal <= UBound(_CP) Then
             ' Draw the keys
             If IsNothing(_KeyFont) Then
                 ' The key font is sized in pixels, not points, and is cached until
@@ -518,43 +518,43 @@ Public Class ctlCharSurface
             lsDsc = _CP(pCharVal).pDesc
             ' The key text reads "description | code | hex", with each code part only when its
             ' flag is set.
-            lsUnc = lsDsc
+            lsKeyText = lsDsc
             If mbDrawAnsiCode Then
                 If _MapID = eCharacterMap.unicode Then
                     lsAns = _CP(pCharVal).pDecimal
                 Else
                     lsAns = _CP(pCharVal).pIndex
                 End If
-                lsUnc = lsUnc + " | " + lsAns
+                lsKeyText = lsKeyText + " | " + lsAns
             End If
             If mbDrawUnicodeCode Then
-                If moEnumLogFont.elfLogFont.lfCharSet = 2 Then ' symbol
+                If moEnumLogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
                     lsUid = _CpAnsi(pCharVal).pLongHexString
                 Else
                     lsUid = _CP(pCharVal).pLongHexString
                 End If
-                lsUnc = lsUnc + " | " + lsUid
+                lsKeyText = lsKeyText + " | " + lsUid
             End If
 
-            Dim lpReducer As SolidBrush
+            Dim lpKeyBrush As SolidBrush
 
             ' Compared by ARGB because System.Drawing Color equality also compares known-color
             ' identity.
             If mnBackColor.ToArgb = SystemColors.Highlight.ToArgb Then
-                lpReducer = New SolidBrush(SystemColors.HighlightText)
+                lpKeyBrush = New SolidBrush(SystemColors.HighlightText)
             Else
-                lpReducer = New SolidBrush(Color.Silver)
+                lpKeyBrush = New SolidBrush(Color.Silver)
             End If
 
             ' Right-aligned with a 3-pixel margin. A long label can start left of zero and be
             ' clipped.
-            lnLeft = CInt(Me.Size.Width - (lpGr.MeasureString(lsUnc, _KeyFont).Width + 3))
+            lnLeft = CInt(Me.Size.Width - (lpGr.MeasureString(lsKeyText, _KeyFont).Width + 3))
             lnTop = 1
 
-            e.Graphics.DrawString(lsUnc, _KeyFont, lpReducer, lnLeft, lnTop)
+            e.Graphics.DrawString(lsKeyText, _KeyFont, lpKeyBrush, lnLeft, lnTop)
 
-            lpReducer.Dispose()
-            lpReducer = Nothing
+            lpKeyBrush.Dispose()
+            lpKeyBrush = Nothing
         End If
 
         If mnBackColor.ToArgb = SystemColors.Highlight.ToArgb Then
@@ -592,14 +592,14 @@ Public Class ctlCharSurface
         moEnumLogFont.elfLogFont.lfHeight = CInt((mnFontSize * dpiY) / 72)
         ' Zero width lets GDI pick the width that matches the face's aspect ratio.
         moEnumLogFont.elfLogFont.lfWidth = 0
-        moEnumLogFont.elfLogFont.lfQuality = 5 'ANTIALIASED_QUALITY
+        moEnumLogFont.elfLogFont.lfQuality = 5 'CLEARTYPE_QUALITY
         tm = SetTextAlign(hDC, TA_CENTER)
         tm = SetBkMode(hDC, TEXT_TRANSPARENT)
         hFnt = CreateFontIndirect(moEnumLogFont)
         hOldFont = SelectObject(hDC, hFnt)
         ' An index past the map draws an empty string instead of throwing, so the cleanup below
         ' always runs.
-        If moEnumLogFont.elfLogFont.lfCharSet = 2 Then ' symbol
+        If moEnumLogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
             If pCharVal <= UBound(_CpAnsi) Then lsChar = _CpAnsi(pCharVal).sCharacter
         Else
             If pCharVal <= UBound(_CP) Then

@@ -96,11 +96,11 @@ Public Class ctlTextSurface
     Private Declare Function ExtTextOut Lib "gdi32" Alias "ExtTextOutW" (ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal wOptions As Integer, ByRef lpRect As RECT, ByVal lpString As String, ByVal nCount As Integer, ByRef lpDx As Integer) As Integer
     Private Declare Unicode Function DrawText Lib "user32" Alias "DrawTextW" (ByVal hdc As IntPtr, ByVal lpString As String, ByVal nCount As Integer, ByRef rc As RECT, ByVal uFormat As Integer) As Integer
 
-    Private Sub ctlCharPanel_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ctlTextSurface_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.BackColor = _BackColor
     End Sub
 
-    Private Sub pnlDrawing_Click(sender As Object, e As EventArgs) Handles MyBase.Click
+    Private Sub ctlTextSurface_Click(sender As Object, e As EventArgs) Handles MyBase.Click
         ' The panel passes itself so a host with several panels can tell which one was clicked.
         RaiseEvent TextPanelClick(Me)
     End Sub
@@ -394,9 +394,9 @@ Public Class ctlTextSurface
         ' gives 132. It is stored negative, so GDI matches the character height to the point size.
         moEnumLogFont.elfLogFont.lfHeight = -(_FontSize * lnDPI / 72)
         moEnumLogFont.elfLogFont.lfWidth = 0
-        If moEnumLogFont.elfFullName = "Witched" And moEnumLogFont.elfLogFont.lfCharSet = 2 Then moEnumLogFont.elfLogFont.lfCharSet = 1
+        If moEnumLogFont.elfFullName = "Witched" And moEnumLogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then moEnumLogFont.elfLogFont.lfCharSet = eCharacterSet.DEFAULT_CHARSET
         lnBk = SetTextAlign(hDC, TA_LEFT)
-        lnBk = SetBkMode(hDC, 1) ', TRANSPARENT
+        lnBk = SetBkMode(hDC, TEXT_TRANSPARENT)
         lnFontHandle = CreateFontIndirect(moEnumLogFont)
         ' The DC's previous font is kept so it can be selected back in before the new font is
         ' deleted below.
@@ -423,8 +423,8 @@ Public Class ctlTextSurface
             ' The return value of the first call becomes the control height, so it must run before
             ' the drawing call. The length comes from _SampleText, not from the case-converted
             ' copy.
-            lnRowHeight = DrawText(hDC, lcTempString, lnLength, tRect, 1296)
-            lnBk = DrawText(hDC, lcTempString, lnLength, tRect, 272)
+            lnRowHeight = DrawText(hDC, lcTempString, lnLength, tRect, DT_CALCRECT Or DT_WORDBREAK Or DT_NOCLIP)
+            lnBk = DrawText(hDC, lcTempString, lnLength, tRect, DT_WORDBREAK Or DT_NOCLIP)
         Catch ex As Exception
 
         End Try
