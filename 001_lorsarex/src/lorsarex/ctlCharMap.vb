@@ -302,7 +302,7 @@ ByVal nCount As Int32) As Int32
             If _DrawUnicodeCode Then
               If Not IsNothing(_LogFont.elfLogFont.lfCharSet) Then
                 ' Fonts whose lfCharSet is 2 take the label from the Western map held in _CpAnsi.
-                If _LogFont.elfLogFont.lfCharSet = 2 Then
+                If _LogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
                   sUnicode = _CpAnsi(_Index).pIndexHexString
                 Else
                   sUnicode = _CP(_Index).pLongHexString
@@ -369,14 +369,14 @@ ByVal nCount As Int32) As Int32
         '' ANSI_CHARSET = 0
         '' SYMBOL_CHARSET = 2
         Dim bSavedCharSet As Byte = _LogFont.elfLogFont.lfCharSet
-        _LogFont.elfLogFont.lfCharSet = 1
+        _LogFont.elfLogFont.lfCharSet = eCharacterSet.DEFAULT_CHARSET
 
         ' With TA_CENTER, the x passed to TextOut is the glyph's horizontal center. With TA_TOP, y
         ' is its top edge.
         iHR = SetTextAlign(hdc, TA_CENTER Or TA_TOP)
-        ' 1 is TEXT_TRANSPARENT, so the glyph does not paint a background box over the highlight
+        ' TEXT_TRANSPARENT keeps the glyph from painting a background box over the highlight
         ' fill.
-        iHR = SetBkMode(hdc, 1)
+        iHR = SetBkMode(hdc, TEXT_TRANSPARENT)
 
 
         iFontHandle = 0
@@ -635,7 +635,7 @@ ByVal nCount As Int32) As Int32
         Dim cm As eCharacterMap
         cm = _MapID
         _LogFont = value
-        If ((pCharacterMapID = eCharacterMap.unicode) Or (_LogFont.elfLogFont.lfCharSet = 2)) Then
+        If ((pCharacterMapID = eCharacterMap.unicode) Or (_LogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET)) Then
           ' Assigning the map to itself reloads _CP for the new font. This is done only for the
           ' Unicode map or lfCharSet 2.
           pCharacterMapID = _MapID
@@ -703,7 +703,7 @@ ByVal nCount As Int32) As Int32
         ' _SelPos 8 gives 2, starting at 5.
         p = CInt(_SelPos / _Cols)
       Else
-        p = CInt(_SelPos \ _Cols) + 1
+        p = _SelPos \ _Cols + 1
       End If
       ' ScrollBar.Value throws ArgumentOutOfRangeException outside Minimum..Maximum. That case is
       ' swallowed and the view stays put. A value that does change raises ValueChanged, which
@@ -769,7 +769,7 @@ ByVal nCount As Int32) As Int32
 
         ' With no selection, reading this property selects the first visible cell.
         If _SelPos = -1 Then _SelPos = aCells(0, 0)._Index
-        If _LogFont.elfLogFont.lfCharSet = 2 Then
+        If _LogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
           If _SelPos <= UBound(_CpAnsi) Then
             strCh = _CpAnsi(_SelPos).sCharacter
           End If
@@ -786,7 +786,7 @@ ByVal nCount As Int32) As Int32
       Get
         Dim strCh As String = ""
         If _SelPos = -1 Then _SelPos = aCells(0, 0)._Index
-        If _LogFont.elfLogFont.lfCharSet = 2 Then
+        If _LogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
           If _SelPos <= UBound(_CpAnsi) Then
             strCh = _CpAnsi(_SelPos).pDesc
           End If
@@ -1029,7 +1029,7 @@ ByVal nCount As Int32) As Int32
           ' 4 columns, 255 \ 4 + 1 = 64 rows.
           _ScrollRows = CInt(iScrollMaxValue / _Cols)
         Else
-          _ScrollRows = CInt(iScrollMaxValue \ _Cols) + 1
+          _ScrollRows = iScrollMaxValue \ _Cols + 1
         End If
         scrChar.Minimum = 1
         ' The maximum is the row that starts the last page: 64 - 4 + 1 = 61. LargeChange is 1, so

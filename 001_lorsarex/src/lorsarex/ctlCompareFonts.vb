@@ -186,14 +186,14 @@ Public Class ctlCompareFonts
         End Get
         Set(ByVal Value As Int32)
             _FontSize = Value
-            Dim e As System.Drawing.Graphics = Me.CreateGraphics
-            Dim nDpiY As Integer = e.DpiY
+            Dim pG As System.Drawing.Graphics = Me.CreateGraphics
+            Dim nDpiY As Integer = pG.DpiY
             ' Row height is sample size plus info size in pixels, plus 6. At 96 DPI with size 24:
             ' 24*96/72 = 32, then 32 + 8*96/72 = 42.67, stored as 43, plus 6 gives 49.
-            _ItemHeight = Value * e.DpiY / 72.0!
-            _ItemHeight = _ItemHeight + _InfoFontSize * e.DpiY / 72.0!
+            _ItemHeight = Value * pG.DpiY / 72.0!
+            _ItemHeight = _ItemHeight + _InfoFontSize * pG.DpiY / 72.0!
             _ItemHeight = _ItemHeight + 6
-            e.Dispose()
+            pG.Dispose()
 
             RecreateHandle()
             Refresh()
@@ -208,9 +208,8 @@ Public Class ctlCompareFonts
         ' e.DrawBackground.
         Me.SetStyle(ControlStyles.Opaque, True)
         UpdateStyles()
-        ' TA_BASELINE is 24, so samples start at 24 points. Going through the property also sets
-        ' the row height.
-        pFontSize = TA_BASELINE
+        ' Samples start at 24 points. Going through the property also sets the row height.
+        pFontSize = 24
     End Sub
     Private Sub ctlCompareFonts_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
 
@@ -461,20 +460,20 @@ Public Class ctlCompareFonts
                                 ByVal pString As String)
         '===========================================
         Dim pfont As Integer
-        Dim Success As Integer
+        Dim pOldFont As Integer
         Dim pTextToDisplay As String = pString
         Dim retval As Integer
         Dim nTextOutX As Integer
         Dim nTextOutY As Integer
         '============================================
-        Dim Iif As String = pLogFont.elfLogFont.lfFaceName
-        Dim Ifull As String = pLogFont.elfFullName
+        Dim pFaceName As String = pLogFont.elfLogFont.lfFaceName
+        Dim pFullName As String = pLogFont.elfFullName
         '=============================================
         'TEXT_TRANSPARENT = 1 & TEXT_OPAQUE = 2
         Dim pHDC As IntPtr = pG.GetHdc()
 
-        Iif = pLogFont.elfLogFont.lfFaceName
-        Ifull = pLogFont.elfFullName
+        pFaceName = pLogFont.elfLogFont.lfFaceName
+        pFullName = pLogFont.elfFullName
         ' In GDI a positive lfHeight is the cell height in pixels. Size 24 at 96 DPI gives
         ' 24*96/72 = 32.
         pLogFont.elfLogFont.lfHeight = _FontSize * nDpiY / 72
@@ -484,11 +483,11 @@ Public Class ctlCompareFonts
         pLogFont.elfLogFont.lfQuality = 5
         ' For this one full name only, SYMBOL_CHARSET (2) is replaced with DEFAULT_CHARSET (1)
         ' before the font is created.
-        If pLogFont.elfFullName = "Witched" And pLogFont.elfLogFont.lfCharSet = 2 Then pLogFont.elfLogFont.lfCharSet = 1
+        If pLogFont.elfFullName = "Witched" And pLogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then pLogFont.elfLogFont.lfCharSet = eCharacterSet.DEFAULT_CHARSET
         pfont = CreateFontIndirect(pLogFont)
         ' SelectObject returns the font that was selected before. It is kept so it can be put back
         ' before the new font is deleted.
-        Success = SelectObject(pHDC, pfont)
+        pOldFont = SelectObject(pHDC, pfont)
 
         ' Transparent mode keeps the background or highlight painted by DrawBackground.
         retval = SetBkMode(pHDC, TEXT_TRANSPARENT)
@@ -502,7 +501,7 @@ Public Class ctlCompareFonts
         retval = TextOut(pHDC, nTextOutX, nTextOutY, pTextToDisplay, pTextToDisplay.Length)
         ' The previous font must be back in the DC before DeleteObject. GDI does not delete a font
         ' that is still selected.
-        retval = SelectObject(pHDC, Success)
+        retval = SelectObject(pHDC, pOldFont)
 
         'cleanup
         retval = DeleteObject(pfont)
