@@ -23,7 +23,7 @@ Public Class ctlCharMapNav
 
     End Sub
 
-    Private Sub ctlSizeAnsi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ctlCharMapNav_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Me.DoubleBuffered = True
         Try

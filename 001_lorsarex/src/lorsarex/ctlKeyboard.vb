@@ -886,7 +886,7 @@ Partial Public Class ctlKeyboard
         ' This draws straight onto the window outside the paint cycle, so it must be disposed at
         ' the end.
         Dim g As Graphics = CreateGraphics()
-        Dim oBold As Boolean = Control.IsKeyLocked(Keys.CapsLock)
+        Dim bCapsLocked As Boolean = Control.IsKeyLocked(Keys.CapsLock)
         SaveState()
         Select Case True
             Case e.KeyCode = Keys.ShiftKey
@@ -905,14 +905,14 @@ Partial Public Class ctlKeyboard
             ' The case is re-read only on release, when the lock has already toggled.
             Case e.KeyCode = Keys.CapsLock
                 If pKeyState = eKeyState.Normal Then
-                    _UpperCase = oBold
+                    _UpperCase = bCapsLocked
                     _RedrawKeys = False
                     _RedrawLabels = True
                     _RedrawBorders = True
 
                     Invalidate()
                 End If
-                ckey.Keystate = CType(IIf(oBold = True, eKeyState.Pressed, eKeyState.Normal), eKeyState)
+                ckey.Keystate = CType(IIf(bCapsLocked = True, eKeyState.Pressed, eKeyState.Normal), eKeyState)
                 DrawKey(g, ckey, Nothing, Nothing, Nothing, "")
             ' Only the border is redrawn, and it is drawn at once on the screen Graphics. The next
             ' full paint redraws according to whatever flags are set then.
@@ -949,32 +949,27 @@ Partial Public Class ctlKeyboard
 
         For nIndex = 1 To 14
             If aKeys1(nIndex).nKeyCode = pKeycode Then
-                rtn = CType(aKeys1(nIndex), cKey)
-                Return rtn
+                Return aKeys1(nIndex)
             End If
         Next
         For nIndex = 1 To 14
             If aKeys2(nIndex).nKeyCode = pKeycode Then
-                rtn = CType(aKeys2(nIndex), cKey)
-                Return rtn
+                Return aKeys2(nIndex)
             End If
         Next
         For nIndex = 1 To 13
             If aKeys3(nIndex).nKeyCode = pKeycode Then
-                rtn = CType(aKeys3(nIndex), cKey)
-                Return rtn
+                Return aKeys3(nIndex)
             End If
         Next
         For nIndex = 1 To 12
             If aKeys4(nIndex).nKeyCode = pKeycode Then
-                rtn = CType(aKeys4(nIndex), cKey)
-                Return rtn
+                Return aKeys4(nIndex)
             End If
         Next
         For nIndex = 1 To 8
             If aKeys5(nIndex).nKeyCode = pKeycode Then
-                rtn = CType(aKeys5(nIndex), cKey)
-                Return rtn
+                Return aKeys5(nIndex)
             End If
         Next
 
@@ -987,11 +982,11 @@ Partial Public Class ctlKeyboard
         Dim nTop As Integer = oRect.Y
         Dim nWidth As Integer = oRect.Width
         Dim nHeight As Integer = oRect.Height
-        Dim nCornerX As Integer = Convert.ToInt32(nLeft + nWidth - nCornerSize.Width)
-        Dim nCornerY As Integer = Convert.ToInt32(nTop + nHeight - nCornerSize.Height)
-        Dim nRightMargin As Integer = Convert.ToInt32(nWidth - nCornerX)
-        Dim nBottomMargin As Integer = Convert.ToInt32(nHeight - nCornerY)
-        Dim nStartAngle As Single = 90
+        Dim nCornerX As Integer = nLeft + nWidth - nCornerSize.Width
+        Dim nCornerY As Integer = nTop + nHeight - nCornerSize.Height
+        Dim nRightMargin As Integer = nWidth - nCornerX
+        Dim nBottomMargin As Integer = nHeight - nCornerY
+        Dim nSweepAngle As Single = 90
 
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
 
@@ -1004,34 +999,34 @@ Partial Public Class ctlKeyboard
         ' Begin drawing the path
         g.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed
         'Draw the outer rectangle and fill it
-        Dim tint As New System.Drawing.Drawing2D.GraphicsPath()
+        Dim roundedPath As New System.Drawing.Drawing2D.GraphicsPath()
         ' Arcs of 90 degrees at the four 10 x 10 corners are joined by straight edges starting
         ' half a corner in. The path is filled first and then outlined on top.
-        tint.AddArc(topleftCorner, 180, nStartAngle)
-        tint.AddLine(nLeft, oRect.Top + CInt(nCornerSize.Height / 2), nLeft, oRect.Bottom - CInt(nCornerSize.Height / 2))
-        tint.AddArc(bottomLeftCorner, 90, nStartAngle)
-        tint.AddLine(nLeft + CInt(nCornerSize.Width / 2), oRect.Bottom, oRect.Right - CInt(nCornerSize.Width / 2), oRect.Bottom)
-        tint.AddArc(bottomRightCorner, 360, nStartAngle)
-        tint.AddLine(oRect.Right, oRect.Bottom - CInt(nCornerSize.Height / 2), oRect.Right, oRect.Top + CInt(nCornerSize.Height / 2))
-        tint.AddArc(topRightCorner, 270, nStartAngle)
-        tint.AddLine(oRect.Right - CInt(nCornerSize.Width / 2), nTop, nLeft + CInt(nCornerSize.Width / 2), nTop)
-        tint.CloseFigure()
-        g.FillPath(pFillBrush, tint)
+        roundedPath.AddArc(topleftCorner, 180, nSweepAngle)
+        roundedPath.AddLine(nLeft, oRect.Top + CInt(nCornerSize.Height / 2), nLeft, oRect.Bottom - CInt(nCornerSize.Height / 2))
+        roundedPath.AddArc(bottomLeftCorner, 90, nSweepAngle)
+        roundedPath.AddLine(nLeft + CInt(nCornerSize.Width / 2), oRect.Bottom, oRect.Right - CInt(nCornerSize.Width / 2), oRect.Bottom)
+        roundedPath.AddArc(bottomRightCorner, 360, nSweepAngle)
+        roundedPath.AddLine(oRect.Right, oRect.Bottom - CInt(nCornerSize.Height / 2), oRect.Right, oRect.Top + CInt(nCornerSize.Height / 2))
+        roundedPath.AddArc(topRightCorner, 270, nSweepAngle)
+        roundedPath.AddLine(oRect.Right - CInt(nCornerSize.Width / 2), nTop, nLeft + CInt(nCornerSize.Width / 2), nTop)
+        roundedPath.CloseFigure()
+        g.FillPath(pFillBrush, roundedPath)
 
         Dim useSmoothing As Boolean = True
         g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
 
         ' Draw the outline
-        g.DrawArc(pOutline, topleftCorner, 180, nStartAngle)
+        g.DrawArc(pOutline, topleftCorner, 180, nSweepAngle)
         g.DrawLine(pOutline, nLeft, oRect.Top + CInt(nCornerSize.Height / 2), nLeft, oRect.Bottom - CInt(nCornerSize.Height / 2))
 
-        g.DrawArc(pOutline, bottomLeftCorner, 90, nStartAngle)
+        g.DrawArc(pOutline, bottomLeftCorner, 90, nSweepAngle)
         g.DrawLine(pOutline, nLeft + CInt(nCornerSize.Width / 2), oRect.Bottom, oRect.Right - CInt(nCornerSize.Width / 2), oRect.Bottom)
 
-        g.DrawArc(pOutline, bottomRightCorner, 360, nStartAngle)
+        g.DrawArc(pOutline, bottomRightCorner, 360, nSweepAngle)
         g.DrawLine(pOutline, oRect.Right, oRect.Bottom - CInt(nCornerSize.Height / 2), oRect.Right, oRect.Top + CInt(nCornerSize.Height / 2))
 
-        g.DrawArc(pOutline, topRightCorner, 270, nStartAngle)
+        g.DrawArc(pOutline, topRightCorner, 270, nSweepAngle)
         g.DrawLine(pOutline, oRect.Right - CInt(nCornerSize.Width / 2), nTop, nLeft + CInt(nCornerSize.Width / 2), nTop)
 
     End Sub
@@ -1083,7 +1078,7 @@ Partial Public Class ctlKeyboard
         ' of the last key drawn, not the height the caller set.
         _EnumLogFont.elfLogFont.lfHeight = pHeight
         _EnumLogFont.elfLogFont.lfWidth = 0
-        _EnumLogFont.elfLogFont.lfCharSet = 1
+        _EnumLogFont.elfLogFont.lfCharSet = eCharacterSet.DEFAULT_CHARSET
         nFontHandle = CreateFontIndirect(_EnumLogFont)
 
         ' TA_CENTER combined with the zero top flag makes x the horizontal centre and y the top of

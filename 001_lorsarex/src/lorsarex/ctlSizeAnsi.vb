@@ -193,17 +193,17 @@ Public Class ctlSizeAnsi
     Public Sub mSetCharacterSetAndSubrange(ByVal tCharacterSet As eCharacterSet, ByVal tSubrange As Integer)
 
         Dim pItem As cCharacterSetListItem = Nothing
-        Dim tOldItemIndex As Integer = -1
+        Dim tFoundIndex As Integer = -1
         For c As Integer = 0 To cboCharacterSet.Items.Count - 1
             pItem = cboCharacterSet.Items(c)
             If pItem.pCharacterSet = tCharacterSet And pItem.pSubrange = tSubrange Then
-                tOldItemIndex = c
+                tFoundIndex = c
                 Exit For
             End If
         Next
 
-        If tOldItemIndex > -1 Then
-            cboCharacterSet.SelectedIndex = tOldItemIndex
+        If tFoundIndex > -1 Then
+            cboCharacterSet.SelectedIndex = tFoundIndex
         End If
 
     End Sub

@@ -34,10 +34,9 @@ Module modKeyboard
       Dim unicodeKeyState As String = New String(ControlChars.NullChar, 256) ' Used in unicode variant
       Dim stateLength As Integer = unicodeKeyState.Length
 
-      ' Index 16 is the Shift virtual key; the high bit marks it as down, so the shifted character
-      ' is returned.
+      ' The high bit marks the Shift virtual key as down, so the shifted character is returned.
       If (pShift) Then ' If shift is pressed, set up Key State correctly
-         KeyState(16) = &HFF
+         KeyState(Keys.ShiftKey) = &HFF
       End If
 
       res = ToAsciiEx(pChar, 0, KeyState, Retv, 0, pTargetHKL)
@@ -64,7 +63,7 @@ Module modKeyboard
     Dim stateLength As Integer = unicodeKeyState.Length
 
     If (pShift) Then ' If shift is pressed, set up Key State correctly
-      KeyState(16) = &HFF
+      KeyState(Keys.ShiftKey) = &HFF
     End If
 
     nScanCode = MapVirtualKeyEx(pChar, eMapVirtualKeyMapTypes.MAPVK_VK_TO_VSC, HKL_USA)
