@@ -207,11 +207,7 @@ Public Class ctlTabCompareFonts
         lstFonts_mFontListCountChanged(0)
     End Sub
     Public Function RemoveEntryByFileName(ByVal pFileName As String) As Boolean
-        Dim vIsFound As Boolean = False
-
-        vIsFound = lstFonts.RemoveEntryByFileName(pFileName)
-
-        Return vIsFound
+        Return lstFonts.RemoveEntryByFileName(pFileName)
     End Function
     Public Function ScrollToEntryByFileName(ByVal pFileName As String) As Boolean
 

@@ -35,16 +35,16 @@ Public Class ctlTabFontInfo
         Get
             Return _SampleText
         End Get
-        Set(where As String)
-            _SampleText = where
+        Set(value As String)
+            _SampleText = value
         End Set
     End Property
     Public Property pPointSize As Integer
         Get
             Return _PointSize
         End Get
-        Set(where As Integer)
-            _PointSize = where
+        Set(value As Integer)
+            _PointSize = value
         End Set
     End Property
     Public Property pFontFamily As cFontFamily
@@ -240,9 +240,8 @@ Public Class ctlTabFontInfo
     End Sub
 
     Private Sub rtfInfo_LinkClicked(sender As Object, e As LinkClickedEventArgs) Handles rtfInfo.LinkClicked
-        Dim osLinkText As String = e.LinkText
         ' The link text is passed to LaunchURL exactly as the RichTextBox reports it.
-        LaunchURL(osLinkText)
+        LaunchURL(e.LinkText)
     End Sub
 
     Private Sub rtfInfo_Resize(sender As Object, e As EventArgs) Handles rtfInfo.Resize

@@ -111,7 +111,7 @@ Public Class ctlTabMulti
             _CharVal = Value
             ctlCharMapNav.pCharVal = Value
             ' Passes the current point size and colors so only the character position changes.
-            Call CtlSizeAnsi_ScrollChanged(_PointSize, _CharVal, _ForeColor, _BackColor)
+            Call ctlCharMapNav_ScrollChanged(_PointSize, _CharVal, _ForeColor, _BackColor)
         End Set
     End Property
 
@@ -133,7 +133,7 @@ Public Class ctlTabMulti
         Set(ByVal value As Integer)
             _PointSize = value
             ' Redraws the map at the new size before the nav is told about it.
-            Call CtlSizeAnsi_ScrollChanged(_PointSize, _CharVal, _ForeColor, _BackColor)
+            Call ctlCharMapNav_ScrollChanged(_PointSize, _CharVal, _ForeColor, _BackColor)
 
             ctlCharMapNav.pPointSize = value
         End Set
@@ -144,13 +144,13 @@ Public Class ctlTabMulti
     End Sub
 
     Public Sub mRestoreSettings()
-        Dim _CharVal As Integer = oGlobal.Settings.GetInt(SettingKey.tabMultiCharCharValue)
-        Dim _PointSize As Integer = oGlobal.Settings.GetInt(SettingKey.tabMultiCharPointSize)
+        Dim char_val As Integer = oGlobal.Settings.GetInt(SettingKey.tabMultiCharCharValue)
+        Dim point_size As Integer = oGlobal.Settings.GetInt(SettingKey.tabMultiCharPointSize)
         ' These go through the setters so the map and nav update. The setters overwrite the grid
         ' colors with _ForeColor and _BackColor, so SetUserOptions must run afterwards to restore
         ' the saved colors.
-        pCharVal = _CharVal
-        pPointSize = _PointSize
+        pCharVal = char_val
+        pPointSize = point_size
         SetUserOptions()
     End Sub
 
@@ -163,7 +163,7 @@ Public Class ctlTabMulti
         oGlobal.Settings.SetValue(SettingKey.tabMultiBackColor, _GridBackColor.ToArgb)
     End Sub
 
-    Private Sub ctlTabMultiChar_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub ctlTabMulti_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim grid_size As Integer = 4
         Dim grid_chset As eCharacterSet = eCharacterSet.DEFAULT_CHARSET
 
@@ -280,7 +280,7 @@ Public Class ctlTabMulti
         RaiseEvent eCharacterSetIndexChanged(pCharacterSetIndex)
     End Sub
 
-    Private Sub CtlSizeAnsi_ScrollChanged(ByVal pPointSize As Integer, ByVal pANSI As Integer, ByVal pForeColor As System.Drawing.Color, ByVal pBackColor As System.Drawing.Color) Handles ctlCharMapNav.ScrollChanged
+    Private Sub ctlCharMapNav_ScrollChanged(ByVal pPointSize As Integer, ByVal pANSI As Integer, ByVal pForeColor As System.Drawing.Color, ByVal pBackColor As System.Drawing.Color) Handles ctlCharMapNav.ScrollChanged
         ' Called for nav scroll changes and by the pCharVal and pPointSize setters. Redraw is off
         ' while the map's properties are set so it repaints once, not once per property. The
         ' passed colors also replace the grid colors that mSaveSettings stores.

@@ -269,7 +269,7 @@ Public Class ctlTabSingle
     ctlCharPanel.pTextColor = oForeColor
   End Sub
 
-  Private Sub ctlTabSingleChar_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+  Private Sub ctlTabSingle_Load(sender As Object, e As EventArgs) Handles MyBase.Load
     If IsDevEnv() Then
       Exit Sub
     End If
@@ -312,8 +312,8 @@ Public Class ctlTabSingle
   End Sub
   Private Sub mnuContextCopy_Click(sender As Object, e As EventArgs) Handles mnuContextCopy.Click
     ' Requires the control to sit on a frmMain. Otherwise the cast fails.
-    Dim myMDI As frmMain = CType(Me.FindForm, frmMain)
-    myMDI.CopyMenuHandler()
+    Dim ofrm As frmMain = CType(Me.FindForm, frmMain)
+    ofrm.CopyMenuHandler()
 
   End Sub
 
