@@ -40,7 +40,6 @@ Public Class cUnicodeLookup
     Public Function GetDescription(ByVal pHex As String)
         Dim tmpText As String = ""
         Dim tmpRow As DataRow = Nothing
-        Dim sHex As String = pHex
         Dim tmpVal As Long = CLng(pHex)
         ' Whole blocks get a generic name without a table lookup. pHex must convert with CLng, for
         ' example "&H4E00".

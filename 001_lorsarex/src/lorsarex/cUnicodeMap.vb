@@ -63,8 +63,7 @@ Public Class cUnicodeMap
         End If
         Dim tmpCodePoint As Object = Int32.Parse(tmpText, Globalization.NumberStyles.HexNumber)
         Dim tmpBytes = BitConverter.GetBytes(tmpCodePoint)
-        Dim tmpString As String = Text.Encoding.UTF32.GetString(tmpBytes)
-        Return tmpString
+        Return Text.Encoding.UTF32.GetString(tmpBytes)
     End Function
 
     Public Property pIndex As Integer
@@ -87,28 +86,23 @@ Public Class cUnicodeMap
         Get
             ' "x4" pads to at least four hex digits but never truncates, so 65 gives "u0041" and
             ' &H1F600 gives "u1F600".
-            Dim tmpText As String = "u" & String.Format("{0:x4}", _Hex).ToUpper
-            Return tmpText
+            Return "u" & String.Format("{0:x4}", _Hex).ToUpper
         End Get
     End Property
     Public ReadOnly Property pShortHexString As String
         Get
-            Dim tmpText As String = String.Format("{0:x4}", _Hex).ToUpper
-            Return tmpText
+            Return String.Format("{0:x4}", _Hex).ToUpper
         End Get
     End Property
     Public ReadOnly Property pLongHexString As String
         Get
-            Dim tmpText As String = _Hex
-            tmpText = "U+" & String.Format("{0:x4}", _Hex).ToUpper
-            Return tmpText
+            Return "U+" & String.Format("{0:x4}", _Hex).ToUpper
         End Get
     End Property
     Public ReadOnly Property pIndexHexString As String
         Get
             ' Uses the index, not the code point, with no padding, so 9 gives "0x9".
-            Dim tmpText As String = "0x" & String.Format("{0:x}", _Index).ToUpper
-            Return tmpText
+            Return "0x" & String.Format("{0:x}", _Index).ToUpper
         End Get
     End Property
     Public ReadOnly Property pDecimal As Long

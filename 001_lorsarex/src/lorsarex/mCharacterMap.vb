@@ -94,7 +94,7 @@ Public Module mCharacterMap
 
         ' Or evaluates both sides, and the If() keeps a missing font from being read. Only a
         ' non-symbol font with the unicode map reaches the glyph-range branch.
-        If pMapID <> eCharacterMap.unicode Or CBool(If(IsNothing(pLogFont), False, CInt(pLogFont.elfLogFont.lfCharSet) = eCharacterSet.SYMBOL_CHARSET)) Then
+        If pMapID <> eCharacterMap.unicode Or If(IsNothing(pLogFont), False, CInt(pLogFont.elfLogFont.lfCharSet) = eCharacterSet.SYMBOL_CHARSET) Then
 
             Dim llocal_list_count As Integer = 0
             ' Only fields 1 and 2 of each line are read. Anything left at the start of a line by
@@ -127,7 +127,7 @@ Public Module mCharacterMap
                     lCharName = StrConv(lCharName, vbProperCase)
                     ' The first argument is the code-page byte value, not the array position, and
                     ' the last is False for table entries.
-                    pArray(lCodeIndex) = New cUnicodeMap(CInt(lUnicodeCodePoint), lUnicode, lCharName, False)
+                    pArray(lCodeIndex) = New cUnicodeMap(lUnicodeCodePoint, lUnicode, lCharName, False)
 
                 End If
             Next
@@ -201,7 +201,7 @@ Public Module mCharacterMap
 
         ' Only a non-symbol font with the unicode map reaches the glyph-range branch. A symbol
         ' font always reads the cp1252 table.
-        If pMapID <> eCharacterMap.unicode Or CBool(If(IsNothing(pLogFont), False, CInt(pLogFont.elfLogFont.lfCharSet) = eCharacterSet.SYMBOL_CHARSET)) Then
+        If pMapID <> eCharacterMap.unicode Or If(IsNothing(pLogFont), False, CInt(pLogFont.elfLogFont.lfCharSet) = eCharacterSet.SYMBOL_CHARSET) Then
 
             'Get number of items in correct range
             Dim llocal_list_count As Integer = 0
@@ -244,7 +244,7 @@ Public Module mCharacterMap
                         lCharName = StrConv(lCharName, vbProperCase)
                         ' The first argument stays the code-page byte value, so it can skip
                         ' numbers where undefined entries were dropped.
-                        pArray(lCodeIndex) = New cUnicodeMap(CInt(lUnicodeCodePoint), lUnicode, lCharName, False)
+                        pArray(lCodeIndex) = New cUnicodeMap(lUnicodeCodePoint, lUnicode, lCharName, False)
                     End If
                 End If
             Next
@@ -300,7 +300,7 @@ Public Module mCharacterMap
             ' oUnicodeLookup is not checked for Nothing here as it is in LoadGlyphBlocks, so it
             ' must be set before a sub-range is loaded.
             lDesc = oUnicodeLookup.GetDescription(lLowHex)
-            pArray(lUnicodeCodePoint) = New cUnicodeMap(CInt(lUnicodeCodePoint), indx, lDesc, True)
+            pArray(lUnicodeCodePoint) = New cUnicodeMap(lUnicodeCodePoint, indx, lDesc, True)
             lUnicodeCodePoint += 1
         Next
 
@@ -433,30 +433,30 @@ Public Module mCharacterMap
         Dim hfont As IntPtr = CreateFontIndirect(pLogfont)
         ' The font must be selected into the device context before the range query, because GDI
         ' reports on the selected font.
-        Dim hdcOld As IntPtr = SelectObject(hdc, hfont)
+        Dim hOldFont As IntPtr = SelectObject(hdc, hfont)
 
-        Dim lreturn As IntPtr
+        Dim lGlyphSet As IntPtr
         ' The first call passes a null buffer to learn the size. The second call fills a buffer of
         ' that size.
         Dim lsize As UInt32 = GetFontUnicodeRanges(hdc, IntPtr.Zero)
-        lreturn = Marshal.AllocHGlobal(CInt(lsize))
+        lGlyphSet = Marshal.AllocHGlobal(CInt(lsize))
 
-        Dim lresult As Integer = CInt(GetFontUnicodeRanges(hdc, lreturn))
+        Dim lresult As Integer = CInt(GetFontUnicodeRanges(hdc, lGlyphSet))
 
         Dim llist_of_ranges As New List(Of FontRange)
         ' GLYPHSET layout: cbThis, flAccel and cGlyphsSupported are 4 bytes each, so cRanges is at
         ' offset 12. The WCRANGE array starts at 16, with 4 bytes per range.
-        Dim lcount As Integer = Marshal.ReadInt32(lreturn, 12)
+        Dim lcount As Integer = Marshal.ReadInt32(lGlyphSet, 12)
 
         For index As Integer = 0 To lcount - 1
             Dim lRange As New FontRange
 
             ' wcLow is unsigned, but ReadInt16 returns it signed. For example, 64256 reads as
             ' -1280, and Unsign restores 64256.
-            lRange.Low = Unsign(Marshal.ReadInt16(lreturn, 16 + index * 4))
+            lRange.Low = Unsign(Marshal.ReadInt16(lGlyphSet, 16 + index * 4))
             ' The second WCRANGE field is a glyph count, so High = Low + count - 1. For example,
             ' Low 32 with 95 glyphs gives High 126.
-            lRange.High = CUShort(lRange.Low + Unsign(CShort(Marshal.ReadInt16(lreturn, 18 + index * 4) - 1)))
+            lRange.High = CUShort(lRange.Low + Unsign(CShort(Marshal.ReadInt16(lGlyphSet, 18 + index * 4) - 1)))
 
             llist_of_ranges.Add(lRange)
 
@@ -464,9 +464,9 @@ Public Module mCharacterMap
 
         ' The old object is reselected before the font is deleted, so the device context never
         ' holds a deleted font. The device context is released before the Graphics is disposed.
-        SelectObject(hdc, hdcOld)
+        SelectObject(hdc, hOldFont)
         DeleteObject(hfont)
-        Marshal.FreeHGlobal(lreturn)
+        Marshal.FreeHGlobal(lGlyphSet)
         lGraphics.ReleaseHdc(hdc)
         lGraphics.Dispose()
 
