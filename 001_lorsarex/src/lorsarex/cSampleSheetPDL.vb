@@ -433,7 +433,6 @@ Public Class cSampleSheetPDL
                             End If
                     End Select
                 End If
-                sText = sText
                 ' A failure while drawing one string is caught, so one element that fails to draw
                 ' does not stop the rest of the page.
                 Try
@@ -529,30 +528,26 @@ Public Class cSampleSheetPDL
         Dim hDC As IntPtr = pG.GetHdc()
         Dim lf As ENUMLOGFONT = pFontFamily.tEnumLogFont
         Dim hOldFont As Integer, hFont As Integer, nRet As Integer
-        Dim _nDpiY As Integer = Me._nDpiY
-        Dim _nDpiX As Integer = Me._nDpiX
         Dim r As RECT = New RECT
         Dim uFormat As Integer
         Dim nCount As Integer
-        Dim sText As String = pTextToDraw
 
         ' A positive lfHeight asks GDI for a cell height in device pixels. For example, 12 pt on a
         ' 600 dpi printer gives 12 * 600 / 72 = 100.
         lf.elfLogFont.lfHeight = (pSize * _nDpiY) / 72
         lf.elfLogFont.lfWidth = 0
 
-        ' Only this face name with the symbol character set has its charset forced to 1. Every
-        ' other font keeps its own lfCharSet.
+        ' Only this face name with the symbol character set has its charset forced to
+        ' DEFAULT_CHARSET. Every other font keeps its own lfCharSet.
         If lf.elfFullName = "Witched" And lf.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then
-            lf.elfLogFont.lfCharSet = 1
+            lf.elfLogFont.lfCharSet = eCharacterSet.DEFAULT_CHARSET
         End If
         If pSheetElement.Type = cSampleSheetElement.EnumType.TextBlock Then
             Select Case pSheetElement.Align.ToLower
                 Case "left" : uFormat = DT_WORDBREAK
-                ' The literals 1 and 2 are DT_CENTER and DT_RIGHT. They are ORed with DT_WORDBREAK
-                ' so text blocks wrap inside the rectangle.
-                Case "center" : uFormat = 1 Or DT_WORDBREAK
-                Case "right" : uFormat = 2 Or DT_WORDBREAK
+                ' DT_WORDBREAK makes text blocks wrap inside the rectangle.
+                Case "center" : uFormat = DT_CENTER Or DT_WORDBREAK
+                Case "right" : uFormat = DT_RIGHT Or DT_WORDBREAK
             End Select
         Else
             Select Case pSheetElement.Align.ToLower
@@ -562,9 +557,9 @@ Public Class cSampleSheetPDL
             End Select
         End If
 
-        ' Mode 1 is transparent, the same as TEXT_TRANSPARENT, so the text does not paint a
-        ' background box over lines or fills already drawn.
-        nRet = SetBkMode(hDC, 1)
+        ' A transparent background, so the text does not paint a background box over lines or
+        ' fills already drawn.
+        nRet = SetBkMode(hDC, TEXT_TRANSPARENT)
         hFont = CreateFontIndirect(lf)
 
         hOldFont = SelectObject(hDC, hFont)
@@ -705,7 +700,7 @@ Public Class cSampleSheetPDL
 
     Public Sub RenderCatalogElements(ByVal e As Printing.PrintPageEventArgs, ByRef pFontsToPrint As cFontFamilyCollection, ByRef pStartIndex As Integer, ByRef pFontIndex As Integer)
         Dim g As Graphics = e.Graphics
-        Dim nY As Integer, nX As Integer, nCalcHeight As Double, nTextHeight As Double, nTemp As Double
+        Dim nY As Integer, nX As Integer, nSectionWidth As Double, nTextHeight As Double, nTemp As Double
         Dim oFontFamily As cFontFamily
         Dim sFontNameRef As String = ""
         Dim stringFormat As New StringFormat
@@ -804,7 +799,7 @@ Public Class cSampleSheetPDL
             End Select
             ' we have to predict how high the block of text is going to be
             ' so that we can choose to allow it to start at this Y pos on the catalog page.
-            nCalcHeight = CatalogSection.Width
+            nSectionWidth = CatalogSection.Width
             ' A section Height of 0 means the block height is predicted from the visible elements
             ' that have a positive OffSetY. A Text line counts its point size in hundredths of an
             ' inch, so 12 pt gives 16.67 plus the offset.
@@ -871,7 +866,7 @@ Public Class cSampleSheetPDL
                 End If
             End If
             If _PageOptions.DrawTextBounds Then
-                g.DrawRectangle(New Pen(Color.DarkRed), New Rectangle(nX - 5, nY, CInt(nCalcHeight + 10), CInt(nTextHeight)))
+                g.DrawRectangle(New Pen(Color.DarkRed), New Rectangle(nX - 5, nY, CInt(nSectionWidth + 10), CInt(nTextHeight)))
             End If
             For Each el In CatalogElements
                 Select Case el.Type
@@ -887,7 +882,7 @@ Public Class cSampleSheetPDL
                 Select Case el.RelativeToKey
                     Case "CatalogSection"
                         el.x1 = nX + el.OffSetX
-                        el.x2 = nX + nCalcHeight + el.OffSetX
+                        el.x2 = nX + nSectionWidth + el.OffSetX
                         ' Elements relative to the section stack down the column. Each visible one
                         ' moves nY on by its own height and offset, so their order in the XML sets
                         ' the order on the page.
@@ -977,7 +972,7 @@ Public Class cSampleSheetPDL
                                             End If
                                         Case Else
                                             el.x1 = _relEl.x1 + el.OffSetX
-                                            el.x2 = nX + nCalcHeight + el.OffSetX
+                                            el.x2 = nX + nSectionWidth + el.OffSetX
                                             If el.OffSetY > 0 Then
                                                 el.y1 = _relEl.y1 + nCalcPointSize + el.OffSetY
                                                 el.y2 = _relEl.y1 + nCalcPointSize + el.OffSetY
@@ -1001,10 +996,10 @@ Public Class cSampleSheetPDL
                             el.y1 = _relEl.y1 + el.OffSetY
                             el.y2 = _relEl.y2 + el.OffSetY
                             cfsamp = _Fonts.Item(_relEl.FontKey)
-                            Dim absHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
+                            Dim nRelFontHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
                             cfsamp = _Fonts.Item(el.FontKey)
-                            Dim BsampHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
-                            If BsampHeight > absHeight Then
+                            Dim nFontHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
+                            If nFontHeight > nRelFontHeight Then
                                 el.y1 = nY + nCalcPointSize + el.OffSetY
                                 el.y2 = nY + nCalcPointSize + el.OffSetY
                             End If
@@ -1034,7 +1029,7 @@ Public Class cSampleSheetPDL
     End Sub
     Public Sub RenderCatalogElementsNew(ByVal e As Printing.PrintPageEventArgs, ByRef pFontsToPrint As cFontFamilyCollection, ByRef pStartIndex As Integer, ByRef pFontIndex As Integer)
         Dim g As Graphics = e.Graphics
-        Dim nY As Integer, nX As Integer, dblAbsHeight As Double, dblRelHeight As Double, dblTemp As Double
+        Dim nY As Integer, nX As Integer, dblSectionWidth As Double, dblRelHeight As Double, dblTemp As Double
         Dim oFontFamily As cFontFamily
         Dim sFontNameRef As String = ""
         Dim stringFormat As New StringFormat
@@ -1126,7 +1121,7 @@ Public Class cSampleSheetPDL
             End Select
             ' we have to predict how high the block of text is going to be
             ' so that we can choose to allow it to start at this Y pos on the catalog page.
-            dblAbsHeight = CatalogSection.Width
+            dblSectionWidth = CatalogSection.Width
             If CatalogSection.Height = 0 Then
                 dblRelHeight = 0
                 For Each el In CatalogElements
@@ -1198,7 +1193,7 @@ Public Class cSampleSheetPDL
                 End If
             End If
             If _PageOptions.DrawTextBounds Then
-                g.DrawRectangle(New Pen(Color.DarkRed), New Rectangle(nX - 5, nY, CInt(dblAbsHeight + 10), CInt(dblRelHeight)))
+                g.DrawRectangle(New Pen(Color.DarkRed), New Rectangle(nX - 5, nY, CInt(dblSectionWidth + 10), CInt(dblRelHeight)))
             End If
             For Each el In CatalogElements
                 Select Case el.Type
@@ -1222,7 +1217,7 @@ Public Class cSampleSheetPDL
                                 el.y2 = el.OriginalHeight
                             Case Else
                                 el.x1 = nX + el.OffSetX
-                                el.x2 = nX + dblAbsHeight + el.OffSetX
+                                el.x2 = nX + dblSectionWidth + el.OffSetX
                                 el.y1 = nY + nCalcPointSize
                                 el.y2 = nY + nCalcPointSize
                                 If el.Visible Then
@@ -1233,11 +1228,11 @@ Public Class cSampleSheetPDL
                         ' RenderElement can move y1 and y2 (baseline shift, measured text-block
                         ' height). The positions computed here are put back afterwards, so
                         ' elements relative to this one use the layout values, not the drawn ones.
-                        Dim el1_y1ForDebug As Integer = CInt(el.y1)
-                        Dim el1_y2ForDebug As Integer = CInt(el.y2)
+                        Dim nLayoutY1 As Integer = CInt(el.y1)
+                        Dim nLayoutY2 As Integer = CInt(el.y2)
                         Me.RenderElement(el, g)
-                        el.y1 = el1_y1ForDebug
-                        el.y2 = el1_y2ForDebug
+                        el.y1 = nLayoutY1
+                        el.y2 = nLayoutY2
                         ' A visible group header takes a whole slot height, so the font block
                         ' after it starts one slot lower.
                         If el.Key = "CatalogBreak" And el.Visible Then
@@ -1320,10 +1315,10 @@ Public Class cSampleSheetPDL
                                         Case Else
                                             If el.OffSetX > 0 Then
                                                 el.x1 = _relEl.x1 + el.OffSetX
-                                                el.x2 = nX + dblAbsHeight + el.OffSetX
+                                                el.x2 = nX + dblSectionWidth + el.OffSetX
                                             Else
                                                 el.x1 = _relEl.x1
-                                                el.x2 = nX + dblAbsHeight
+                                                el.x2 = nX + dblSectionWidth
                                             End If
                                             If el.OffSetY > 0 Then
                                                 el.y1 = _relEl.y1 + nCalcPointSize + el.OffSetY
@@ -1345,10 +1340,10 @@ Public Class cSampleSheetPDL
                             el.y1 = _relEl.y1 + el.OffSetY
                             el.y2 = _relEl.y2 + el.OffSetY
                             cfsamp = _Fonts.Item(_relEl.FontKey)
-                            Dim absHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
+                            Dim nRelFontHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
                             cfsamp = _Fonts.Item(el.FontKey)
-                            Dim BsampHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
-                            If BsampHeight > absHeight Then
+                            Dim nFontHeight As Integer = CInt(cfsamp.FontSize / 72 * 100)
+                            If nFontHeight > nRelFontHeight Then
                                 el.y1 = nY + nCalcPointSize + el.OffSetY
                                 el.y2 = nY + nCalcPointSize + el.OffSetY
                             End If
