@@ -666,34 +666,34 @@ Public Class cPrintKeyboard
 
         ' Worked example: lKeySize 39 gives a 27 pixel key font, a label font of 11 (27 * 0.4
         ' rounded), and a corner label font of 5 (27 * 0.2). Only the first two have a floor of 6.
-        Dim lFontSizeX As Integer = lKeySize - 12
+        Dim lSmallFontSize As Integer = lKeySize - 12
 
-        lFontSizeX = IIf(lFontSizeX < 6, 6, lFontSizeX)
+        lSmallFontSize = IIf(lSmallFontSize < 6, 6, lSmallFontSize)
 
         ' If pFontPrototype was never set, or the font cannot be built, Tahoma at the same size is
         ' used instead.
         Try
-            xSmallFont = New Font(pFontPrototype.Name, lFontSizeX, pFontPrototype.Style, GraphicsUnit.Pixel)
+            xSmallFont = New Font(pFontPrototype.Name, lSmallFontSize, pFontPrototype.Style, GraphicsUnit.Pixel)
         Catch ex As Exception
-            xSmallFont = New Font("Tahoma", lFontSizeX, FontStyle.Regular, GraphicsUnit.Pixel)
+            xSmallFont = New Font("Tahoma", lSmallFontSize, FontStyle.Regular, GraphicsUnit.Pixel)
         End Try
 
-        Dim lFontSizeY As Integer = lFontSizeX * 0.4
+        Dim lLabelFontSize As Integer = lSmallFontSize * 0.4
 
-        lFontSizeY = IIf(lFontSizeY < 6, 6, lFontSizeY)
+        lLabelFontSize = IIf(lLabelFontSize < 6, 6, lLabelFontSize)
 
 
-        xLabelFont = New Font("Tahoma", lFontSizeY, FontStyle.Regular, GraphicsUnit.Pixel)
+        xLabelFont = New Font("Tahoma", lLabelFontSize, FontStyle.Regular, GraphicsUnit.Pixel)
 
         ' There is no minimum here. At the smallest key font of 6, this gives 1 pixel.
-        Dim lFontSizeZ As Integer = lFontSizeX * 0.2
+        Dim lSmallestFontSize As Integer = lSmallFontSize * 0.2
 
-        xSmallestFont = New Font("Tahoma", lFontSizeZ, FontStyle.Regular, GraphicsUnit.Pixel)
+        xSmallestFont = New Font("Tahoma", lSmallestFontSize, FontStyle.Regular, GraphicsUnit.Pixel)
 
         Try
-            xWingdings = New Font("Wingdings", lFontSizeY, FontStyle.Regular, GraphicsUnit.Pixel)
+            xWingdings = New Font("Wingdings", lLabelFontSize, FontStyle.Regular, GraphicsUnit.Pixel)
         Catch ex As Exception
-            xWingdings = New Font("Tahoma", lFontSizeY, FontStyle.Regular, GraphicsUnit.Pixel)
+            xWingdings = New Font("Tahoma", lLabelFontSize, FontStyle.Regular, GraphicsUnit.Pixel)
         End Try
 
         For x = 1 To 14
@@ -799,7 +799,7 @@ Public Class cPrintKeyboard
         Dim lKey As Rectangle
         lKey = New Rectangle
         Dim lLabelFont As Font = Nothing
-        Dim sm As Boolean = False
+        Dim bHasFontFamily As Boolean = False
         Dim sf As StringFormat = Nothing
 
         ' Only the drawn key shape is inset by the spacing. The text is still centred in the full
@@ -838,7 +838,7 @@ Public Class cPrintKeyboard
                 lLabelFont = pWingdings
                 pChar = Chr(255)
             End If
-            sm = Not IsNothing(_FontFamily)
+            bHasFontFamily = Not IsNothing(_FontFamily)
             sf = New StringFormat
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center
@@ -846,7 +846,7 @@ Public Class cPrintKeyboard
             If pChar.Length > 0 Then
                 ' Special keys, and all keys when no font family is set, are drawn with GDI+.
                 ' Other keys go through the GDI path, which uses the LOGFONT of the chosen family.
-                If pKey.IsSpecialKey Or sm = False Then
+                If pKey.IsSpecialKey Or bHasFontFamily = False Then
                     g.TextRenderingHint = System.Drawing.Text.TextRenderingHint.SystemDefault
                     cPrintBase.DrawPageString(g, pChar, lLabelFont, Brushes.Black, pKey.Rect, sf)
                 Else
@@ -929,10 +929,10 @@ Public Class cPrintKeyboard
         Dim nWidth As Integer = oRect.Width
         Dim nHeight As Integer = oRect.Height
         ' The corners are fixed 10 x 10 arcs, so very small rectangles overlap their own corners.
-        Dim nRightCornerX As Integer = Convert.ToInt32(nX + nWidth - oCornerSize.Width)
-        Dim nBottomCornerY As Integer = Convert.ToInt32(nY + nHeight - oCornerSize.Height)
-        Dim nRightCornerWidth As Integer = Convert.ToInt32(nWidth - nRightCornerX)
-        Dim nBottomCornerHeight As Integer = Convert.ToInt32(nHeight - nBottomCornerY)
+        Dim nRightCornerX As Integer = nX + nWidth - oCornerSize.Width
+        Dim nBottomCornerY As Integer = nY + nHeight - oCornerSize.Height
+        Dim nRightCornerWidth As Integer = nWidth - nRightCornerX
+        Dim nBottomCornerHeight As Integer = nHeight - nBottomCornerY
         Dim nAngle As Single = 90.0F
 
         ' Set the smoothing mode for high quality
@@ -994,7 +994,6 @@ Public Class cPrintKeyboard
         Dim hFont As Integer
         Dim hOldFont As Integer
         Dim oRect As New RECT
-        Dim pPrintText As String = pTextToDraw
 
         Dim x As Integer
         Dim lFromLength As Integer
@@ -1008,7 +1007,7 @@ Public Class cPrintKeyboard
         ' pixels. For example, a 27 high display font at 600 dpi gives an lfHeight of 27 * 600 / 100 = 162.
         _EnumLogFont.elfLogFont.lfHeight = pHeight * _nDpiY / 100
         _EnumLogFont.elfLogFont.lfWidth = 0
-        If _EnumLogFont.elfFullName = "Witched" And _EnumLogFont.elfLogFont.lfCharSet = 2 Then _EnumLogFont.elfLogFont.lfCharSet = 1
+        If _EnumLogFont.elfFullName = "Witched" And _EnumLogFont.elfLogFont.lfCharSet = eCharacterSet.SYMBOL_CHARSET Then _EnumLogFont.elfLogFont.lfCharSet = eCharacterSet.DEFAULT_CHARSET
         hFont = CreateFontIndirect(_EnumLogFont)
         hOldFont = SelectObject(hDC, hFont)
 
