@@ -198,7 +198,6 @@ Namespace lorsarex
             Dim showAgainMe As Boolean = False
             Dim msg As String = ""
             Dim Percent As Integer
-            Dim mypcpe As Integer = pPageCountEstimate
 
             msg = "Sample sheet: page {0}, {1}"
             msg = String.Format(msg, pCurrentPage, _CurrentFont.pFullName)
@@ -224,11 +223,9 @@ Namespace lorsarex
         ''' gives 100.
         ''' </summary>
         Private Function PointSizeToDpiSize(ByVal pPointSize As Integer, ByVal pDocument As System.Drawing.Printing.PrintDocument) As Integer
-            Dim NumDpiPerPtSize As Integer = pDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.Y
-            Dim rValue As Integer
+            Dim nDpiY As Integer = pDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.Y
 
-            rValue = (pPointSize / 72) * NumDpiPerPtSize
-            Return rValue
+            Return (pPointSize / 72) * nDpiY
 
         End Function
         ''' <summary>
@@ -236,21 +233,17 @@ Namespace lorsarex
         ''' gives 150.
         ''' </summary>
         Private Function pX(ByVal pPointX As Integer, ByVal pDocument As System.Drawing.Printing.PrintDocument) As Integer
-            Dim NoDpiPerPtSize As Integer = pDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.X
-            Dim rValue As Integer
+            Dim nDpiX As Integer = pDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.X
 
-            rValue = (pPointX / 100) * NoDpiPerPtSize
-            Return rValue
+            Return (pPointX / 100) * nDpiX
         End Function
         ''' <summary>
         ''' Same conversion as pX, using the vertical resolution.
         ''' </summary>
         Private Function pY(ByVal pPointy As Integer, ByVal pDocument As System.Drawing.Printing.PrintDocument) As Integer
-            Dim NoDpiPerPtSize As Integer = pDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.Y
-            Dim rValue As Integer
+            Dim nDpiY As Integer = pDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.Y
 
-            rValue = (pPointy / 100) * NoDpiPerPtSize
-            Return rValue
+            Return (pPointy / 100) * nDpiY
         End Function
 
 #End Region
