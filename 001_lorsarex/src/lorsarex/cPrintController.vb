@@ -17,9 +17,7 @@ Public Class cPrintController
   End Sub
 
   Public Overrides Function OnStartPage(ByVal document As System.Drawing.Printing.PrintDocument, ByVal e As System.Drawing.Printing.PrintPageEventArgs) As System.Drawing.Graphics
-    Dim g As Graphics = MyBase.OnStartPage(document, e)
-
-    Return g
+    Return MyBase.OnStartPage(document, e)
   End Function
 
 

@@ -59,12 +59,11 @@ Namespace lorsarex
 
         ''' <summary>
         ''' sFileName must be set before calling. The dialog opens without blocking, and the call's
-        ''' result is not used afterwards.
+        ''' result is not checked.
         ''' </summary>
         Public Sub ShowProperties()
 
             Const verb As String = "properties"
-            Dim result As Integer
 
             Dim info As New SHELLEXECUTEINFO()
             ' The shell checks cbSize against the structure size, so it must be taken from the
@@ -75,7 +74,7 @@ Namespace lorsarex
             info.nShow = SW_SHOW
             info.fMask = SEE_MASK_INVOKEIDLIST
 
-            result = ShellExecuteEx(info)
+            ShellExecuteEx(info)
 
         End Sub
     End Class

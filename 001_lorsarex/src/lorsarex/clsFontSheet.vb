@@ -96,11 +96,11 @@ Public Class cFontSheet
     ''' Each call returns a new comparer. Pass it to cFontSheetCollection.Sort.
     ''' </summary>
     Public Shared Function SortNameAscending() As System.Collections.IComparer
-        Return CType(New SortNameAscendingHelper(), System.Collections.IComparer)
+        Return New SortNameAscendingHelper()
     End Function 'SortNameAscending()
 
     Public Shared Function SortNameDescending() As System.Collections.IComparer
-        Return CType(New SortNameDescendingHelper(), System.Collections.IComparer)
+        Return New SortNameDescendingHelper()
     End Function 'SortNameDescending()
 
 
