@@ -304,8 +304,7 @@ Public Class frmPrint
 
         Dim PrintDialog1 As New PrintDialog
 
-        Dim pPrintableAreaInn As String = ""
-        Dim pPrintableAreaOut As String = ""
+        Dim sMessage As String = ""
 
         Dim oPrinterSettings As PrinterSettings = Nothing
 
@@ -331,11 +330,11 @@ Public Class frmPrint
             ' Invalid printer settings are reported and the global printer stays unchanged.
             If Not PrintDialog1.PrinterSettings.IsValid Then
 
-                pPrintableAreaOut = PrintDialog1.PrinterSettings.PrinterName & ControlChars.NewLine & ControlChars.NewLine
-                pPrintableAreaOut += "Printer's Apprentice could not access the settings for this printer. Please make sure the printer "
-                pPrintableAreaOut += "is turned on and connected to your computer or network."
+                sMessage = PrintDialog1.PrinterSettings.PrinterName & ControlChars.NewLine & ControlChars.NewLine
+                sMessage += "Printer's Apprentice could not access the settings for this printer. Please make sure the printer "
+                sMessage += "is turned on and connected to your computer or network."
 
-                TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, "There is a printer problem.", pPrintableAreaOut, "", "", "", TaskDialog.eTaskDialogButtons.OK, TaskDialog.eSysIcons.Information, TaskDialog.eSysIcons.Information)
+                TaskDialog.cTaskDialog.MessageBox(oGlobal.appName, "There is a printer problem.", sMessage, "", "", "", TaskDialog.eTaskDialogButtons.OK, TaskDialog.eSysIcons.Information, TaskDialog.eSysIcons.Information)
 
                 PrintDialog1.Dispose()
                 Exit Sub
@@ -470,7 +469,7 @@ Public Class frmPrint
                 oOptionsDlg.pOptionsMode = eOptionsMode.FontSampleSheet
         End Select
 
-        nResult = oOptionsDlg.ShowDialog(CType(Me, IWin32Window))
+        nResult = oOptionsDlg.ShowDialog(Me)
         ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
         oOptionsDlg.Dispose()
 
@@ -532,7 +531,7 @@ Public Class frmPrint
     ''' </summary>
     Private Sub BuildCharacterMapForFonts()
 
-        Dim nSampleSheets As Integer = pFontsToPrint.Count
+        Dim nFonts As Integer = pFontsToPrint.Count
         Dim oFontFamily As cFontFamily
         Dim lResult As Integer
         Dim lhFont As Integer
@@ -558,7 +557,7 @@ Public Class frmPrint
         ' One slot is enough because only the glyph index of the first character is read.
         ReDim lGi(0)
 
-        For nLoop As Integer = 0 To nSampleSheets - 1
+        For nLoop As Integer = 0 To nFonts - 1
             oFontFamily = pFontsToPrint.Item(nLoop)
             lhFont = CreateFontIndirect(oFontFamily.tEnumLogFont)
             ' The returned handle is the previous font, which is put back after the inner loop.
@@ -867,11 +866,7 @@ Public Class frmPrint
 
     Private Function CountSelectedSampleSheets() As Integer
 
-        Dim intCount As Integer = 0
-
-        intCount = lstSampleSheets.CheckedItems.Count
-
-        Return intCount
+        Return lstSampleSheets.CheckedItems.Count
 
     End Function
 
@@ -880,7 +875,7 @@ Public Class frmPrint
         Dim g As Settings = oGlobal.Settings
         Dim nSort As Integer = 0
 
-        g.SetValue(SettingKey.InventoryTitle, CStr(txtTitle.Text))
+        g.SetValue(SettingKey.InventoryTitle, txtTitle.Text)
 
         SaveWindowLocation(Me, SettingKey.PrintWindowPlacement, Nothing)
 
@@ -963,7 +958,7 @@ Public Class frmPrint
         ' no matching item.
         Try
             For iPos As Integer = 0 To s.Length - 1
-                b = CBool(s.Substring(iPos, 1) = "1")
+                b = s.Substring(iPos, 1) = "1"
                 CType(lstSampleSheets.Items(iPos), cFontSheet).PrintMe = b
                 lstSampleSheets.SetItemChecked(iPos, b)
             Next
