@@ -9,7 +9,7 @@ Public Class ctlOptionsTabColors
         InitControlOptions()
     End Sub
 
-    Private Sub ctlOptionsTabUI_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub ctlOptionsTabColors_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         ' The designer's fixed border is removed here and Panel1_Paint draws a one-pixel
         ' ButtonShadow border instead.
         Me.BorderStyle = BorderStyle.None

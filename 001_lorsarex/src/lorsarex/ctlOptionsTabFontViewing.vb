@@ -4,7 +4,7 @@ Public Class ctlOptionsTabFontViewing
     ''' <summary>
     ''' The lists are rebuilt on every Load, replacing any earlier DataSource.
     ''' </summary>
-    Private Sub ctlOptionsTabCharacterSet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ctlOptionsTabFontViewing_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         BorderStyle = BorderStyle.None
         InitControlOptions()
     End Sub

@@ -57,7 +57,7 @@ Public Class frmOptions
         End Set
     End Property
 
-    Private Sub frmOptionsNew_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOptions_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Force the container font on every control
         SetContainerFont(ctlTabUI)
         SetContainerFont(ctlTabFontViewing)
@@ -101,7 +101,7 @@ Public Class frmOptions
         InitOptionsList()
     End Sub
 
-    Private Sub frmOptionsNew_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub frmOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         PaintDialogButtonArea(e, Me, cmdOK)
     End Sub
 
@@ -340,8 +340,8 @@ Public Class frmOptions
             Dim nVal As Integer = 0, nColor As Integer = 0
             Dim nEnum As eLvSelectionMode = Nothing
 
-            ctlTabUI.chkMinimizeToTray.Checked = CBool(.GetBool(SettingKey.MinimizeToTray))
-            ctlTabUI.chkShowHiddenFonts.Checked = CBool(.GetBool(SettingKey.Windows7ShowHiddenFonts, False))
+            ctlTabUI.chkMinimizeToTray.Checked = .GetBool(SettingKey.MinimizeToTray)
+            ctlTabUI.chkShowHiddenFonts.Checked = .GetBool(SettingKey.Windows7ShowHiddenFonts, False)
             ' When the setting is missing, system font protection defaults to on.
             ctlTabUI.chkProtect.Checked = .GetBool(SettingKey.ProtectSystemFonts, True)
             nEnum = CType(.GetInt(SettingKey.SelectionMode), eLvSelectionMode)
