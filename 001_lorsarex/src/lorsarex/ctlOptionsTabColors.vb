@@ -29,9 +29,9 @@ Public Class ctlOptionsTabColors
 
     Private Sub InitControlOptions()
         Dim lStyleList As New ArrayList
-        lStyleList.Add(New cMenuStyleListItem("System Style", 1))
-        lStyleList.Add(New cMenuStyleListItem("Office Style", 2))
-        lStyleList.Add(New cMenuStyleListItem("Flat", 3))
+        lStyleList.Add(New cMenuStyleListItem("System Style", eToolstripStyle.System))
+        lStyleList.Add(New cMenuStyleListItem("Office Style", eToolstripStyle.Professional))
+        lStyleList.Add(New cMenuStyleListItem("Flat", eToolstripStyle.Flat))
 
         cboMenuStyle.ValueMember = "pValue"
         cboMenuStyle.DisplayMember = "pText"
@@ -43,19 +43,19 @@ Public Class ctlOptionsTabColors
         ' Each combo gets its own list, since combos bound to the same list share one position and
         ' would change together.
         Dim lStyleList2 As New ArrayList
-        lStyleList2.Add(New cMenuStyleListItem("System Style", 1))
-        lStyleList2.Add(New cMenuStyleListItem("Office Style", 2))
-        lStyleList2.Add(New cMenuStyleListItem("Flat", 3))
+        lStyleList2.Add(New cMenuStyleListItem("System Style", eToolstripStyle.System))
+        lStyleList2.Add(New cMenuStyleListItem("Office Style", eToolstripStyle.Professional))
+        lStyleList2.Add(New cMenuStyleListItem("Flat", eToolstripStyle.Flat))
 
         cboToolbarStyle.ValueMember = "pValue"
         cboToolbarStyle.DisplayMember = "pText"
         cboToolbarStyle.DataSource = lStyleList2
 
         Dim lIconStyleList As New ArrayList
-        lIconStyleList.Add(New cMenuStyleListItem("Windows XP Style", 1))
-        lIconStyleList.Add(New cMenuStyleListItem("Windows Vista Style", 2))
-        lIconStyleList.Add(New cMenuStyleListItem("Windows 7 / 8 Style", 3))
-        lIconStyleList.Add(New cMenuStyleListItem("Windows 10 Style", 4))
+        lIconStyleList.Add(New cMenuStyleListItem("Windows XP Style", eIconStyle.XP))
+        lIconStyleList.Add(New cMenuStyleListItem("Windows Vista Style", eIconStyle.Vista))
+        lIconStyleList.Add(New cMenuStyleListItem("Windows 7 / 8 Style", eIconStyle.Windows78))
+        lIconStyleList.Add(New cMenuStyleListItem("Windows 10 Style", eIconStyle.Windows10))
 
         cboToolbarIcons.ValueMember = "pValue"
         cboToolbarIcons.DisplayMember = "pText"

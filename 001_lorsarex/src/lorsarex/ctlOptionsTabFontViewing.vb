@@ -37,16 +37,16 @@ Public Class ctlOptionsTabFontViewing
 
         'Character sets
         Dim arr As New ArrayList
-        arr.Add(New cCharacterSetListItem("Unicode", 199, 0))
-        arr.Add(New cCharacterSetListItem("Western ANSI", 0, 0))
-        arr.Add(New cCharacterSetListItem("Arabic", 178, 0))
-        arr.Add(New cCharacterSetListItem("Baltic", 186, 0))
-        arr.Add(New cCharacterSetListItem("Cyrillic", 204, 0))
-        arr.Add(New cCharacterSetListItem("Central/Eastern Europe", 238, 0))
-        arr.Add(New cCharacterSetListItem("Greek", 161, 0))
-        arr.Add(New cCharacterSetListItem("Hebrew", 177, 0))
-        arr.Add(New cCharacterSetListItem("Turkish", 162, 0))
-        arr.Add(New cCharacterSetListItem("Viet Nam", 163, 0))
+        arr.Add(New cCharacterSetListItem("Unicode", eCharacterSet.UNICODE, 0))
+        arr.Add(New cCharacterSetListItem("Western ANSI", eCharacterSet.ANSI_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Arabic", eCharacterSet.ARABIC_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Baltic", eCharacterSet.BALTIC_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Cyrillic", eCharacterSet.RUSSIAN_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Central/Eastern Europe", eCharacterSet.EASTEUROPE_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Greek", eCharacterSet.GREEK_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Hebrew", eCharacterSet.HEBREW_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Turkish", eCharacterSet.TURKISH_CHARSET, 0))
+        arr.Add(New cCharacterSetListItem("Viet Nam", eCharacterSet.VIETNAMESE_CHARSET, 0))
 
         cboCharacterSet.DataSource = arr
         cboCharacterSet.ValueMember = "pCharacterSet"

@@ -414,11 +414,11 @@ Public Class frmOptionsNew
 
         'Colors page
 
-        nValue = nSet.GetInt(SettingKey.MenuStyle, 1)
+        nValue = nSet.GetInt(SettingKey.MenuStyle, eToolstripStyle.System)
         ctlTabColors.MenuStrip1.RenderMode = nValue
         ctlTabColors.cboMenuStyle.SelectedValue = nValue
 
-        nValue = nSet.GetInt(SettingKey.ToolbarStyle, 1)
+        nValue = nSet.GetInt(SettingKey.ToolbarStyle, eToolstripStyle.System)
         ctlTabColors.tsSample.RenderMode = nValue
         ctlTabColors.cboToolbarStyle.SelectedValue = nValue
 
