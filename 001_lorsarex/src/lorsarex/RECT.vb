@@ -36,15 +36,13 @@ Namespace lorsarex
 
         Public ReadOnly Property Location() As Point
             Get
-                Dim pt As New Point(Left, Top)
-                Return pt
+                Return New Point(Left, Top)
             End Get
         End Property
 
         Public ReadOnly Property Size() As Size
             Get
-                Dim sz As New Size(Width, Height)
-                Return sz
+                Return New Size(Width, Height)
             End Get
         End Property
 
@@ -65,8 +63,7 @@ Namespace lorsarex
         ''' rectangle.
         ''' </summary>
         Public Shared Function FromRectangle(ByVal r As Rectangle) As RECT
-            Dim rc As New RECT(r.Left, r.Top, r.Right, r.Bottom)
-            Return rc
+            Return New RECT(r.Left, r.Top, r.Right, r.Bottom)
         End Function
     End Structure
 End Namespace

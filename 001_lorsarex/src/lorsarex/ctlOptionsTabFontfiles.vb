@@ -6,16 +6,13 @@ Public Class ctlOptionsTabFontfiles
     Private Sub ctlOptionsTabFontfiles_Load(sender As Object, e As _
         EventArgs) Handles Me.Load
 
-        Dim s As String = ""
-
         Me.BorderStyle = BorderStyle.None
 
         ' Without the shared settings object the folder stays empty and CheckPath is skipped, so
         ' the warning keeps its hidden designer state.
         If IsNothing(oGlobal) Then Exit Sub
 
-        s = oGlobal.FontGroupFolder
-        txtFolder.Text = s
+        txtFolder.Text = oGlobal.FontGroupFolder
 
         CheckPath()
 

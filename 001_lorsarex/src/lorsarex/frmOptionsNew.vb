@@ -275,10 +275,8 @@ Public Class frmOptionsNew
     ''' </summary>
     Private Sub SaveSettings()
         Dim nSet As Settings = oGlobal.Settings
-        Dim sVal As String = ""
 
-        sVal = ctlTabUI.GetTabOrderString
-        nSet.SetValue(SettingKey.TabOrder, sVal)
+        nSet.SetValue(SettingKey.TabOrder, ctlTabUI.GetTabOrderString)
         nSet.SetValue(SettingKey.MinimizeToTray, ctlTabUI.chkMinimizeToTray.Checked)
         nSet.SetValue(SettingKey.OptionVisualStyles, ctlTabUI.chkVisualStyles.Checked)
         nSet.SetValue(SettingKey.Windows7ShowHiddenFonts, ctlTabUI.chkShowHiddenFonts.Checked)
