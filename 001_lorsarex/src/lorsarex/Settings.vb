@@ -68,10 +68,6 @@ Public Class Settings
         Return pDefault
     End Function
 
-    Public Function GetIntInt(ByVal pKey As [Enum], ByVal pDefault As Integer) As Integer
-        Return GetInt(pKey, pDefault)
-    End Function
-
     ''' <summary>
     ''' Reads "True"/"False" as written by SetValue and numbers as the defaults give them, where
     ''' anything but 0 is True. Other text gives pDefault.

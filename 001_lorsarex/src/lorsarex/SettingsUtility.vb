@@ -49,7 +49,7 @@ Module SettingsUtility
 
             If pStateSettingKey.HasValue Then
                 ' The default 0 is FormWindowState.Normal.
-                formState = CType(oGlobal.Settings.GetIntInt(pStateSettingKey.Value, 0), FormWindowState)
+                formState = CType(oGlobal.Settings.GetInt(pStateSettingKey.Value, 0), FormWindowState)
             End If
 
 
