@@ -7,7 +7,7 @@ Public Class ctlOptionsTabBase
     ''' <summary>
     ''' Load comes once, before the page is first shown. Mono raises it again each time a BorderStyle
     ''' change recreates the page's window (the page's own Load, frmOptions' pnlOptions), which
-    ''' filled the pages' lists three times.
+    ''' would fill the pages' lists again each time.
     ''' </summary>
     Private bLoaded As Boolean
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)

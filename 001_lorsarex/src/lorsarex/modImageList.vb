@@ -71,7 +71,7 @@ Module modImageList
     ''' </summary>
     Public Function GetSmallImageList() As ImageList
 
-        Dim ilSoap As New ImageList
+        Dim ilIcons As New ImageList
 
         Dim style As eIconStyle = modMenu.GetIconStyle()
 
@@ -92,25 +92,25 @@ Module modImageList
         ' before adding the images, assign transparent color
         ' because we created 32bpp depth, and this picklist
         ' has no alpha chanell
-        ilSoap.TransparentColor = Color.Transparent
+        ilIcons.TransparentColor = Color.Transparent
         ' ColorDepth and TransparentColor are set before any image is added, so each image goes in
         ' at 32 bits.
-        ilSoap.ColorDepth = ColorDepth.Depth32Bit
+        ilIcons.ColorDepth = ColorDepth.Depth32Bit
         ' Keys and order are the same in both lists, indices 0 through 9, so an ImageIndex or
         ' ImageKey works with either list.
-        ilSoap.Images.Add("question", img0)
-        ilSoap.Images.Add("truetype", img1)
-        ilSoap.Images.Add("typeone", img2)
-        ilSoap.Images.Add("opentypeo", img3)
+        ilIcons.Images.Add("question", img0)
+        ilIcons.Images.Add("truetype", img1)
+        ilIcons.Images.Add("typeone", img2)
+        ilIcons.Images.Add("opentypeo", img3)
         ' Same picture as "opentypeo", kept under its own key so index 4 stays in place.
-        ilSoap.Images.Add("opentypett", img3)
-        ilSoap.Images.Add("windows", img5)
-        ilSoap.Images.Add("check", img6)
-        ilSoap.Images.Add("redcross", img7)
-        ilSoap.Images.Add("gear", img8)
-        ilSoap.Images.Add("hidden", img9)
+        ilIcons.Images.Add("opentypett", img3)
+        ilIcons.Images.Add("windows", img5)
+        ilIcons.Images.Add("check", img6)
+        ilIcons.Images.Add("redcross", img7)
+        ilIcons.Images.Add("gear", img8)
+        ilIcons.Images.Add("hidden", img9)
 
-        Return ilSoap
+        Return ilIcons
 
     End Function
 
@@ -119,7 +119,7 @@ Module modImageList
     ''' </summary>
     Public Function GetLargeImageList() As ImageList
 
-        Dim ilSoap As New ImageList
+        Dim ilIcons As New ImageList
 
         Dim style As eIconStyle = modMenu.GetIconStyle()
 
@@ -140,21 +140,21 @@ Module modImageList
         ' before adding the images, assign transparent color
         ' because we created 32bpp depth, and this picklist
         ' has no alpha chanell
-        ilSoap.TransparentColor = Color.Transparent
-        ilSoap.ColorDepth = ColorDepth.Depth32Bit
-        ilSoap.ImageSize = New Size(32, 32)
-        ilSoap.Images.Add("question", img0)
-        ilSoap.Images.Add("truetype", img1)
-        ilSoap.Images.Add("typeone", img2)
-        ilSoap.Images.Add("opentypeo", img3)
-        ilSoap.Images.Add("opentypett", img3)
-        ilSoap.Images.Add("windows", img5)
-        ilSoap.Images.Add("check", img6)
-        ilSoap.Images.Add("redcross", img7)
-        ilSoap.Images.Add("gear", img8)
-        ilSoap.Images.Add("hidden", img9)
+        ilIcons.TransparentColor = Color.Transparent
+        ilIcons.ColorDepth = ColorDepth.Depth32Bit
+        ilIcons.ImageSize = New Size(32, 32)
+        ilIcons.Images.Add("question", img0)
+        ilIcons.Images.Add("truetype", img1)
+        ilIcons.Images.Add("typeone", img2)
+        ilIcons.Images.Add("opentypeo", img3)
+        ilIcons.Images.Add("opentypett", img3)
+        ilIcons.Images.Add("windows", img5)
+        ilIcons.Images.Add("check", img6)
+        ilIcons.Images.Add("redcross", img7)
+        ilIcons.Images.Add("gear", img8)
+        ilIcons.Images.Add("hidden", img9)
 
-        Return ilSoap
+        Return ilIcons
 
     End Function
 
