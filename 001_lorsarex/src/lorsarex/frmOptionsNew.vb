@@ -275,10 +275,8 @@ Public Class frmOptionsNew
     ''' </summary>
     Private Sub SaveSettings()
         Dim nSet As Settings = oGlobal.Settings
-        Dim sVal As String = ""
 
-        sVal = ctlTabUI.GetTabOrderString
-        nSet.SetValue(SettingKey.TabOrder, sVal)
+        nSet.SetValue(SettingKey.TabOrder, ctlTabUI.GetTabOrderString)
         nSet.SetValue(SettingKey.MinimizeToTray, ctlTabUI.chkMinimizeToTray.Checked)
         nSet.SetValue(SettingKey.OptionVisualStyles, ctlTabUI.chkVisualStyles.Checked)
         nSet.SetValue(SettingKey.Windows7ShowHiddenFonts, ctlTabUI.chkShowHiddenFonts.Checked)
@@ -414,11 +412,11 @@ Public Class frmOptionsNew
 
         'Colors page
 
-        nValue = nSet.GetInt(SettingKey.MenuStyle, 1)
+        nValue = nSet.GetInt(SettingKey.MenuStyle, eToolstripStyle.System)
         ctlTabColors.MenuStrip1.RenderMode = nValue
         ctlTabColors.cboMenuStyle.SelectedValue = nValue
 
-        nValue = nSet.GetInt(SettingKey.ToolbarStyle, 1)
+        nValue = nSet.GetInt(SettingKey.ToolbarStyle, eToolstripStyle.System)
         ctlTabColors.tsSample.RenderMode = nValue
         ctlTabColors.cboToolbarStyle.SelectedValue = nValue
 
