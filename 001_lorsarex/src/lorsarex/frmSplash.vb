@@ -177,29 +177,29 @@ Public Class frmSplash
 		' Essentially this fades the background in 
 
 		Dim currentOpacity As Single
-		Dim ivar As Integer
-		Dim step1 As Integer
+		Dim startOpacity As Integer
+		Dim opacityStep As Integer
 		Dim finalOpacity As Integer
 
 		' Default settings
-		ivar = 0
+		startOpacity = 0
 		finalOpacity = 0
-		step1 = 10
+		opacityStep = 10
 
 		Select Case _FadeDirection
 			Case FadeDirection.FadeIn
-				ivar = 0
+				startOpacity = 0
 				finalOpacity = 100
-				step1 = 10
+				opacityStep = 10
 			Case FadeDirection.FadeOut
-				ivar = 100
+				startOpacity = 100
 				finalOpacity = 0
-				step1 = -10
+				opacityStep = -10
 		End Select
 
 
 		' Fade in the tool window
-		For currentOpacity = ivar To finalOpacity Step step1
+		For currentOpacity = startOpacity To finalOpacity Step opacityStep
 			SetOpacity(currentOpacity / 100)
 			System.Threading.Thread.Sleep(_FadeInterval)
 		Next
