@@ -237,8 +237,7 @@ Public Class frmAbout
     Private Sub lnkTaskDialog_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkTaskDialog.LinkClicked
 
 
-        Dim s As String = CType(e.Link.Description, String)
-        Dim sTest As String = s.ToLower
+        Dim sTest As String = e.Link.Description.ToLower
 
         ' The comparison ignores case. A Description that matches no case opens nothing.
         Select Case sTest

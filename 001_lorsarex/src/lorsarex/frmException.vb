@@ -118,7 +118,6 @@ Public Class frmException
         LTgrayPen = Nothing
     End Sub
     Private Sub lnkCopy_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCopy.LinkClicked
-        Dim strCopy As String = ""
         Dim strSend As String = CStr(e.Link.LinkData)
 
         Dim url As String = "mailto:@url?subject=@subject"
@@ -132,8 +131,7 @@ Public Class frmException
         Select Case e.Link.Name
 
             Case "copy"
-                strCopy = aBody
-                Clipboard.SetText(strCopy, TextDataFormat.Text)
+                Clipboard.SetText(aBody, TextDataFormat.Text)
 
             Case "email"
                 url = url.Replace("@url", oGlobal.UrlEmail)

@@ -32,10 +32,9 @@ Public Class frmMessage
         e.Graphics.FillRectangle(br, New Rectangle(0, 0, Me.Width, height))
         br.Dispose()
 
-        Dim w As Double = Me.Width - 70
         ' The wrapped text starts at x 62, under the title. Its width is the form width minus 70,
         ' so a 268-pixel form gives 198.
-        tRect = New Rectangle(62, 19, CInt(w), 30)
+        tRect = New Rectangle(62, 19, Me.Width - 70, 30)
         message = "The fonts listed below will be installed. Use the ""Options"" tab to change advanced settings."
         e.Graphics.DrawString("Install Fonts", oTitleFont, Brushes.Black, 62, 4)
         e.Graphics.DrawString(message, oTextFont, Brushes.Black, tRect)
