@@ -16,11 +16,7 @@ Module modSystem
         GetWindowsFolder = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
     End Function
     Public Function GetSystemFontFolder() As String
-        Dim sRet As String = ""
-
-        sRet = GetSystemFontsFolderViaAPI()
-
-        Return sRet
+        Return GetSystemFontsFolderViaAPI()
 
     End Function
     Public Function GetSystemFontsFolderViaAPI() As String
@@ -119,8 +115,7 @@ Module modSystem
     ''' The device context from GetWindowDC must be released by the caller with ReleaseDC.
     ''' </summary>
     Public Function GetHdc(pHwnd As IntPtr) As IntPtr
-        Dim hdc As IntPtr = GetWindowDC(pHwnd)
-        Return hdc
+        Return GetWindowDC(pHwnd)
     End Function
 
     <DllImport("user32", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)>
