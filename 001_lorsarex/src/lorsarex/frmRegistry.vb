@@ -902,7 +902,7 @@ Public Class frmRegistry
 
   Private Sub ListViewAddItem(ByVal pLVI As ListViewItem)
     If Me.lvRegistry.InvokeRequired Then
-      Me.lvRegistry.Invoke(New ListViewAddItemInvoker(AddressOf ListViewAddItem), New Object() {CObj(pLVI)})
+      Me.lvRegistry.Invoke(New ListViewAddItemInvoker(AddressOf ListViewAddItem), New Object() {pLVI})
     Else
       Me.lvRegistry.Items.Add(pLVI)
     End If
@@ -962,8 +962,7 @@ Public Class frmRegistry
     ' No BeginUpdate: Mono's ListView paints between the invoked adds and fails on the stale layout.
 
     ' Any exception here ends the read with whatever entries were added so far and shows no
-    ' message. The EndUpdate and progress calls after the block still run, so the list view does
-    ' not stay in update mode.
+    ' message. The EndUpdate and progress calls after the block still run.
     Try
       '-- grab key based on OS type
       pKey = GetFontRegistryKey()
