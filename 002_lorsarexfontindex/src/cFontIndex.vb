@@ -156,9 +156,7 @@ Public Class cFontIndex
 
 #End Region
     Private Function mDatabaseExists() As Boolean
-        Dim bExists As Boolean = False
-        bExists = System.IO.File.Exists(_IndexFile)
-        Return bExists
+        Return System.IO.File.Exists(_IndexFile)
     End Function
 #Region "** CRUD **"
     ''' <summary>
@@ -349,13 +347,14 @@ Public Class cFontIndex
                 sbWhere.AppendLine(sWhere)
                 cmd.Parameters.AddWithValue(sWhereField, sValue)
             End If
-            If oRow.IsValid > 1 Then   '1=Invalid to index for search results we should use the defined eFontValid option 1 is Invalid
+            ' A criterion asking for bad fonts finds every row whose font is not valid.
+            If oRow.IsValid > eFontValid.IsValid Then
                 sbWhere.Append(IIf(sbWhere.Length = 0, "WHERE ", sAndOr))
                 sValue = CStr(oRow.PanoseFamily)
                 sWhereField = "@IsValid" & index.ToString
                 sWhere = String.Format("(isvalid <> {0}) ", sWhereField)
                 sbWhere.AppendLine(sWhere)
-                cmd.Parameters.AddWithValue(sWhereField, 1)
+                cmd.Parameters.AddWithValue(sWhereField, eFontValid.IsValid)
             End If
 
         Next
@@ -412,11 +411,10 @@ Public Class cFontIndex
         ' This test runs after ToLower, so "OR" and "Or" split the value too. The word needs a
         ' space on each side, so "arial or" with nothing after it stays a single value.
         If pCriteria.IndexOf(" or ") = -1 Then
-            sParamName = pParamName & pParamIndex.ToString
+            sParamName = pParamName & pParamIndex
             Select Case eComparison
                 Case eComparison.Equals
                     sWhere = String.Format("({0} = {1}) ", sFieldName, sParamName)
-                    pCriteria = pCriteria
                 Case eComparison.StartsWith
                     sWhere = String.Format("({0} LIKE {1}) ", sFieldName, sParamName)
                     pCriteria = pCriteria & "%"
@@ -430,13 +428,12 @@ Public Class cFontIndex
             Dim aOrTokens As String() = Split(pCriteria, " or ", -1, CompareMethod.Binary)
             iMax = aOrTokens.Length - 1
             For iIndex = 0 To iMax
-                sParamName = pParamName & pParamIndex.ToString & iIndex.ToString
+                sParamName = pParamName & pParamIndex & iIndex.ToString
                 sOrValue = aOrTokens(iIndex).Trim
                 If sOrValue.Length > 0 Then
                     Select Case eComparison
                         Case eComparison.Equals
                             sWhere = String.Format("({0} = {1}) ", sFieldName, sParamName)
-                            sOrValue = sOrValue
                         Case eComparison.StartsWith
                             sWhere = String.Format("({0} LIKE {1}) ", sFieldName, sParamName)
                             sOrValue = sOrValue & "%"
@@ -975,7 +972,7 @@ Public Class cFontIndex
             engine = Nothing
         Catch ex As Exception
             AddToTextLog("cFontIndex.mBuildDatabase() - Error")
-            AddToTextLog("cFontIndex.mBuildDatabase() - " & ex.Message.ToString)
+            AddToTextLog("cFontIndex.mBuildDatabase() - " & ex.Message)
         End Try
         AddToTextLog("cFontIndex.mBuildDatabase() - End")
     End Sub
