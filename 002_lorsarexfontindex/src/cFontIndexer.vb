@@ -212,9 +212,9 @@ Public Class cFontIndexer
         End If
 
         ' Skip Recycle bins
-        Dim iDrv As Integer = CInt(Asc("a"))
+        Dim iDrv As Integer = Asc("a")
         ' Adds 26 entries, one per drive letter a to z, such as "c:\$recycle.bin".
-        Do While iDrv <= CInt(Asc("z"))
+        Do While iDrv <= Asc("z")
             sBuff = String.Format("{0}:\$Recycle.Bin", Chr(iDrv)).ToLower
             _ExcludeList.Add(sBuff)
             iDrv += 1
@@ -558,7 +558,7 @@ ErrorHandler:
 
     ''' <summary>
     ''' pUpdated, pInserted and pError are only ever set and never cleared, so callers pass them in
-    ''' as False. When mFind reports bOK, the function returns Nothing and touches no record.
+    ''' as False. When mFind reports an error, the function returns Nothing and touches no record.
     ''' </summary>
     Public Function mFindFile(pFile As String, ByRef pUpdated As Boolean, ByRef pInserted As Boolean, ByRef pError As Boolean) As cFontIndexRow
 
@@ -567,16 +567,16 @@ ErrorHandler:
         Dim sMD5 As String = ""
         Dim iRowID As Integer = 0
         Dim bNoMD5 As Boolean = False
-        Dim bOK As Boolean = False
+        Dim bFindError As Boolean = False
 
         dFileStamp = File.GetLastWriteTime(pFile)
 
         ' The watcher's events may come on several threads at once, beside a running index: one
         ' lookup and store at a time keeps each file to one row.
         SyncLock _Index
-        oRow = _Index.mFind(pFile, False, bOK)
+        oRow = _Index.mFind(pFile, False, bFindError)
 
-        If bOK = True Then
+        If bFindError = True Then
             pError = False
             Return Nothing
         End If
@@ -605,7 +605,7 @@ ErrorHandler:
             ' re-reads the file; an unchanged one re-reads only in the two cases below.
             Select Case True
                 Case bSameDate = False
-                    iRowID = CInt(oRow.ID)
+                    iRowID = oRow.ID
                     sMD5 = oRow.MD5
                     dFileStamp = File.GetLastWriteTime(pFile)
                     bNoMD5 = PopulateRowFromFontFile(pFile, sMD5, dFileStamp, oRow)
@@ -617,7 +617,7 @@ ErrorHandler:
                 ' Rows marked AccessDenied are read again on every pass, even when the file has
                 ' not changed.
                 Case bSameDate And oRow.IsValid = eFontValid.AccessDenied
-                    iRowID = CInt(oRow.ID)
+                    iRowID = oRow.ID
                     sMD5 = oRow.MD5
                     dFileStamp = oRow.FileStamp
                     bNoMD5 = PopulateRowFromFontFile(pFile, sMD5, dFileStamp, oRow)
@@ -632,7 +632,7 @@ ErrorHandler:
                     Dim sParentFile As String = Path.ChangeExtension(pFile, "pfb")
 
                     If File.Exists(sParentFile) Then
-                        iRowID = CInt(oRow.ID)
+                        iRowID = oRow.ID
                         sMD5 = oRow.MD5
                         dFileStamp = oRow.FileStamp
                         bNoMD5 = PopulateRowFromFontFile(pFile, sMD5, dFileStamp, oRow)
@@ -659,7 +659,6 @@ ErrorHandler:
     ''' </summary>
     Private Function PopulateRowFromFontFile(pFile As String, pMD5 As String, pFileStamp As Date, ByRef pRow As cFontIndexRow) As Boolean
 
-        Dim iRow As cFontIndexRow = pRow
         Dim oFI As FileInfo = Nothing
         Dim sExt As String = ""
         Dim bOK As Boolean = False
@@ -672,12 +671,12 @@ ErrorHandler:
         oFI = New FileInfo(pFile)
         sExt = oFI.Extension.ToLower
 
-        iRow.FullPath = pFile
-        iRow.FileName = Path.GetFileName(pFile)
-        iRow.Path = Path.GetDirectoryName(pFile)
-        iRow.FileSize = CInt(oFI.Length)
-        iRow.FileStamp = pFileStamp
-        iRow.MD5 = pMD5
+        pRow.FullPath = pFile
+        pRow.FileName = Path.GetFileName(pFile)
+        pRow.Path = Path.GetDirectoryName(pFile)
+        pRow.FileSize = CInt(oFI.Length)
+        pRow.FileStamp = pFileStamp
+        pRow.MD5 = pMD5
 
 
         Select Case sExt
@@ -685,18 +684,18 @@ ErrorHandler:
             Case ".pfm"
 
                 _Type1.PFMFile = pFile
-                iRow.IsValid = _Type1.ValidFile
-                iRow.FileFormat = FontFileFormat.fmtType1
+                pRow.IsValid = _Type1.ValidFile
+                pRow.FileFormat = FontFileFormat.fmtType1
 
                 ' An invalid font still gets a row, with a readable reason in FullFamilyName, and
                 ' bOK stays True so the file is not retried as unknown.
-                If iRow.IsValid <> eFontValid.IsValid Then
+                If pRow.IsValid <> eFontValid.IsValid Then
 
-                    Select Case iRow.IsValid
-                        Case eFontValid.BadFontData : iRow.FullFamilyName = "Bad font data"
-                        Case eFontValid.AccessDenied : iRow.FullFamilyName = "Access denied"
-                        Case eFontValid.FileSizeIsZero : iRow.FullFamilyName = "File size is zero"
-                        Case eFontValid.MissingPFB : iRow.FullFamilyName = "Missing PFM file"
+                    Select Case pRow.IsValid
+                        Case eFontValid.BadFontData : pRow.FullFamilyName = "Bad font data"
+                        Case eFontValid.AccessDenied : pRow.FullFamilyName = "Access denied"
+                        Case eFontValid.FileSizeIsZero : pRow.FullFamilyName = "File size is zero"
+                        Case eFontValid.MissingPFB : pRow.FullFamilyName = "Missing PFM file"
                     End Select
 
                     bOK = True
@@ -704,20 +703,20 @@ ErrorHandler:
 
                 End If
 
-                iRow.OutlineType = eFontOutlineType.Postscript
-                iRow.FaceName = _Type1.WindowsName
-                iRow.FullFamilyName = _Type1.PostScriptName
-                iRow.FontSubFamily = ""
-                iRow.PostscriptName = _Type1.PostScriptName
-                iRow.IsRegular = _Type1.IsRegular
-                iRow.IsBold = _Type1.IsBold
-                iRow.IsItalic = _Type1.IsItalic
-                iRow.IsStrikeout = _Type1.IsStrikeout
-                iRow.IsUnderline = _Type1.IsUnderline
-                iRow.Weight = _Type1.Weight
-                iRow.Embedding = 0
-                iRow.PanoseFamily = 0
-                iRow.Copyright = _Type1.Copyright
+                pRow.OutlineType = eFontOutlineType.Postscript
+                pRow.FaceName = _Type1.WindowsName
+                pRow.FullFamilyName = _Type1.PostScriptName
+                pRow.FontSubFamily = ""
+                pRow.PostscriptName = _Type1.PostScriptName
+                pRow.IsRegular = _Type1.IsRegular
+                pRow.IsBold = _Type1.IsBold
+                pRow.IsItalic = _Type1.IsItalic
+                pRow.IsStrikeout = _Type1.IsStrikeout
+                pRow.IsUnderline = _Type1.IsUnderline
+                pRow.Weight = _Type1.Weight
+                pRow.Embedding = 0
+                pRow.PanoseFamily = 0
+                pRow.Copyright = _Type1.Copyright
 
                 bOK = True
 
@@ -726,14 +725,14 @@ ErrorHandler:
                 _TTI.TrueTypeFile = pFile
                 _TTI.RefreshFontInfoNew(False)
 
-                iRow.IsValid = _TTI.ValidTrueTypeFile
-                If iRow.IsValid <> eFontValid.IsValid Then
+                pRow.IsValid = _TTI.ValidTrueTypeFile
+                If pRow.IsValid <> eFontValid.IsValid Then
 
-                    Select Case iRow.IsValid
-                        Case eFontValid.BadFontData : iRow.FullFamilyName = "Bad font data"
-                        Case eFontValid.AccessDenied : iRow.FullFamilyName = "Access denied"
-                        Case eFontValid.FileSizeIsZero : iRow.FullFamilyName = "File size is zero"
-                        Case eFontValid.MissingPFB : iRow.FullFamilyName = "Missing PFM file"
+                    Select Case pRow.IsValid
+                        Case eFontValid.BadFontData : pRow.FullFamilyName = "Bad font data"
+                        Case eFontValid.AccessDenied : pRow.FullFamilyName = "Access denied"
+                        Case eFontValid.FileSizeIsZero : pRow.FullFamilyName = "File size is zero"
+                        Case eFontValid.MissingPFB : pRow.FullFamilyName = "Missing PFM file"
                     End Select
 
                     bOK = True
@@ -741,43 +740,43 @@ ErrorHandler:
 
                 End If
 
-                iRow.FileFormat = _TTI.FileFormat
-                iRow.OutlineType = _TTI.OutlineType
-                iRow.FaceName = _TTI.FontFamily
-                iRow.FullFamilyName = _TTI.FullFamilyName
-                iRow.FontSubFamily = _TTI.FontSubFamily
-                iRow.PostscriptName = _TTI.PostscriptName
-                iRow.IsRegular = _TTI.IsRegular
-                iRow.IsBold = _TTI.IsBold
-                iRow.IsItalic = _TTI.IsItalic
-                iRow.IsStrikeout = _TTI.IsStrikeout
-                iRow.IsUnderline = _TTI.IsUnderlined
-                iRow.Weight = _TTI.Weight
-                iRow.Embedding = CInt(_TTI.Embedding.NumericValue)
-                iRow.PanoseFamily = CInt(_TTI.PanoseFamily.NumericValue)
-                iRow.PanoseSerif = CInt(_TTI.PanoseSerif.NumericValue)
-                iRow.PanoseWeight = CInt(_TTI.PanoseWeight.NumericValue)
-                iRow.PanoseProportion = CInt(_TTI.PanoseProportion.NumericValue)
-                iRow.PanoseContrast = CInt(_TTI.PanoseContrast.NumericValue)
-                iRow.PanoseStroke = CInt(_TTI.PanoseStroke.NumericValue)
-                iRow.PanoseArmStyle = CInt(_TTI.PanoseArmStyle.NumericValue)
-                iRow.PanoseLetterForm = CInt(_TTI.PanoseLetterForm.NumericValue)
-                iRow.PanoseMidline = CInt(_TTI.PanoseMidline.NumericValue)
-                iRow.PanoseXHeight = CInt(_TTI.PanoseXHeight.NumericValue)
-                iRow.Version = _TTI.Version
-                iRow.Description = _TTI.Description
-                iRow.Author = _TTI.Author
-                iRow.AuthorURL = _TTI.AuthorURL
-                iRow.VendorCode = _TTI.pVendorCode
-                iRow.Vendor = _TTI.Vendor
-                iRow.VendorURL = _TTI.VendorURL
-                iRow.Designer = ""
-                iRow.DesignerURL = ""
-                iRow.Copyright = _TTI.Copyright
-                iRow.Trademark = _TTI.Trademark
-                iRow.License = _TTI.License
-                iRow.LicenseURL = _TTI.LicenseURL
-                iRow.SampleText = _TTI.SampleText
+                pRow.FileFormat = _TTI.FileFormat
+                pRow.OutlineType = _TTI.OutlineType
+                pRow.FaceName = _TTI.FontFamily
+                pRow.FullFamilyName = _TTI.FullFamilyName
+                pRow.FontSubFamily = _TTI.FontSubFamily
+                pRow.PostscriptName = _TTI.PostscriptName
+                pRow.IsRegular = _TTI.IsRegular
+                pRow.IsBold = _TTI.IsBold
+                pRow.IsItalic = _TTI.IsItalic
+                pRow.IsStrikeout = _TTI.IsStrikeout
+                pRow.IsUnderline = _TTI.IsUnderlined
+                pRow.Weight = _TTI.Weight
+                pRow.Embedding = CInt(_TTI.Embedding.NumericValue)
+                pRow.PanoseFamily = CInt(_TTI.PanoseFamily.NumericValue)
+                pRow.PanoseSerif = CInt(_TTI.PanoseSerif.NumericValue)
+                pRow.PanoseWeight = CInt(_TTI.PanoseWeight.NumericValue)
+                pRow.PanoseProportion = CInt(_TTI.PanoseProportion.NumericValue)
+                pRow.PanoseContrast = CInt(_TTI.PanoseContrast.NumericValue)
+                pRow.PanoseStroke = CInt(_TTI.PanoseStroke.NumericValue)
+                pRow.PanoseArmStyle = CInt(_TTI.PanoseArmStyle.NumericValue)
+                pRow.PanoseLetterForm = CInt(_TTI.PanoseLetterForm.NumericValue)
+                pRow.PanoseMidline = CInt(_TTI.PanoseMidline.NumericValue)
+                pRow.PanoseXHeight = CInt(_TTI.PanoseXHeight.NumericValue)
+                pRow.Version = _TTI.Version
+                pRow.Description = _TTI.Description
+                pRow.Author = _TTI.Author
+                pRow.AuthorURL = _TTI.AuthorURL
+                pRow.VendorCode = _TTI.pVendorCode
+                pRow.Vendor = _TTI.Vendor
+                pRow.VendorURL = _TTI.VendorURL
+                pRow.Designer = ""
+                pRow.DesignerURL = ""
+                pRow.Copyright = _TTI.Copyright
+                pRow.Trademark = _TTI.Trademark
+                pRow.License = _TTI.License
+                pRow.LicenseURL = _TTI.LicenseURL
+                pRow.SampleText = _TTI.SampleText
 
                 bOK = True
 
