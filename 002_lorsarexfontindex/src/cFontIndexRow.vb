@@ -291,15 +291,15 @@ Public Class cFontIndexRow
          Dim lvStype As String = ""
          Select Case _Weight
             Case 0 : lvStype = ""
-            Case 100 : lvStype = "Thin"
-            Case 200 : lvStype = "Extra Light"
-            Case 300 : lvStype = "Light"
-            Case 400 : lvStype = "Regular"
-            Case 500 : lvStype = "Medium"
-            Case 600 : lvStype = "Semi Bold"
-            Case 700 : lvStype = "Bold"
-            Case 800 : lvStype = "Extra Bold"
-            Case 900 : lvStype = "Black"
+            Case eFontWeight.Thin : lvStype = "Thin"
+            Case eFontWeight.ExtraLight : lvStype = "Extra Light"
+            Case eFontWeight.Light : lvStype = "Light"
+            Case eFontWeight.Regular : lvStype = "Regular"
+            Case eFontWeight.Medium : lvStype = "Medium"
+            Case eFontWeight.Semibold : lvStype = "Semi Bold"
+            Case eFontWeight.Bold : lvStype = "Bold"
+            Case eFontWeight.ExtraBold : lvStype = "Extra Bold"
+            Case eFontWeight.Black : lvStype = "Black"
             Case Else : lvStype = ""
          End Select
          Return lvStype
@@ -336,8 +336,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseFamilyString() As String
       Get
          Dim lvPFT As New PanoseFamilyType(CType(_PanoseFamily, PanoseFamilyType.ePanoseFamily))
-         Dim lvsPFT As String = lvPFT.StringValue
-         Return lvsPFT
+         Return lvPFT.StringValue
       End Get
    End Property
    Public Property PanoseSerif() As Integer
@@ -351,8 +350,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseSerifString() As String
       Get
          Dim lvsPSV As New PanoseSerif(CType(Me._PanoseSerif, PanoseSerif.ePanoseSerif))
-         Dim lvsPS As String = lvsPSV.StringValue
-         Return lvsPS
+         Return lvsPSV.StringValue
       End Get
    End Property
    Public Property PanoseWeight() As Integer
@@ -366,8 +364,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseWeightString() As String
       Get
          Dim lvsPWV As New PanoseWeight(CType(Me._PanoseWeight, PanoseWeight.ePanoseWeight))
-         Dim lvsPW As String = lvsPWV.StringValue
-         Return lvsPW
+         Return lvsPWV.StringValue
       End Get
    End Property
    Public Property PanoseProportion() As Integer
@@ -381,8 +378,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseProportionString() As String
       Get
          Dim lvsPPV As New PanoseProportion(CType(Me._PanoseProportion, PanoseProportion.ePanoseProportion))
-         Dim lvsPP As String = lvsPPV.StringValue
-         Return lvsPP
+         Return lvsPPV.StringValue
       End Get
    End Property
    Public Property PanoseContrast() As Integer
@@ -396,8 +392,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseContrastString() As String
       Get
          Dim lvPCV As New PanoseContrast(CType(Me._PanoseContrast, PanoseContrast.ePanoseContrast))
-         Dim lvsPC As String = lvPCV.StringValue
-         Return lvsPC
+         Return lvPCV.StringValue
       End Get
    End Property
    Public Property PanoseStroke() As Integer
@@ -411,8 +406,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseStrokeString() As String
       Get
          Dim lvsPSV As New PanoseStroke(CType(Me._PanoseStroke, PanoseStroke.ePanoseStroke))
-         Dim lvsPS As String = lvsPSV.StringValue
-         Return lvsPS
+         Return lvsPSV.StringValue
       End Get
    End Property
    Public Property PanoseArmStyle() As Integer
@@ -426,8 +420,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseArmStyleString() As String
       Get
          Dim lvsPAV As New PanoseArmStyle(CType(Me._PanoseArmStyle, PanoseArmStyle.ePanoseArmStyle))
-         Dim lvsPA As String = lvsPAV.StringValue
-         Return lvsPA
+         Return lvsPAV.StringValue
       End Get
    End Property
    Public Property PanoseLetterForm() As Integer
@@ -440,9 +433,8 @@ Public Class cFontIndexRow
    End Property
    Public ReadOnly Property PanoseLetterFormString() As String
       Get
-         Dim lvsPAV As New PanoseLetterForm(CType(Me._PanoseLetterForm, PanoseLetterForm.ePanoseLetterForm))
-         Dim lvsPA As String = lvsPAV.StringValue
-         Return lvsPA
+         Dim lvsPLV As New PanoseLetterForm(CType(Me._PanoseLetterForm, PanoseLetterForm.ePanoseLetterForm))
+         Return lvsPLV.StringValue
       End Get
    End Property
    Public Property PanoseMidline() As Integer
@@ -456,8 +448,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseMidlineString() As String
       Get
          Dim lvsPMV As New PanoseMidline(CType(Me._PanoseMidline, PanoseMidline.ePanoseMidline))
-         Dim lvsPM As String = lvsPMV.StringValue
-         Return lvsPM
+         Return lvsPMV.StringValue
       End Get
    End Property
    Public Property PanoseXHeight() As Integer
@@ -471,8 +462,7 @@ Public Class cFontIndexRow
    Public ReadOnly Property PanoseXHeightString() As String
       Get
          Dim lvsPXV As New PanoseXheight(CType(Me._PanoseXHeight, PanoseXheight.ePanoseXheight))
-         Dim lvsPX As String = lvsPXV.StringValue
-         Return lvsPX
+         Return lvsPXV.StringValue
       End Get
    End Property
    Public Property Description() As String

@@ -227,8 +227,8 @@ Public Class cTypeOneInfo
             _Weight = _pfmH.dfWeight
             ' Weight 400 is regular and anything above it is bold. Below 400, for example 300,
             ' both flags stay False.
-            _Bold = (_pfmH.dfWeight > 400)
-            _Regular = (_pfmH.dfWeight = 400)
+            _Bold = (_pfmH.dfWeight > eFontWeight.Regular)
+            _Regular = (_pfmH.dfWeight = eFontWeight.Regular)
             _Underline = (_pfmH.dfUnderline = 1)
             _Strikeout = (_pfmH.dfStrikeOut = 1)
 

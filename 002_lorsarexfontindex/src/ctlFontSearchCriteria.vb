@@ -38,11 +38,7 @@ Public Class ctlFontSearchCriteria
     End Property
     Public ReadOnly Property pIsValid() As Boolean
         Get
-            Dim vIsValid As Boolean = True
-            vIsValid = IsValid()
-            If vIsValid = True Then
-            End If
-            Return vIsValid
+            Return IsValid()
         End Get
     End Property
 
@@ -481,36 +477,36 @@ Public Class ctlFontSearchCriteria
         cboValue.DataSource = Nothing
         Select Case _SelectedCritera
             Case eCriteriaType.Format
-                vList.Add(New cListItem("TrueType", 1))
-                vList.Add(New cListItem("OpenType", 2))
-                vList.Add(New cListItem("Type 1", 4))
-                vList.Add(New cListItem("TrueType Collection", 3))
+                vList.Add(New cListItem("TrueType", FontFileFormat.fmtTrueType))
+                vList.Add(New cListItem("OpenType", FontFileFormat.fmtOpenType))
+                vList.Add(New cListItem("Type 1", FontFileFormat.fmtType1))
+                vList.Add(New cListItem("TrueType Collection", FontFileFormat.fmtTrueTypeCollection))
             Case eCriteriaType.Embedding
-                vList.Add(New cListItem("Installable", 0))
-                vList.Add(New cListItem("Restricted", 1))
-                vList.Add(New cListItem("Print Preview", 2))
-                vList.Add(New cListItem("Editable", 3))
+                vList.Add(New cListItem("Installable", EmbeddingType.enEmbedding.Installable))
+                vList.Add(New cListItem("Restricted", EmbeddingType.enEmbedding.Restricted))
+                vList.Add(New cListItem("Print Preview", EmbeddingType.enEmbedding.PrintPreview))
+                vList.Add(New cListItem("Editable", EmbeddingType.enEmbedding.Editable))
             ' Names that are synonyms share one value, so either choice produces the same search.
             Case eCriteriaType.Weight
-                vList.Add(New cListItem("Thin", 100))
-                vList.Add(New cListItem("Exta Light", 200))
-                vList.Add(New cListItem("Ultra Light", 200))
-                vList.Add(New cListItem("Light", 300))
-                vList.Add(New cListItem("Normal", 400))
-                vList.Add(New cListItem("Regular", 400))
-                vList.Add(New cListItem("Medium", 500))
-                vList.Add(New cListItem("Semibold", 600))
-                vList.Add(New cListItem("Demibold", 600))
-                vList.Add(New cListItem("Bold", 700))
-                vList.Add(New cListItem("Extrabold", 800))
-                vList.Add(New cListItem("Ultrabold", 800))
-                vList.Add(New cListItem("Heavy", 900))
-                vList.Add(New cListItem("Black", 900))
+                vList.Add(New cListItem("Thin", eFontWeight.Thin))
+                vList.Add(New cListItem("Exta Light", eFontWeight.ExtraLight))
+                vList.Add(New cListItem("Ultra Light", eFontWeight.UltraLight))
+                vList.Add(New cListItem("Light", eFontWeight.Light))
+                vList.Add(New cListItem("Normal", eFontWeight.Normal))
+                vList.Add(New cListItem("Regular", eFontWeight.Regular))
+                vList.Add(New cListItem("Medium", eFontWeight.Medium))
+                vList.Add(New cListItem("Semibold", eFontWeight.Semibold))
+                vList.Add(New cListItem("Demibold", eFontWeight.Demibold))
+                vList.Add(New cListItem("Bold", eFontWeight.Bold))
+                vList.Add(New cListItem("Extrabold", eFontWeight.ExtraBold))
+                vList.Add(New cListItem("Ultrabold", eFontWeight.UltraBold))
+                vList.Add(New cListItem("Heavy", eFontWeight.Heavy))
+                vList.Add(New cListItem("Black", eFontWeight.Black))
             Case eCriteriaType.PanoseFamily
-                vList.Add(New cListItem("Text", 2))
-                vList.Add(New cListItem("Decorative", 4))
-                vList.Add(New cListItem("Pictoral", 5))
-                vList.Add(New cListItem("Script", 3))
+                vList.Add(New cListItem("Text", PanoseFamilyType.ePanoseFamily.PAN_FAMILY_TEXT_DISPLAY))
+                vList.Add(New cListItem("Decorative", PanoseFamilyType.ePanoseFamily.PAN_FAMILY_DECORATIVE))
+                vList.Add(New cListItem("Pictoral", PanoseFamilyType.ePanoseFamily.PAN_FAMILY_PICTORIAL))
+                vList.Add(New cListItem("Script", PanoseFamilyType.ePanoseFamily.PAN_FAMILY_SCRIPT))
         End Select
 
         cboValue.DisplayMember = "Text"
@@ -521,11 +517,11 @@ Public Class ctlFontSearchCriteria
     Private Sub cboCriteria_SizeChanged(sender As Object, e As EventArgs) Handles cboCriteria.SizeChanged
         'purpose is to make container height match the height of combo box
 
-        Dim vComboWidth As Integer = Me.cboCriteria.Height
+        Dim vComboHeight As Integer = Me.cboCriteria.Height
         ' The parent is Nothing while InitializeComponent is still adding controls.
         If Me.cboCriteria.Parent Is Nothing Then
         Else
-            cboCriteria.Parent.Height = vComboWidth
+            cboCriteria.Parent.Height = vComboHeight
         End If
     End Sub
 
