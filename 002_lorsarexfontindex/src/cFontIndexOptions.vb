@@ -118,7 +118,6 @@ Public Class cFontIndexOptions
         Dim lWindowsFolder As String = ""
         Dim lProgramFilesFolder As String = ""
         Dim lFontFolder As String = ""
-        Dim lFolders As String = ""
 
 
         'Windows
@@ -126,8 +125,7 @@ Public Class cFontIndexOptions
 
         'Fonts
         lFontFolder = GetFontsFolder()
-        lFolders = lFontFolder
-        Return lFolders
+        Return lFontFolder
     End Function
 
 End Class

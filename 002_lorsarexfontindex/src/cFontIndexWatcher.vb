@@ -114,7 +114,6 @@ Public Class cFontIndexWatcher
    End Sub
    Private Sub OnChanged(ByVal source As Object, ByVal e As System.IO.FileSystemEventArgs)
       Dim lvFile As String = ""
-      Dim lvCanOpen As Boolean = False
       Dim lvOtherFile As Boolean = False
       Dim lvValid As Boolean = False
       lvFile = e.FullPath
@@ -132,8 +131,7 @@ Public Class cFontIndexWatcher
          ' A single write can raise several Changed events, so eIndexFile may arrive more than
          ' once for the same file.
          Case WatcherChangeTypes.Created, WatcherChangeTypes.Changed
-            lvCanOpen = CanOpenFile(lvFile)
-            If lvCanOpen Then
+            If CanOpenFile(lvFile) Then
                RaiseEvent eIndexFile(lvFile)
             End If
          Case WatcherChangeTypes.Deleted
@@ -142,9 +140,7 @@ Public Class cFontIndexWatcher
    End Sub
    Private Sub OnRenamed(ByVal source As Object, ByVal e As System.IO.RenamedEventArgs)
       Console.WriteLine("File: {0} renamed to {1}", e.OldFullPath, e.FullPath)
-      Dim lvOldPath As String = e.OldFullPath
-      Dim lvNewPath As String = e.FullPath
-      RaiseEvent eRenameFile(lvNewPath, lvOldPath)
+      RaiseEvent eRenameFile(e.FullPath, e.OldFullPath)
    End Sub
 
    ''' <summary>

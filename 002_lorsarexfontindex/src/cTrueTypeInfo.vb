@@ -588,9 +588,9 @@ Public Class cTrueTypeInfo
                             For h = 0 To CountSS
                                 If h > UBound(m_NameRecs) Then Exit For
                                 If pOnlyEssentials Then
-                                    DoThis = (m_NameRecs(h).NameID = 1 Or m_NameRecs(h).NameID = 4 _
-                                    Or m_NameRecs(h).NameID = 8 Or m_NameRecs(h).NameID = 2 _
-                                    Or m_NameRecs(h).NameID = 6 Or m_NameRecs(h).NameID = 3)
+                                    DoThis = (m_NameRecs(h).NameID = NameID.gfiFontFamilyName Or m_NameRecs(h).NameID = NameID.gfiFullFontName _
+                                    Or m_NameRecs(h).NameID = NameID.gfiVendor Or m_NameRecs(h).NameID = NameID.gfiFontSubfamilyName _
+                                    Or m_NameRecs(h).NameID = NameID.gfiPostscriptName Or m_NameRecs(h).NameID = NameID.gfiUniqueFontIdentifier)
                                 Else
                                     DoThis = True
                                 End If
@@ -762,7 +762,7 @@ Public Class cTrueTypeInfo
                     End Select
                 Next i
                 '
-                If m_ValidFontFile <> 0 Then
+                If m_ValidFontFile <> eFontValid.Undefined Then
                     'Since Windows relies on the OS2 table,
                     'if the windows bit is not set, the
                     'font will not be accessible elsewhere in the
@@ -955,7 +955,7 @@ Public Class cTrueTypeInfo
             If NewValue.Trim.Length = 0 Then Exit Property
             m_FileNameTTF = NewValue
             ' The result is dropped; FileFormat and ValidTrueTypeFile carry the outcome.
-            Dim b As Boolean = VerifyFormat()
+            VerifyFormat()
         End Set
     End Property
     Public Property Broadcast() As Boolean
@@ -1245,17 +1245,15 @@ Public Class cTrueTypeInfo
     ''' </summary>
     Public ReadOnly Property pIsValidWindowsFont() As Boolean
         Get
-            Dim pFamily As String = ""
-            Dim pSubFamily As String = ""
-            Dim pUnique As String = ""
-            Dim pPostscript As String = ""
-            Dim g As Boolean = False
-            pFamily = GetFontInfo(NameID.gfiFontFamilyName)
-            pSubFamily = GetFontInfo(NameID.gfiFontSubfamilyName)
-            pUnique = GetFontInfo(NameID.gfiUniqueFontIdentifier)
-            pPostscript = GetFontInfo(NameID.gfiPostscriptName)
-            g = pFamily.Length > 0 And pSubFamily.Length > 0 And pUnique.Length > 0
-            Return g
+            Dim sFamily As String = ""
+            Dim sSubFamily As String = ""
+            Dim sUnique As String = ""
+            Dim sPostscript As String = ""
+            sFamily = GetFontInfo(NameID.gfiFontFamilyName)
+            sSubFamily = GetFontInfo(NameID.gfiFontSubfamilyName)
+            sUnique = GetFontInfo(NameID.gfiUniqueFontIdentifier)
+            sPostscript = GetFontInfo(NameID.gfiPostscriptName)
+            Return sFamily.Length > 0 And sSubFamily.Length > 0 And sUnique.Length > 0
         End Get
     End Property
     ''' <summary>
@@ -1422,7 +1420,7 @@ Public Class cTrueTypeInfo
         Else
             Temp = CInt(LongIn And &HFFFF&)
         End If
-        WordLo = CInt(Temp)
+        WordLo = Temp
     End Function
     Private Function IsFile(ByVal SpecIn As String) As Boolean
         'tests whether a bare pathname is a file

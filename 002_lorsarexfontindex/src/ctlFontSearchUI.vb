@@ -20,7 +20,7 @@ Public Class ctlFontSearchUI
 
 #Region "events"
     Public Event eSearchButtonClicked()
-    Public Event eGotSearchResultsList(ByVal _aFiles As List(Of cFontIndexRow), ByVal pExecutionTime As Decimal)
+    Public Event eGotSearchResultsList(ByVal pFiles As List(Of cFontIndexRow), ByVal pExecutionTime As Decimal)
     Public Event eGotSearchResults(ByVal pFiles As ArrayList, ByVal pExecutionTime As Decimal)
     Public Event eHeightChanged(ByVal pOldHeight As Integer, ByVal pNewHeight As Integer)
 #End Region
@@ -213,14 +213,14 @@ Public Class ctlFontSearchUI
     End Sub
 
     Private Sub mRemoveCriteria()
-        Dim ctlNewCriteria As ctlFontSearchCriteria = New ctlFontSearchCriteria
+        Dim ctlLastCriteria As ctlFontSearchCriteria = Nothing
 
         ' This pops the most recently added criterion. Pop on an empty stack throws, and only the
         ' disabled Remove link at count 1 prevents that.
-        ctlNewCriteria = _Stack.Pop
-        RemoveHandler ctlNewCriteria.eEnterKeyPressed, AddressOf ctlCriteria_eEnterKeyPressed
-        Me.Controls.Remove(ctlNewCriteria)
-        ctlNewCriteria.Dispose()
+        ctlLastCriteria = _Stack.Pop
+        RemoveHandler ctlLastCriteria.eEnterKeyPressed, AddressOf ctlCriteria_eEnterKeyPressed
+        Me.Controls.Remove(ctlLastCriteria)
+        ctlLastCriteria.Dispose()
         mArrangeCriteria()
 
     End Sub

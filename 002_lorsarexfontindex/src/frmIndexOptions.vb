@@ -328,9 +328,8 @@ Public Class frmIndexOptions
         lDialog.ShowNewFolderButton = False
         If lDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             lFolder = lDialog.SelectedPath
-            ' Image index 1 is the plain folder icon. The path is added without checking whether
-            ' it is already listed.
-            Me.lvFolders.Items.Add(lFolder, 1)
+            ' The path is added without checking whether it is already listed.
+            Me.lvFolders.Items.Add(lFolder, eImageIndex.folder)
         End If
 
     End Sub
