@@ -35,6 +35,34 @@ Public Class FontListTests
         Assert.Empty(aNames(ReadFolder(Path.Combine(sDir, "Empty"), False)))
     End Sub
 
+    <Fact>
+    Public Sub FontsAreReadWithNonLatinNamesAnOldShortMetricsTableOrFromACollection()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "readtest")
+        If Directory.Exists(sDir) Then Directory.Delete(sDir, True)
+        Directory.CreateDirectory(sDir)
+        Dim L1 As Text.Encoding = Text.Encoding.GetEncoding(28591), BE As Text.Encoding = Text.Encoding.BigEndianUnicode
+        ' Windows names in Cyrillic alone, in big-endian UTF-16 as ever.
+        Dim s As String = L1.GetString(File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf"))
+        File.WriteAllBytes(Path.Combine(sDir, "cyr.ttf"), L1.GetBytes(s.Replace(L1.GetString(BE.GetBytes("DejaVu Sans")), L1.GetString(BE.GetBytes("ДежавуСансы")))))
+        ' A version 0 OS/2 table of the early 68-byte form.
+        Dim b As Byte() = File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/DejaVuSans-Bold.ttf")
+        Dim p As Integer = L1.GetString(b).IndexOf("OS/2")
+        BitConverter.GetBytes(Net.IPAddress.HostToNetworkOrder(68)).CopyTo(b, p + 12)
+        File.WriteAllBytes(Path.Combine(sDir, "old.ttf"), b)
+        Dim oList As cFontFamilyCollection = ReadFolder(sDir, False)
+        Assert.Equal({"DejaVu Sans Bold", "ДежавуСансы"}, oList.Cast(Of cFontFamily).Select(Function(f) f.pFullName).OrderBy(Function(n) n).ToArray())
+        Assert.Equal(700, oList.Cast(Of cFontFamily).First(Function(f) f.pFullName = "DejaVu Sans Bold").nFontWeight)
+        ' A collection of one font, as an installed .ttc is looked up: its tables' offsets count from the header.
+        b = File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/DejaVuSerif.ttf")
+        For i As Integer = 0 To b(4) * 256 + b(5) - 1
+            p = 20 + 16 * i
+            BitConverter.GetBytes(Net.IPAddress.HostToNetworkOrder(Net.IPAddress.NetworkToHostOrder(BitConverter.ToInt32(b, p)) + 16)).CopyTo(b, p)
+        Next
+        File.WriteAllBytes(Path.Combine(sDir, "coll.ttc"), New Byte() {116, 116, 99, 102, 0, 1, 0, 0, 0, 0, 0, 1, 0, 0, 0, 16}.Concat(b).ToArray())
+        Dim bError As Boolean
+        Assert.Equal("DejaVu Serif", New fontindex.cFontIndexer(False).mFindFile(Path.Combine(sDir, "coll.ttc"), False, False, bError).FullFamilyName)
+    End Sub
+
 End Class
 
 ''' <summary>Deleting and renaming font files on the Font Files tab.</summary>

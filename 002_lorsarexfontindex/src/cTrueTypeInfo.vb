@@ -232,6 +232,7 @@ Public Class cTrueTypeInfo
     ''' directory length against these.
     ''' </summary>
     Private Enum ttfMetricsLength
+        Version0Short = 68
         Version0 = 78
         Version1 = 86
         Version234 = 96
@@ -530,7 +531,14 @@ Public Class cTrueTypeInfo
                 Return False
             End Try
             '
-            FileGet(c, OT)
+            ' A collection's 12-byte header is followed by the offset of each font; the first font's
+            ' offset table is read there.
+            If m_FileFormat = FontFileFormat.fmtTrueTypeCollection Then
+                FileGet(c, DirOffset, 13)
+                FileGet(c, OT, ToLittleEndianL(DirOffset) + 1)
+            Else
+                FileGet(c, OT)
+            End If
             OT.NumberOfTables = ToLittleEndianI(OT.NumberOfTables)
             ReDim TempTable(OT.NumberOfTables - 1)
             ' The array is filled from the current position, directly after the 12-byte offset
@@ -626,7 +634,8 @@ Public Class cTrueTypeInfo
                                                 End Try
                                             End If
                                             m_Strings(h) = ""
-                                            ' Bytes that are valid UTF-8 and hold no zero byte are
+                                            ' Windows-platform names are big-endian UTF-16. Other
+                                            ' bytes that are valid UTF-8 and hold no zero byte are
                                             ' decoded as UTF-8; anything else is taken as
                                             ' big-endian UTF-16. Example: 00 41 holds a zero byte
                                             ' and decodes to "A" as UTF-16, while 41 42 decodes to
@@ -635,7 +644,7 @@ Public Class cTrueTypeInfo
                                                 IsUTF8 = Unicode.cUtf8Checker.IsUtf8(TempBytes, TempBytes.Length)
                                                 HasZeroBytes = Unicode.cUtf8Checker.HasZeroBytes(TempBytes, TempBytes.Length)
                                                 Dim reader As System.Text.Encoding
-                                                If IsUTF8 And (HasZeroBytes = False) Then
+                                                If IsUTF8 And (HasZeroBytes = False) And m_NameRecs(h).PlatformID <> ePlatform.Windows Then
                                                     reader = System.Text.Encoding.UTF8
                                                 Else
                                                     reader = System.Text.Encoding.BigEndianUnicode
@@ -651,10 +660,12 @@ Public Class cTrueTypeInfo
                             DirOffset = ToLittleEndianL(TempTable(i).Offset)  'We don't want to recalculate this
                             Try
                                 ' The OS/2 layout is chosen from the table length alone; the
-                                ' Version field is not consulted. A length other than the four in
-                                ' ttfMetricsLength marks the file BadFontData and ends the loop.
+                                ' Version field is not consulted. A short 68-byte version 0 table
+                                ' is read as Version0; the fields used lie within it. A length
+                                ' not in ttfMetricsLength marks the file BadFontData and ends the
+                                ' loop.
                                 Select Case TempTable(i).Length
-                                    Case ttfMetricsLength.Version0
+                                    Case ttfMetricsLength.Version0, ttfMetricsLength.Version0Short
                                         ' Win3.1, Win9.x, (zero), No subscripting
                                         m_Metrics0.Initialize()
                                         FileGet(c, m_Metrics0, DirOffset + 1)

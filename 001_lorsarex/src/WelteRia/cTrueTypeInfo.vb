@@ -130,9 +130,11 @@ Public Class cTrueTypeInfo
     ''' Unicode-range bytes + 4 vendor bytes + 8 Shorts (16) = 78. Two code-page Integers add 8 for
     ''' 86; five more Shorts add 10 for 96.
     ''' </summary>
+    Version0Short = 68
     Version0 = 78
     Version1 = 86
     Version3 = 96  '1.5
+    Version5 = 100
   End Enum
   Private Enum PanoseBit As Integer
     FamilyType
@@ -427,8 +429,14 @@ Public Class cTrueTypeInfo
     ' This local OT, with a single Integer version, hides the class field of the same name that
     ' VerifyFormat reads with a split version.
     With OT
-      'Read the offset table, from the start of the file.
-      FileGet(ttfFileNo, OT)
+      'Read the offset table, from the start of the file. A collection's 12-byte header is
+      'followed by the offset of each font; the first font's offset table is read there.
+      If m_FileFormat = FontFileFormat.fmtTrueTypeCollection Then
+        FileGet(ttfFileNo, ntAddress, 13)
+        FileGet(ttfFileNo, OT, ToLittleEndianL(ntAddress) + 1)
+      Else
+        FileGet(ttfFileNo, OT)
+      End If
       .NumberOfTables = ToLittleEndianI(.NumberOfTables)
       'Redim Directories for the number of tables
       ReDim Directories(.NumberOfTables - 1)
@@ -513,17 +521,10 @@ Public Class cTrueTypeInfo
                       FileGet(ttfFileNo, bytBuffer, byteIdx + 1)
                     End If
 
-                    ' A leading zero byte is taken as UTF-16 big-endian text. It is transcoded to
-                    ' the system ANSI code page, where characters that code page lacks may become
-                    ' "?".
-                    If bytBuffer(0) = 0 Then
-                      'scrub the temp string to an ANSI string and rebuild the array.
-                      'it's in the first byte. Use the system encoding to transcode to
-                      'another encoding format (The .NET framework uses UTF-16 as its
-                      'standard encoding, so when converting to primitives, you're
-                      'going to have to scrub if binary streams are read).
-                      bytBuffer = System.Text.Encoding.Convert(System.Text.Encoding.BigEndianUnicode, System.Text.Encoding.Default, bytBuffer)
-                      tempStringVal = System.Text.Encoding.Default.GetString(bytBuffer)
+                    ' A Windows-platform string, or one with a leading zero byte, is UTF-16
+                    ' big-endian text. The lone extra buffer byte is left out.
+                    If bytBuffer(0) = 0 Or m_NameRecs(idxNameRecord).PlatformID = PlatformWindows Then
+                      tempStringVal = System.Text.Encoding.BigEndianUnicode.GetString(bytBuffer, 0, bytBuffer.Length - (bytBuffer.Length Mod 2))
                     Else
                       ' Any other first byte is decoded as single-byte text in the system ANSI
                       ' code page.
@@ -537,11 +538,12 @@ Public Class cTrueTypeInfo
               'Let's ck out the OS2 table, which should tell us what format to look for the font data in.
               'Set the file position to the beginning of the OS/2 Data Table
               ntAddress = ToLittleEndianL(Directories(idxTable).Offset)
-              ' The OS/2 layout is chosen by table length alone. Any length other than 78, 86 or
-              ' 96 leaves the metrics and mMetricsVersion unchanged, though the embedding below is
-              ' still recomputed from them.
+              ' The OS/2 layout is chosen by table length alone. A short 68-byte version 0 table
+              ' and a 100-byte version 5 table are read as Version0 and Version3; the fields used
+              ' lie within both. Any other length leaves the metrics and mMetricsVersion
+              ' unchanged, though the embedding below is still recomputed from them.
               Select Case Directories(idxTable).Length
-                Case ttfMetricsLength.Version0
+                Case ttfMetricsLength.Version0, ttfMetricsLength.Version0Short
                   m_Metrics0.Initialize()
                   FileGet(ttfFileNo, m_Metrics0, ntAddress + 1)
                   With m_Metrics0
@@ -562,7 +564,7 @@ Public Class cTrueTypeInfo
                   End With
                   mMetricsVersion = ttfMetricsVersion.Version1
                   m_PanoseFamily.NumericValue = m_Metrics1.panose(0)
-                Case ttfMetricsLength.Version3
+                Case ttfMetricsLength.Version3, ttfMetricsLength.Version5
                   m_Metrics3.Initialize()
                   FileGet(ttfFileNo, m_Metrics3, ntAddress + 1)
                   With m_Metrics3

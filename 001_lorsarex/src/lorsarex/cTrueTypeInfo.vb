@@ -282,9 +282,11 @@ Public Class cTrueTypeInfo
 		bitRegular = 6
 	End Enum
 	Private Enum ttfMetricsLength
+		Version0Short = 68
 		Version0 = 78
 		Version1 = 86
 		Version3 = 96
+		Version5 = 100
 	End Enum
 	Private Enum ttfMetricsVersion
 		Version0 = 0
@@ -347,8 +349,7 @@ Public Class cTrueTypeInfo
 			Next
 		End If
 		If retstr.Length > 0 Then
-			' A UTF-16 name read with the extra buffer byte ends in a lone byte, which the
-			' conversion can turn into '?'. One trailing '?' is removed.
+			' One trailing '?' is removed.
 			If Right(retstr, 1) = "?" Then
 				retstr = Left(retstr, retstr.Length - 1)
 			End If
@@ -489,8 +490,8 @@ Public Class cTrueTypeInfo
 	End Function
 
 	''' <summary>
-	''' Reads the 'head', 'name' and 'OS/2' tables of a single sfnt file into the name record,
-	''' string and metrics fields. Returns True only when the head magic number matches and no error
+	''' Reads the 'head', 'name' and 'OS/2' tables of a single sfnt file, or of the first font of a
+	''' collection, into the name record, string and metrics fields. Returns True only when the head magic number matches and no error
 	''' occurs.
 	''' </summary>
 	Public Function RefreshFontInfoNew(ByVal pOnlyEssentials As Boolean) As Boolean
@@ -521,10 +522,16 @@ Public Class cTrueTypeInfo
 		If Me.m_FileNameTTF.ToLower.IndexOf("simsun.ttc") > -1 Then
 			lpDebugString = ""
 		End If
-		' FileGet without a position reads from the start of the freshly opened file. The
-		' directory entries follow the 12-byte offset table directly, so TD is read with no
-		' position either.
-		FileGet(fs, OT)
+		' FileGet without a position reads from the start of the freshly opened file. A
+		' collection's 12-byte header is followed by the offset of each font, and the first font's
+		' offset table is read there. The directory entries follow the 12-byte offset table
+		' directly, so TD is read with no position either.
+		If m_FileFormat = FontFileFormat.fmtTrueTypeCollection Then
+			FileGet(fs, fPos, 13)
+			FileGet(fs, OT, ToLittleEndianL(fPos) + 1)
+		Else
+			FileGet(fs, OT)
+		End If
 		OT.NumberOfTables = ToLittleEndianI(OT.NumberOfTables)
 		ReDim TD(OT.NumberOfTables - 1)
 		FileGet(fs, TD)
@@ -590,11 +597,11 @@ Public Class cTrueTypeInfo
 							' strings are loaded. Every other m_Strings entry stays Nothing, and
 							' GetFontInfo then returns "" for it.
 							If use Then
-								If (m_NameRecs(j).StringLength > 0) And (m_NameRecs(j).StringOffset > 0) Then
+								If (m_NameRecs(j).StringLength > 0) And (m_NameRecs(j).StringOffset >= 0) Then
 									' String position = table offset + storage offset + record
 									' offset, e.g. 1000 + 300 + 20 = 1320, read from file position
-									' 1321. Records with a zero length or zero offset are skipped
-									' and keep Nothing.
+									' 1321. Records with a zero length are skipped and keep
+									' Nothing.
 									bPos = tPos + NT.OffsetToStringStorage + m_NameRecs(j).StringOffset
 									' An upper bound of StringLength allocates StringLength + 1
 									' bytes.
@@ -607,14 +614,12 @@ Public Class cTrueTypeInfo
 									Else
 										FileGet(fs, tString, bPos + 1)
 									End If
-									' A zero first byte is taken as big-endian UTF-16, where Latin
-									' characters start with a zero high byte. That text is
-									' converted to the ANSI code page, which puts '?' for
-									' characters it cannot represent. Other strings are read as
-									' single-byte ANSI.
-									If tString(0) = 0 Then
-										tString = System.Text.Encoding.Convert(System.Text.Encoding.BigEndianUnicode, System.Text.Encoding.Default, tString)
-										sString = System.Text.Encoding.Default.GetString(tString)
+									' Windows-platform strings, and others with a zero first byte
+									' as Latin characters have in UTF-16, are big-endian UTF-16;
+									' the lone extra buffer byte is left out. Other strings are
+									' read as single-byte ANSI.
+									If tString(0) = 0 Or m_NameRecs(j).PlatformID = PlatformWindows Then
+										sString = System.Text.Encoding.BigEndianUnicode.GetString(tString, 0, tString.Length - (tString.Length Mod 2))
 									Else
 										sString = System.Text.Encoding.Default.GetString(tString)
 									End If
@@ -626,11 +631,13 @@ Public Class cTrueTypeInfo
 						' 3. check for the OS/2 table
 						fPos = CInt(ToLittleEndianL(TD(I).Offset))
 						' The OS/2 version is chosen by the exact table length, which equals the
-						' byte size of the matching structure. Any other length reads nothing and
+						' byte size of the matching structure. A short 68-byte version 0 table
+						' and a 100-byte version 5 table are read as Version0 and Version3; the
+						' fields used here lie within both. Any other length reads nothing and
 						' leaves the previous metrics and version in place, but the embedding
 						' value is still recalculated.
 						Select Case TD(I).Length
-							Case ttfMetricsLength.Version0
+							Case ttfMetricsLength.Version0, ttfMetricsLength.Version0Short
 								m_Metrics0.Initialize()
 								FileGet(fs, m_Metrics0, fPos + 1)
 								' Only fsSelection and fsType are swapped here; the other fields
@@ -649,7 +656,7 @@ Public Class cTrueTypeInfo
 								mMetricsVersion = ttfMetricsVersion.Version1
 								m_PanoseFamily.NumericValue = CType(m_Metrics1.panose(PanoseBit.FamilyType), PanoseFamilyType.enPanoseFamily)
 								m_VendorCode = System.Text.Encoding.ASCII.GetString(m_Metrics1.achVendID)
-							Case ttfMetricsLength.Version3
+							Case ttfMetricsLength.Version3, ttfMetricsLength.Version5
 								m_Metrics3.Initialize()
 								FileGet(fs, m_Metrics3, fPos + 1)
 								m_Metrics3.fsSelection = ToLittleEndianI(m_Metrics3.fsSelection)
@@ -841,7 +848,7 @@ EH:
 			If Value.Trim.Length = 0 Then Exit Property
 			Me.m_FileNameTTF = Value
 			Dim bOK As Boolean = Me.VerifyFormat
-			Me.m_ValidFontFile = True
+			Me.m_ValidFontFile = bOK
 		End Set
 	End Property
 	Public Property Broadcast() As Boolean
