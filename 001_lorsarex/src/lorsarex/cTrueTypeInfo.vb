@@ -491,8 +491,8 @@ Public Class cTrueTypeInfo
 
 	''' <summary>
 	''' Reads the 'head', 'name' and 'OS/2' tables of a single sfnt file, or of the first font of a
-	''' collection, into the name record, string and metrics fields. Returns True only when the head magic number matches and no error
-	''' occurs.
+	''' collection, into the name record, string and metrics fields. Returns True only when the head
+	''' magic number matches and no error occurs.
 	''' </summary>
 	Public Function RefreshFontInfoNew(ByVal pOnlyEssentials As Boolean) As Boolean
 		Dim FH As FONTHEADER
@@ -614,9 +614,9 @@ Public Class cTrueTypeInfo
 									Else
 										FileGet(fs, tString, bPos + 1)
 									End If
-									' Windows-platform strings, and others with a zero first byte
-									' as Latin characters have in UTF-16, are big-endian UTF-16;
-									' the lone extra buffer byte is left out. Other strings are
+									' Windows-platform strings are big-endian UTF-16, as are others
+									' whose first byte is zero, the high byte of a Latin character.
+									' The lone extra buffer byte is left out. Other strings are
 									' read as single-byte ANSI.
 									If tString(0) = 0 Or m_NameRecs(j).PlatformID = PlatformWindows Then
 										sString = System.Text.Encoding.BigEndianUnicode.GetString(tString, 0, tString.Length - (tString.Length Mod 2))
