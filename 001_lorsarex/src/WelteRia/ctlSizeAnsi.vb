@@ -2,8 +2,8 @@ Namespace WelteRia
 Public Class ctlSizeAnsi
 
     ''' <summary>
-    ''' Each change reports the full state, read from the controls rather than the backing fields,
-    ''' so setting pForeColor or pBackColor does not change what is reported.
+    ''' Each change reports the full state, read from the controls rather than the backing fields;
+    ''' pForeColor and pBackColor set the colour buttons too.
     ''' </summary>
     Public Event ScrollChanged(ByVal pPointSize As Integer, ByVal pANSI As Integer, ByVal pForeColor As Color, ByVal pBackColor As Color, ByVal pDropShadow As Boolean)
     Private _PointSize As Integer
@@ -57,6 +57,7 @@ Public Class ctlSizeAnsi
             Return _ForeColor
         End Get
         Set(ByVal value As Color)
+            cmdForeColor.pSelectedColor = value
             _ForeColor = value
 
         End Set
@@ -67,6 +68,7 @@ Public Class ctlSizeAnsi
             Return _BackColor
         End Get
         Set(ByVal value As Color)
+            cmdBackColor.pSelectedColor = value
             _BackColor = value
 
         End Set

@@ -2,8 +2,8 @@ Namespace lorsarex
 Public Class ctlSizeAnsi
 
     ''' <summary>
-    ''' Reports the track bar values and the colour buttons' selected colours, not the private
-    ''' fields, so a value set only through a property is not what listeners receive.
+    ''' Reports the track bar values and the colour buttons' selected colours, which the colour
+    ''' properties also set.
     ''' </summary>
     Public Event ScrollChanged(ByVal pPointSize As Integer, ByVal pANSI As Integer, ByVal pForeColor As Color, ByVal pBackColor As Color)
     Public Event CharacterSetChanged(ByVal pCharacterSet As Integer, ByVal pSubrange As Integer, ByVal pCharacterSetIndex As Integer)
@@ -110,25 +110,27 @@ Public Class ctlSizeAnsi
     End Property
 
     ''' <summary>
-    ''' Stores the colour only; cmdForeColor keeps its own selection.
+    ''' Also sets cmdForeColor's selection; raises no ScrollChanged itself.
     ''' </summary>
     Public Property pForeColor() As Color
         Get
             Return _ForeColor
         End Get
         Set(ByVal Value As Color)
+            cmdForeColor.pSelectedColor = Value
             _ForeColor = Value
         End Set
     End Property
 
     ''' <summary>
-    ''' Stores the colour only; cmdBackColor keeps its own selection.
+    ''' Also sets cmdBackColor's selection; raises no ScrollChanged itself.
     ''' </summary>
     Public Property pBackColor() As Color
         Get
             Return _BackColor
         End Get
         Set(ByVal Value As Color)
+            cmdBackColor.pSelectedColor = Value
             _BackColor = Value
         End Set
     End Property
