@@ -270,6 +270,40 @@ Public Class MenuJobTests
     End Sub
 
     <Fact>
+    Public Sub RegistryEditorRefreshedTwiceExportsARegFile()
+        Const FONTS_KEY As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
+        Dim sFile As String = Path.Combine(W.Folder, "fonts.reg")
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(FONTS_KEY)
+            k.SetValue("Menu Test ""Quoted"" (TrueType)", "C:\Fonts\MenuTest.ttf")
+        End Using
+        Try
+            W.Click(W.Main.mnuToolsRegistryEditor,
+                    Sub(f)
+                        Dim d As frmRegistry = CType(f, frmRegistry)
+                        MainWindowFixture.Pump(Function() d.lblSummary.Text.Contains("entries"))
+                        ' Refresh clicked again while the read that the first click started still runs.
+                        d.lblSummary.Text = ""
+                        d.cmdRefresh.PerformClick()
+                        d.cmdRefresh.PerformClick()
+                        MainWindowFixture.Pump(Function() d.lblSummary.Text.Contains("entries"))
+                        d.cmdExportREG.PerformClick()
+                        d.cmdOK.PerformClick()
+                    End Sub,
+                    Sub(f)
+                        f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                        CType(f.AcceptButton, Button).PerformClick()
+                    End Sub)
+        Finally
+            Using k As RegistryKey = Registry.LocalMachine.OpenSubKey(FONTS_KEY, True)
+                k.DeleteValue("Menu Test ""Quoted"" (TrueType)")
+            End Using
+        End Try
+        Dim aLines As String() = File.ReadAllLines(sFile)
+        Assert.Equal({"Windows Registry Editor Version 5.00", "", "[HKEY_LOCAL_MACHINE\" & FONTS_KEY & "]"}, aLines.Take(3))
+        Assert.Contains("""Menu Test \""Quoted\"" (TrueType)""=""C:\\Fonts\\MenuTest.ttf""", aLines)
+    End Sub
+
+    <Fact>
     Public Sub RegistryEditorChangeWithInstalledFontsActiveReadsEachInstalledFontOnce()
         W.Main.tabFonts.SelectedIndex = 0
         Dim fIdle As Func(Of Boolean) = Function() W.Main.oStatus.State <> StatusBarState.ReadingInstalledFonts

@@ -126,8 +126,9 @@ Public Class frmRegistry
   End Sub
 
   Private Sub cmdRefresh_Click(sender As System.Object, e As System.EventArgs) Handles cmdRefresh.Click
+    ' A click while a read is still running is left to that read, which fills the list anew.
+    If oBackgroundTask.IsBusy Then Exit Sub
     ClearDetailPanel()
-    ' RunWorkerAsync throws InvalidOperationException while a previous read is still running.
     oBackgroundTask.RunWorkerAsync()
 
   End Sub
@@ -556,6 +557,10 @@ Public Class frmRegistry
     '-- create our string builder
     oSB = New Text.StringBuilder
 
+    '-- registry file header, for the UTF-16 file written below
+    oSB.AppendLine("Windows Registry Editor Version 5.00")
+    oSB.AppendLine()
+
     '-- buid first part of registry entry
     oSB.AppendLine(String.Format("[{0}\{1}]", Microsoft.Win32.Registry.LocalMachine.ToString(), pKey))
 
@@ -564,11 +569,12 @@ Public Class frmRegistry
 
     '-- loop and get each value
     For Each pRegValue In oReg.GetValueNames
-      ' Same format as the text export; the live registry is read, not the list view.
+      ' The live registry is read, not the list view. Backslashes and quotes are escaped, as a
+      ' .reg file needs.
       pRegVal = oReg.GetValue(pRegValue)
 
       '-- write to string builder
-      oSB.AppendLine(String.Format("""{0}""=""{1}""", pRegValue, pRegVal))
+      oSB.AppendLine(String.Format("""{0}""=""{1}""", pRegValue.Replace("\", "\\").Replace("""", "\"""), pRegVal.Replace("\", "\\").Replace("""", "\""")))
     Next pRegValue
 
     '-- close registry key
@@ -576,7 +582,7 @@ Public Class frmRegistry
 
     '-- write out the objects to the text file
     Try
-      oSW = IO.File.CreateText(pFile)
+      oSW = New IO.StreamWriter(pFile, False, System.Text.Encoding.Unicode)
       oSW.Write(oSB.ToString())
       oSW.Close()
       bSuccess = True
