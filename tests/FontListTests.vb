@@ -66,6 +66,16 @@ Public Class FontFilesTabTests
     End Sub
 
     <Fact>
+    Public Sub RowOfAFontFileOverTwoGigabytesKeepsItsSizeAndItsDetails()
+        Dim f As New cFontFamily With {.lFontFileSize = 3000000000L, .nFontType = eFontType.TrueType,
+            .pFontIndexRow = New fontindex.cFontIndexRow With {.Vendor = "Vendor"}}
+        Dim o As New cFontListviewItem(f, 0)
+        Assert.Equal("2929688k", W.Main.ctlInstalledFonts.ctlFLV.colFontFileSize.GetStringValue(o))
+        Assert.Equal(eFontType.TrueType, o.pFontType)
+        Assert.Equal("Vendor", o.pVendor)
+    End Sub
+
+    <Fact>
     Public Sub RenameKeepsAFontOfASubfolderInItsFolder()
         Dim sDir As String = Path.Combine(Path.GetTempPath(), "renametest")
         If Directory.Exists(sDir) Then Directory.Delete(sDir, True)

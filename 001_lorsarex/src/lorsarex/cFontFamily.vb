@@ -109,6 +109,9 @@ Namespace lorsarex
         ByVal hdc As Integer _
         ) As Boolean
         End Function
+        <System.Runtime.InteropServices.DllImport("user32", SetLastError:=True, ExactSpelling:=True)> _
+        Private Shared Function ReleaseDC(ByVal hwnd As IntPtr, ByVal hdc As IntPtr) As Integer
+        End Function
         Private Declare Ansi Function AddFontResourceEx Lib "gdi32.dll" Alias "AddFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, ByVal pdv As IntPtr) As Integer
         Private Declare Ansi Function RemoveFontResourceEx Lib "gdi32.dll" Alias "RemoveFontResourceExA" (ByVal lpFileName As String, ByVal fl As Integer, ByVal pdv As IntPtr) As Integer
         ''' <summary>
@@ -664,7 +667,7 @@ Namespace lorsarex
             If nResult = 0 Then
                 nResult = EnumFontFamilies(mnHdc, sFace, New CallBack(AddressOf EnumFontUninstalled), CInt(nType))
             End If
-            DeleteDC(CInt(mnHdc))
+            ReleaseDC(mnHwnd, mnHdc)
             Return nResult
         End Function
 

@@ -24,9 +24,9 @@ Public Class cFontListviewItem
     Private _InstalledStatus As cFontInstallStatus = Nothing
     Private _FontFamily As String = ""                      '    modern, roman, swiss, script, decorative, don't care/unknown
     Private _FileName As String = ""
-    Private _FileNameSize As Integer = 0
+    Private _FileNameSize As Long = 0
     Private _ResourceFileName As String = ""
-    Private _ResourceFileNameSize As Integer = 0
+    Private _ResourceFileNameSize As Long = 0
     Private _IsHidden As Boolean = False
     Private _IsSystem As Boolean = False
     Private _FontType As eFontType = eFontType.Unknown
@@ -90,11 +90,9 @@ Public Class cFontListviewItem
             _IsMicrosoftStore = pFontFamily.pIsMicrosoftStore
             _IsUserSpecific = pFontFamily.pIsCurrentUser
             _FileName = pFontFamily.pFontFile
-            ' CInt throws OverflowException for sizes above Integer.MaxValue (about 2 GB). The
-            ' Catch then stops construction here, so every later field keeps its default.
-            _FileNameSize = CInt(pFontFamily.lFontFileSize)
+            _FileNameSize = pFontFamily.lFontFileSize
             _ResourceFileName = pFontFamily.sMetricFile
-            _ResourceFileNameSize = CInt(pFontFamily.lMetricFileSize)
+            _ResourceFileNameSize = pFontFamily.lMetricFileSize
             _IsHidden = pFontFamily.pIsHidden
             _IsSystem = pFontFamily.pIsSystem
             _FontType = pFontFamily.nFontType           'True Type, PostScript, OpenType...
@@ -369,7 +367,7 @@ Public Class cFontListviewItem
             Return result
         End Get
     End Property
-    Public ReadOnly Property pFileNameSize As Integer
+    Public ReadOnly Property pFileNameSize As Long
         Get
             Return _FileNameSize
         End Get
@@ -422,7 +420,7 @@ Public Class cFontListviewItem
             Return result
         End Get
     End Property
-    Public ReadOnly Property pResourceFileNameSize As Integer
+    Public ReadOnly Property pResourceFileNameSize As Long
         Get
             Return _ResourceFileNameSize
         End Get

@@ -1048,7 +1048,7 @@ Public Class ctlFontListview
     ''' </summary>
     Private Function delColSize(pRowObject As Object) As String
         Dim sSize As String = ""
-        Dim nSize As Integer = CType(pRowObject, Integer)
+        Dim nSize As Long = CType(pRowObject, Long)
         ' A size of zero or less leaves the cell empty instead of showing "0k".
         If nSize > 0 Then
             ' CInt rounds half to even, so 1536 bytes gives "2k" and 2560 bytes also gives "2k".
