@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports Xunit
 Imports lorsarex.fontindex
 
@@ -38,6 +39,17 @@ Public Class IndexTests
         File.SetLastWriteTime(sBold, New Date(2020, 1, 2, 3, 4, 5))
         idx.mFindFile(sBold, False, False, False)
         Assert.Equal(New Date(2020, 1, 2, 3, 4, 5), idx.pFontIndex.mFind(sBold, False, False).FileStamp)
+    End Sub
+
+    <Fact>
+    Public Sub SearchCriterionOpensWithTheValueBoxOfItsCriterion()
+        ' A criterion row as the Search tab adds it opens on Font Name, typed into a text box.
+        Dim f As New Form
+        Dim crit As New ctlFontSearchCriteria(False)
+        f.Controls.Add(crit)
+        f.Show()
+        Assert.True(crit.Controls.OfType(Of TextBox)().Single().Visible)
+        f.Close()
     End Sub
 
     <Fact>

@@ -75,7 +75,7 @@ Public Class ctlFontSearchCriteria
     End Sub
 
     Private Sub ctlFontSearchCriteria_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Mono binds the criteria list before Load, so the editor for the bound criterion is shown here.
+        ' The constructor binds the criteria list before Load, so the editor for the bound criterion is shown here.
         BindCriteriaLayout()
     End Sub
     Private Sub ClearCriteria()
