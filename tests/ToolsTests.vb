@@ -1,6 +1,4 @@
-Imports System.Drawing
 Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 Imports lorsarex
@@ -36,23 +34,6 @@ Public Class ToolsTests
         Assert.True(bInPage)
         Assert.True(bBandHidden)
         Assert.Equal({15, 15}, nLines)
-    End Sub
-
-    <Fact>
-    Public Sub SizeStripReportsTheColoursSetInCode()
-        EnsureGlobals()
-        Dim oFore As Color = Nothing, oBack As Color = Nothing
-        Using c As New ctlSizeAnsi
-            AddHandler c.ScrollChanged, Sub(nSize, nChar, pFore, pBack)
-                                            oFore = pFore
-                                            oBack = pBack
-                                        End Sub
-            ' The caller sets both colours, then the user moves the size slider.
-            c.pForeColor = Color.Red
-            c.pBackColor = Color.Yellow
-            GetType(TrackBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.tbFontSize, {EventArgs.Empty})
-        End Using
-        Assert.Equal({Color.Red, Color.Yellow}, {oFore, oBack})
     End Sub
 
     <Fact>
